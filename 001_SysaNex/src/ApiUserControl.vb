@@ -1,0 +1,4 @@
+Imports LabTech.Interfaces
+
+Partial Class ApiUserControl
+End Class

@@ -1,0 +1,22 @@
+''' <summary>
+''' No zero member, so a default ExclusionType matches neither value.
+''' </summary>
+Public Enum ExclusionType
+    InventorySync = 1
+    EndpointsSync = 2
+End Enum
+
+Friend Enum ApiKeyValidationResultType
+    Valid
+    InvalidKey
+    MissingEnabledApis
+    RootCompanyNotPartner
+    RootCompanyId
+End Enum
+
+
+Public Enum ClientType
+    Null
+    RmmCompany
+    BridaTixCompany
+End Enum

@@ -1,0 +1,20 @@
+''' <summary>
+''' RemoveCompetitors, UninstallPassword, Language and Exchange also appear on PackageSettings and
+''' PackageRoles. Keep the two shapes aligned.
+''' </summary>
+Public Class PackageDefaultsDashboardValues
+    Public Property AdvancedThreatControl As Boolean
+    Public Property AdvancedAntiExploit As Boolean
+    Public Property DeviceControl As Boolean
+    Public Property EdrSensor As Boolean
+    Public Property Encryption As Boolean
+    Public Property Firewall As Boolean
+    Public Property ContentControl As Boolean
+    Public Property NetworkAttackDefense As Boolean
+    Public Property PowerUser As Boolean
+    Public Property PatchManagement As Boolean
+    Public Property Exchange As Boolean
+    Public Property RemoveCompetitors As Boolean
+    Public Property UninstallPassword As String
+    Public Property Language As String
+End Class

@@ -1,0 +1,11 @@
+Public Class bridatix_API_Response_getQuarantineItemsList
+
+    Public Property id As String
+    Public Property jsonrpc As String
+    Public Property result As getQuarantineItemsList_Result
+    ''' <summary>
+    ''' Defaults to Nothing, so callers can test it before reading result.
+    ''' </summary>
+    Public Property [error] As [error] = Nothing
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmDashboard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents NBC As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents BM As DevExpress.XtraBars.BarManager
+    Friend WithEvents BAR_STATUS As DevExpress.XtraBars.Bar
+    Friend WithEvents BSI_InstalledVersion As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BDC As DevExpress.XtraBars.BarAndDockingController
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents PNL_Content As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents NBI_PluginConfig As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBI_ClientMapping As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBI_ClientEvents As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBI_AutoDeployments As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBI_Deployment_Settings As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBI_ComputerEvents As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents BBI_updateAvailable As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents XTC As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XTP_Configuration As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XTP_ClientMapping As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents BAR_OPTIONS As DevExpress.XtraBars.Bar
+    Friend WithEvents BBI_AdvancedSettings As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_Refresh As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_UpdateManageAllMappings As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_UpdateManageSelectedMappings As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_SaveSettings As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_InstallGZ As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_UninstallGZ As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_ExcludeOn As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_ExcludeOff As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_SyncFeaturesGZ As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SB_ValidateAPI As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SB_ValidateManageAPI As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lbl_API_Validation As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl3 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents TE_API_KEY As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents BW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents SSM As DevExpress.XtraSplashScreen.SplashScreenManager
+    Friend WithEvents NBG As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents SBDC_TOP As DevExpress.XtraBars.StandaloneBarDockControl
+    Friend WithEvents RepositoryItemImageEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemImageEdit
+    Friend WithEvents BarStaticItem1 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents RepositoryItemPictureEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+    Friend WithEvents GC_ClientMapping As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GV_ClientMapping As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GCO_CWAClientID As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_CWAClient As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_BDCustomer As DevExpress.XtraGrid.Columns.GridColumn
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmDashboard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents rep_lue_BDCustomers As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+    Friend WithEvents BBI_saveClientMapping As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_FixClientEvent As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_FixComputerEvent As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_SaveDeploymentSettings As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_AutoMap As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents NBI_Deployment As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBI_PluginStatus As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBI_DeploymentExclusions As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents XTP_Deployment As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents GCO_CreateLocationGroups As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents rep_ce_CreateGroups As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents XTP_AutoDeployment As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents GC_AutoDeployment As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GV_AutoDeployment As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents ClientID As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Client As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents AD_Workstations As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents rep_CE_DeploymentSettings As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents AD_Servers As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_Location As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_PackageID As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents LocationID As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents TE_API_ACCESSURL As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lbl_api_accessurl As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents BBI_RefreshPackageCache As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RepositoryItemButtonEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
+    Friend WithEvents NBI_PackageDefaults As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents XTP_PackageDefaults As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents LabelControl7 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LabelControl6 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents CE_Package_Settings_UninstallPassword As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_Package_Module_AM As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_Package_Module_PowerUser As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_Package_Module_ATC As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_Package_Module_DeviceControl As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_Package_Module_Firewall As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_Package_Module_ContentControl As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LabelControl4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl12 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents NBI_DeploymentHistory As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents XTP_DeploymentHistory As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents LabelControl14 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lue_Packages_Language As DevExpress.XtraEditors.LookUpEdit
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmDashboard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents pnlEventTypeAE As Panel
+    Friend WithEvents CE_PUSH_MODULE_AE As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents pnlEventTypeUC As Panel
+    Friend WithEvents CE_PUSH_MODULE_APH As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents SE_KEEP_HISTORY_DAYS As DevExpress.XtraEditors.SpinEdit
+    Friend WithEvents LabelControl15 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl11 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_API_PushAccessError As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_push_Url As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents TE_PUSH_URL As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents pnlPushSettings As Panel
+    Friend WithEvents LabelControl10 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents CE_PUSH_MODULE_ATC As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents pnlAlertsSettingsHeader As Panel
+    Friend WithEvents CE_ALERTS_AV_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LabelControl20 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl13 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents CE_ALERTS_RW_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_RW_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_NAD_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_NAD_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_AE_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_AE_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_UC_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_UC_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_APH_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_APH_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_ATC_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_ATC_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_AV_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents NBG_Manage_Integration As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NBG_Other As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents XTP_PluginStatus As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents riCheckbox As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents BBI_ChangeProduct As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents lcProductHeader As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lueProductType As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents GCO_CA_AssignedProductType As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents CE_Package_Role_ExchangeProtection As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LCI_PackageDefaults_ExchangeProtection As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents GCO_CA_SubscriptionType As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents CE_ALERTS_HD_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_HD_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_PUSH_MODULE_HD As DevExpress.XtraEditors.CheckEdit
+End Class

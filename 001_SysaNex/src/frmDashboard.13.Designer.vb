@@ -1,0 +1,57 @@
+Partial Class frmDashboard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents CE_PUSH_MODULE_SA As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_SA_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_SA_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents CE_ALERTS_EDR_CURRENT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_ALERTS_EDR_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_PUSH_MODULE_EDR As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents PB_PUSH_MODULE_EDR_INFO As PictureBox
+    Friend WithEvents NBI_EDR_Rules As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents XTP_Rules_EDR As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents BBI_RuleAdd As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_RuleEdit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_RuleDelete As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_RuleSync As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents XTP_ClientEvents As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents GC_ClientEvents As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GV_ClientEvents As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents EventType As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents SourceName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents DestinationName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Children As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GeneratedAt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents EventId As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents PA_InventorySyncOptions As System.Windows.Forms.Panel
+    Friend WithEvents LabelControl27 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl26 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl25 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl24 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents RG_PrefixBasedAssociationMissing As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents RG_AssociationMissing As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents RG_DestinationDeleted As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents RG_DestinationMoved As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents LabelControl23 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents RG_SyncInventoryLevel As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents LabelControl21 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl30 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl29 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents TE_Prefix As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LabelControl28 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl22 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents CE_UsePrefixForCreation As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_UsePrefixForAssociation As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents RG_UsePrefixForCreationMode As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents CE_CreateGroups As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LabelControl31 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents SB_DetectUrl As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SB_ValidateCallbackUrl As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents TE_Callback_Url As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents lbl_URL_Validation As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents pnlEventTypeFW As Panel
+    Friend WithEvents CE_ALERTS_FW_CURRENT As DevExpress.XtraEditors.CheckEdit
+End Class

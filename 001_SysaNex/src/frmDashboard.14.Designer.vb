@@ -1,0 +1,57 @@
+Partial Class frmDashboard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents CE_ALERTS_FW_BLOCKED As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CE_PUSH_MODULE_FW As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rtb_severityThresholds As DevExpress.XtraEditors.RangeTrackBarControl
+    Friend WithEvents pnl_ThresholdScores As System.Windows.Forms.Panel
+    Friend WithEvents lbl_thresholdHigh As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents se_highThreshold As DevExpress.XtraEditors.SpinEdit
+    Friend WithEvents lbl_thresholdMedium As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents se_mediumThreshold As DevExpress.XtraEditors.SpinEdit
+    Friend WithEvents lbl_SeverityThresholds As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl32 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents NBI_ManageSettings As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents XTP_ManageSettings As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents PA_ManageSettings As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents tePublicKey As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblPublicKey As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents teConnectWiseCompanyId As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblConnectWiseCompanyId As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents teManageApiUrl As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblManageAPIUrl As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents tePrivateKey As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblPrivateKey As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lueAgreementType As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblAgreementType As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents leProduct As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblProduct As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_Manage_Validation As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_ManageCredentials_Validation As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_ManageMappingsTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_ManageMappingsError As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblManageMappingsDescription As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblManageSettingsTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblManageSettingsDescription As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblManagePluginMissingWarning As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents NBI_ManageMappings As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents XTP_ManageMappings As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents GC_ManageMappings As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GV_ManageMappings As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GCO_ManageCompanyName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_AutomateName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_BridaTixCompanyName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_Issues As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_UsedForBilling As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepItem_GCO_UsedForBilling As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents RepositoryItemButtonEditHasIssues As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
+    Friend WithEvents GCO_BridaTixCompanyOldName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_ManageCompanyOldName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_MappingIssues As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_BillingIssues As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GCO_BridaTixOldId As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents LabelControl43 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents checkEditAgrStatusActive As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents checkEditAgrStatusCancelled As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents checkEditAgrStatusInactive As DevExpress.XtraEditors.CheckEdit
+End Class

@@ -1,0 +1,541 @@
+Partial Class frmDashboard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponentPart5()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDashboard))
+        Me.LCI_PackageDefaults_NetworkDefense.TextVisible = False
+        Me.LayoutControlGroup5.CustomizationFormText = "layoutControlGroup3"
+        Me.LayoutControlGroup5.GroupBordersVisible = False
+        Me.LayoutControlGroup5.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LCI_PackageDefaults_DeviceControl, Me.LCI_PackageDefaults_PowerUser, Me.LCI_PackageDefaults_Encryption, Me.LCI_PackageDefaults_PatchManagement, Me.LCI_PackageDefaults_EDRSensor, Me.LCI_PackageDefaults_ExchangeProtection})
+        Me.LayoutControlGroup5.Location = New System.Drawing.Point(168, 0)
+        Me.LayoutControlGroup5.Name = "LayoutControlGroup5"
+        Me.LayoutControlGroup5.Size = New System.Drawing.Size(167, 134)
+        Me.LayoutControlGroup5.Text = "layoutControlGroup3"
+        Me.LCI_PackageDefaults_DeviceControl.Control = Me.CE_Package_Module_DeviceControl
+        Me.LCI_PackageDefaults_DeviceControl.Location = New System.Drawing.Point(0, 0)
+        Me.LCI_PackageDefaults_DeviceControl.Name = "LCI_PackageDefaults_DeviceControl"
+        Me.LCI_PackageDefaults_DeviceControl.Padding = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.LCI_PackageDefaults_DeviceControl.Size = New System.Drawing.Size(167, 19)
+        Me.LCI_PackageDefaults_DeviceControl.TextSize = New System.Drawing.Size(0, 0)
+        Me.LCI_PackageDefaults_DeviceControl.TextVisible = False
+        Me.LCI_PackageDefaults_PowerUser.Control = Me.CE_Package_Module_PowerUser
+        Me.LCI_PackageDefaults_PowerUser.Location = New System.Drawing.Point(0, 19)
+        Me.LCI_PackageDefaults_PowerUser.Name = "LCI_PackageDefaults_PowerUser"
+        Me.LCI_PackageDefaults_PowerUser.Padding = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.LCI_PackageDefaults_PowerUser.Size = New System.Drawing.Size(167, 19)
+        Me.LCI_PackageDefaults_PowerUser.TextSize = New System.Drawing.Size(0, 0)
+        Me.LCI_PackageDefaults_PowerUser.TextVisible = False
+        Me.LCI_PackageDefaults_Encryption.Control = Me.CE_Package_Modul_Encryption
+        Me.LCI_PackageDefaults_Encryption.Location = New System.Drawing.Point(0, 38)
+        Me.LCI_PackageDefaults_Encryption.Name = "LCI_PackageDefaults_Encryption"
+        Me.LCI_PackageDefaults_Encryption.Padding = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.LCI_PackageDefaults_Encryption.Size = New System.Drawing.Size(167, 19)
+        Me.LCI_PackageDefaults_Encryption.TextSize = New System.Drawing.Size(0, 0)
+        Me.LCI_PackageDefaults_Encryption.TextVisible = False
+        Me.LCI_PackageDefaults_PatchManagement.Control = Me.CE_Package_Module_PatchManagement
+        Me.LCI_PackageDefaults_PatchManagement.Location = New System.Drawing.Point(0, 57)
+        Me.LCI_PackageDefaults_PatchManagement.Name = "LCI_PackageDefaults_PatchManagement"
+        Me.LCI_PackageDefaults_PatchManagement.Padding = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.LCI_PackageDefaults_PatchManagement.Size = New System.Drawing.Size(167, 19)
+        Me.LCI_PackageDefaults_PatchManagement.TextSize = New System.Drawing.Size(0, 0)
+        Me.LCI_PackageDefaults_PatchManagement.TextVisible = False
+        Me.LCI_PackageDefaults_EDRSensor.Control = Me.CE_Package_Module_EDRSensor
+        Me.LCI_PackageDefaults_EDRSensor.Location = New System.Drawing.Point(0, 76)
+        Me.LCI_PackageDefaults_EDRSensor.Name = "LCI_PackageDefaults_EDRSensor"
+        Me.LCI_PackageDefaults_EDRSensor.Padding = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.LCI_PackageDefaults_EDRSensor.Size = New System.Drawing.Size(167, 19)
+        Me.LCI_PackageDefaults_EDRSensor.TextSize = New System.Drawing.Size(0, 0)
+        Me.LCI_PackageDefaults_EDRSensor.TextVisible = False
+        Me.LCI_PackageDefaults_ExchangeProtection.Control = Me.CE_Package_Role_ExchangeProtection
+        Me.LCI_PackageDefaults_ExchangeProtection.Location = New System.Drawing.Point(0, 95)
+        Me.LCI_PackageDefaults_ExchangeProtection.Name = "LCI_PackageDefaults_ExchangeProtection"
+        Me.LCI_PackageDefaults_ExchangeProtection.Padding = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.LCI_PackageDefaults_ExchangeProtection.Size = New System.Drawing.Size(167, 39)
+        Me.LCI_PackageDefaults_ExchangeProtection.TextSize = New System.Drawing.Size(0, 0)
+        Me.LCI_PackageDefaults_ExchangeProtection.TextVisible = False
+        Me.LabelControl7.Appearance.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.LabelControl7.Appearance.ForeColor = System.Drawing.Color.DarkOrange
+        Me.LabelControl7.Appearance.Options.UseFont = True
+        Me.LabelControl7.Appearance.Options.UseForeColor = True
+        Me.LabelControl7.Appearance.Options.UseTextOptions = True
+        Me.LabelControl7.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Top
+        Me.LabelControl7.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.LabelControl7.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.None
+        Me.LabelControl7.Enabled = False
+        Me.LabelControl7.Location = New System.Drawing.Point(123, 396)
+        Me.LabelControl7.Name = "LabelControl7"
+        Me.LabelControl7.Size = New System.Drawing.Size(396, 30)
+        Me.LabelControl7.TabIndex = 76
+        Me.LabelControl7.Tag = "P_S_PASSWORD"
+        Me.LabelControl7.Text = "Must be at least 6 characters in length and it must contain at least one digit, o" &
+    "ne upper case, one lower case and one special character"
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.EditValue = ""
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Enabled = False
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Location = New System.Drawing.Point(123, 373)
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Name = "TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM"
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Properties.Appearance.BackColor = System.Drawing.Color.White
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Properties.Appearance.Options.UseBackColor = True
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Properties.HideSelection = False
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Properties.UseSystemPasswordChar = True
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Size = New System.Drawing.Size(260, 20)
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.TabIndex = 79
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORDCONFIRM.Tag = "P_S_PASSWORD"
+        Me.LabelControl19.Appearance.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelControl19.Appearance.Options.UseFont = True
+        Me.LabelControl19.Appearance.Options.UseTextOptions = True
+        Me.LabelControl19.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Top
+        Me.LabelControl19.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.LabelControl19.Location = New System.Drawing.Point(5, 268)
+        Me.LabelControl19.Name = "LabelControl19"
+        Me.LabelControl19.Size = New System.Drawing.Size(57, 13)
+        Me.LabelControl19.TabIndex = 86
+        Me.LabelControl19.Text = "Installation:"
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.EditValue = ""
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Enabled = False
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Location = New System.Drawing.Point(123, 350)
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Name = "TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD"
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Properties.Appearance.BackColor = System.Drawing.Color.White
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Properties.Appearance.Options.UseBackColor = True
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Properties.HideSelection = False
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Properties.UseSystemPasswordChar = True
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Size = New System.Drawing.Size(260, 20)
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.TabIndex = 76
+        Me.TE_PACKAGES_SETTINGS_UNINSTALLPASSWORD.Tag = "P_S_PASSWORD"
+        Me.LabelControl18.Appearance.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelControl18.Appearance.Options.UseFont = True
+        Me.LabelControl18.Appearance.Options.UseTextOptions = True
+        Me.LabelControl18.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Top
+        Me.LabelControl18.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.LabelControl18.Location = New System.Drawing.Point(5, 113)
+        Me.LabelControl18.Name = "LabelControl18"
+        Me.LabelControl18.Size = New System.Drawing.Size(43, 13)
+        Me.LabelControl18.TabIndex = 85
+        Me.LabelControl18.Text = "Modules:"
+        Me.LabelControl6.Enabled = False
+        Me.LabelControl6.Location = New System.Drawing.Point(5, 376)
+        Me.LabelControl6.Name = "LabelControl6"
+        Me.LabelControl6.Size = New System.Drawing.Size(86, 13)
+        Me.LabelControl6.TabIndex = 78
+        Me.LabelControl6.Tag = "P_S_PASSWORD"
+        Me.LabelControl6.Text = "Confirm Password"
+        Me.LabelControl5.Enabled = False
+        Me.LabelControl5.Location = New System.Drawing.Point(5, 353)
+        Me.LabelControl5.Name = "LabelControl5"
+        Me.LabelControl5.Size = New System.Drawing.Size(46, 13)
+        Me.LabelControl5.TabIndex = 77
+        Me.LabelControl5.Tag = "P_S_PASSWORD"
+        Me.LabelControl5.Text = "Password"
+        Me.LabelControl17.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.LabelControl17.Appearance.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelControl17.Appearance.Options.UseFont = True
+        Me.LabelControl17.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.None
+        Me.LabelControl17.LineColor = System.Drawing.Color.DarkGray
+        Me.LabelControl17.LineLocation = DevExpress.XtraEditors.LineLocation.Bottom
+        Me.LabelControl17.LineVisible = True
+        Me.LabelControl17.Location = New System.Drawing.Point(5, 300)
+        Me.LabelControl17.LookAndFeel.SkinName = "Office 2013"
+        Me.LabelControl17.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.LabelControl17.Name = "LabelControl17"
+        Me.LabelControl17.Size = New System.Drawing.Size(889, 21)
+        Me.LabelControl17.TabIndex = 84
+        Me.LabelControl17.Text = "Settings"
+        Me.CE_Package_Settings_UninstallPassword.Location = New System.Drawing.Point(5, 327)
+        Me.CE_Package_Settings_UninstallPassword.MenuManager = Me.BM
+        Me.CE_Package_Settings_UninstallPassword.Name = "CE_Package_Settings_UninstallPassword"
+        Me.CE_Package_Settings_UninstallPassword.Properties.AllowFocused = False
+        Me.CE_Package_Settings_UninstallPassword.Properties.Caption = "Set uninstall password"
+        Me.CE_Package_Settings_UninstallPassword.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_Package_Settings_UninstallPassword.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_Package_Settings_UninstallPassword.Size = New System.Drawing.Size(135, 19)
+        Me.CE_Package_Settings_UninstallPassword.TabIndex = 74
+        Me.LabelControl14.Appearance.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelControl14.Appearance.Options.UseFont = True
+        Me.LabelControl14.Appearance.Options.UseTextOptions = True
+        Me.LabelControl14.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Top
+        Me.LabelControl14.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.LabelControl14.Location = New System.Drawing.Point(5, 84)
+        Me.LabelControl14.Name = "LabelControl14"
+        Me.LabelControl14.Size = New System.Drawing.Size(51, 13)
+        Me.LabelControl14.TabIndex = 81
+        Me.LabelControl14.Text = "Language:"
+        Me.lue_Packages_Language.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lue_Packages_Language.Location = New System.Drawing.Point(113, 78)
+        Me.lue_Packages_Language.Name = "lue_Packages_Language"
+        Me.lue_Packages_Language.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lue_Packages_Language.Properties.Appearance.Options.UseFont = True
+        Me.lue_Packages_Language.Properties.AppearanceDropDown.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lue_Packages_Language.Properties.AppearanceDropDown.Options.UseFont = True
+        Me.lue_Packages_Language.Properties.AutoHeight = False
+        Me.lue_Packages_Language.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.lue_Packages_Language.Properties.Columns.AddRange(New DevExpress.XtraEditors.Controls.LookUpColumnInfo() {New DevExpress.XtraEditors.Controls.LookUpColumnInfo("LanguageID", "Language ID", 20, DevExpress.Utils.FormatType.None, "", False, DevExpress.Utils.HorzAlignment.[Default], DevExpress.Data.ColumnSortOrder.None, DevExpress.Utils.DefaultBoolean.[Default]), New DevExpress.XtraEditors.Controls.LookUpColumnInfo("Language", "Language")})
+        Me.lue_Packages_Language.Properties.DropDownRows = 15
+        Me.lue_Packages_Language.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.lue_Packages_Language.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.lue_Packages_Language.Properties.NullText = "No Language Selected"
+        Me.lue_Packages_Language.Properties.NullValuePrompt = "No Language Selected"
+        Me.lue_Packages_Language.Properties.PopupSizeable = False
+        Me.lue_Packages_Language.Properties.ShowFooter = False
+        Me.lue_Packages_Language.Properties.ShowHeader = False
+        Me.lue_Packages_Language.Size = New System.Drawing.Size(240, 25)
+        Me.lue_Packages_Language.TabIndex = 80
+        Me.lue_Packages_Language.Tag = "EDIT"
+        Me.LabelControl4.Appearance.Options.UseTextOptions = True
+        Me.LabelControl4.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Top
+        Me.LabelControl4.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.LabelControl4.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.None
+        Me.LabelControl4.Location = New System.Drawing.Point(5, 38)
+        Me.LabelControl4.Name = "LabelControl4"
+        Me.LabelControl4.Size = New System.Drawing.Size(887, 26)
+        Me.LabelControl4.TabIndex = 77
+        Me.LabelControl4.Text = resources.GetString("LabelControl4.Text")
+        Me.LabelControl1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.LabelControl1.Appearance.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelControl1.Appearance.Options.UseFont = True
+        Me.LabelControl1.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.None
+        Me.LabelControl1.LineColor = System.Drawing.Color.DarkGray
+        Me.LabelControl1.LineLocation = DevExpress.XtraEditors.LineLocation.Bottom
+        Me.LabelControl1.LineVisible = True
+        Me.LabelControl1.Location = New System.Drawing.Point(3, 6)
+        Me.LabelControl1.LookAndFeel.SkinName = "Office 2013"
+        Me.LabelControl1.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.LabelControl1.Name = "LabelControl1"
+        Me.LabelControl1.Size = New System.Drawing.Size(889, 21)
+        Me.LabelControl1.TabIndex = 76
+        Me.LabelControl1.Text = "Deployment Package Defaults"
+        Me.CE_Package_Settings_RemoveCompetitors.EditValue = False
+        Me.CE_Package_Settings_RemoveCompetitors.Location = New System.Drawing.Point(123, 262)
+        Me.CE_Package_Settings_RemoveCompetitors.MenuManager = Me.BM
+        Me.CE_Package_Settings_RemoveCompetitors.Name = "CE_Package_Settings_RemoveCompetitors"
+        Me.CE_Package_Settings_RemoveCompetitors.Properties.AllowFocused = False
+        Me.CE_Package_Settings_RemoveCompetitors.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
+        Me.CE_Package_Settings_RemoveCompetitors.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "Install and remove competitors"), New DevExpress.XtraEditors.Controls.RadioGroupItem(0, "Install alongside competitor")})
+        Me.CE_Package_Settings_RemoveCompetitors.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_Package_Settings_RemoveCompetitors.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_Package_Settings_RemoveCompetitors.Size = New System.Drawing.Size(193, 43)
+        Me.CE_Package_Settings_RemoveCompetitors.TabIndex = 87
+        Me.XTP_AlertSettings.Controls.Add(Me.pnlPushSettings)
+        Me.XTP_AlertSettings.Controls.Add(Me.LabelControl11)
+        Me.XTP_AlertSettings.Controls.Add(Me.pnlAlertSettings)
+        Me.XTP_AlertSettings.Controls.Add(Me.LabelControl16)
+        Me.XTP_AlertSettings.Controls.Add(Me.lbl_API_PushAccessError)
+        Me.XTP_AlertSettings.Name = "XTP_AlertSettings"
+        Me.XTP_AlertSettings.Size = New System.Drawing.Size(886, 552)
+        Me.XTP_AlertSettings.Tag = "Alert Settings"
+        Me.XTP_AlertSettings.Text = "Alert Settings"
+        Me.pnlPushSettings.Controls.Add(Me.lbl_push_Url)
+        Me.pnlPushSettings.Controls.Add(Me.TE_PUSH_URL)
+        Me.pnlPushSettings.Controls.Add(Me.LabelControl10)
+        Me.pnlPushSettings.Controls.Add(Me.SE_KEEP_HISTORY_DAYS)
+        Me.pnlPushSettings.Controls.Add(Me.LabelControl15)
+        Me.pnlPushSettings.Location = New System.Drawing.Point(3, 53)
+        Me.pnlPushSettings.Name = "pnlPushSettings"
+        Me.pnlPushSettings.Size = New System.Drawing.Size(876, 68)
+        Me.pnlPushSettings.TabIndex = 92
+        Me.lbl_push_Url.Location = New System.Drawing.Point(0, 12)
+        Me.lbl_push_Url.Name = "lbl_push_Url"
+        Me.lbl_push_Url.Size = New System.Drawing.Size(65, 13)
+        Me.lbl_push_Url.TabIndex = 82
+        Me.lbl_push_Url.Text = "Callback URL:"
+        Me.TE_PUSH_URL.EditValue = ""
+        Me.TE_PUSH_URL.Location = New System.Drawing.Point(116, 9)
+        Me.TE_PUSH_URL.Name = "TE_PUSH_URL"
+        Me.TE_PUSH_URL.Properties.Appearance.BackColor = System.Drawing.Color.White
+        Me.TE_PUSH_URL.Properties.Appearance.Options.UseBackColor = True
+        Me.TE_PUSH_URL.Properties.HideSelection = False
+        Me.TE_PUSH_URL.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.TE_PUSH_URL.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.TE_PUSH_URL.Properties.Mask.IgnoreMaskBlank = False
+        Me.TE_PUSH_URL.Properties.Mask.ShowPlaceHolders = False
+        Me.TE_PUSH_URL.Properties.NullText = "ConnectWise Automate Callback URL"
+        Me.TE_PUSH_URL.Properties.NullValuePrompt = "ConnectWise Automate Callback URL"
+        Me.TE_PUSH_URL.Size = New System.Drawing.Size(394, 20)
+        Me.TE_PUSH_URL.TabIndex = 83
+        Me.TE_PUSH_URL.Tag = "PUSH"
+        Me.LabelControl10.Location = New System.Drawing.Point(180, 34)
+        Me.LabelControl10.Name = "LabelControl10"
+        Me.LabelControl10.Size = New System.Drawing.Size(31, 13)
+        Me.LabelControl10.TabIndex = 91
+        Me.LabelControl10.Text = "(days)"
+        Me.SE_KEEP_HISTORY_DAYS.EditValue = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.SE_KEEP_HISTORY_DAYS.Location = New System.Drawing.Point(116, 31)
+        Me.SE_KEEP_HISTORY_DAYS.Name = "SE_KEEP_HISTORY_DAYS"
+        Me.SE_KEEP_HISTORY_DAYS.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton()})
+        Me.SE_KEEP_HISTORY_DAYS.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.SE_KEEP_HISTORY_DAYS.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.SE_KEEP_HISTORY_DAYS.Properties.Mask.EditMask = "d"
+        Me.SE_KEEP_HISTORY_DAYS.Properties.MaxLength = 3
+        Me.SE_KEEP_HISTORY_DAYS.Properties.MaxValue = New Decimal(New Integer() {120, 0, 0, 0})
+        Me.SE_KEEP_HISTORY_DAYS.Properties.MinValue = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.SE_KEEP_HISTORY_DAYS.Properties.NullText = "30"
+        Me.SE_KEEP_HISTORY_DAYS.Properties.NullValuePrompt = "30"
+        Me.SE_KEEP_HISTORY_DAYS.Size = New System.Drawing.Size(58, 20)
+        Me.SE_KEEP_HISTORY_DAYS.TabIndex = 88
+        Me.SE_KEEP_HISTORY_DAYS.Tag = "PUSH"
+        Me.LabelControl15.Location = New System.Drawing.Point(0, 34)
+        Me.LabelControl15.Name = "LabelControl15"
+        Me.LabelControl15.Size = New System.Drawing.Size(65, 13)
+        Me.LabelControl15.TabIndex = 87
+        Me.LabelControl15.Text = "Keep History:"
+        Me.LabelControl11.Appearance.Options.UseTextOptions = True
+        Me.LabelControl11.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Top
+        Me.LabelControl11.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.LabelControl11.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.None
+        Me.LabelControl11.Location = New System.Drawing.Point(3, 33)
+        Me.LabelControl11.Name = "LabelControl11"
+        Me.LabelControl11.Size = New System.Drawing.Size(897, 18)
+        Me.LabelControl11.TabIndex = 87
+        Me.LabelControl11.Tag = "PUSH"
+        Me.LabelControl11.Text = "Alerts are managed by subscribing push notifications within the BridaTix Conso" &
+    "le and will be delievered to your automate server based upon the modules selecte" &
+    "d below."
+        Me.pnlAlertSettings.Controls.Add(Me.Panel1)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlEventTypeFirewall)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlEventTypeRW)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlEventTypeUC)
+        Me.pnlAlertSettings.Controls.Add(Me.Panel3)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlEventTypeFW)
+        Me.pnlAlertSettings.Controls.Add(Me.Panel4)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlEventTypeAP)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlEventTypeAM)
+        Me.pnlAlertSettings.Controls.Add(Me.Panel2)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlEventTypeAE)
+        Me.pnlAlertSettings.Controls.Add(Me.pnlAlertsSettingsHeader)
+        Me.pnlAlertSettings.Location = New System.Drawing.Point(3, 121)
+        Me.pnlAlertSettings.Name = "pnlAlertSettings"
+        Me.pnlAlertSettings.Size = New System.Drawing.Size(876, 425)
+        Me.pnlAlertSettings.TabIndex = 75
+        Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer))
+        Me.Panel1.Controls.Add(Me.CE_ALERTS_HD_CURRENT)
+        Me.Panel1.Controls.Add(Me.CE_ALERTS_HD_BLOCKED)
+        Me.Panel1.Controls.Add(Me.CE_PUSH_MODULE_HD)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Location = New System.Drawing.Point(0, 378)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(876, 30)
+        Me.Panel1.TabIndex = 81
+        Me.CE_ALERTS_HD_CURRENT.EditValue = 0
+        Me.CE_ALERTS_HD_CURRENT.Enabled = False
+        Me.CE_ALERTS_HD_CURRENT.Location = New System.Drawing.Point(727, 5)
+        Me.CE_ALERTS_HD_CURRENT.MenuManager = Me.BM
+        Me.CE_ALERTS_HD_CURRENT.Name = "CE_ALERTS_HD_CURRENT"
+        Me.CE_ALERTS_HD_CURRENT.Properties.AllowFocused = False
+        Me.CE_ALERTS_HD_CURRENT.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_ALERTS_HD_CURRENT.Properties.Appearance.Options.UseFont = True
+        Me.CE_ALERTS_HD_CURRENT.Properties.Caption = ""
+        Me.CE_ALERTS_HD_CURRENT.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CE_ALERTS_HD_CURRENT.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_ALERTS_HD_CURRENT.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_ALERTS_HD_CURRENT.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_ALERTS_HD_CURRENT.Properties.ValueChecked = 1
+        Me.CE_ALERTS_HD_CURRENT.Properties.ValueUnchecked = 0
+        Me.CE_ALERTS_HD_CURRENT.Size = New System.Drawing.Size(91, 19)
+        Me.CE_ALERTS_HD_CURRENT.TabIndex = 75
+        Me.CE_ALERTS_HD_CURRENT.Tag = "PUSH"
+        Me.CE_ALERTS_HD_BLOCKED.EditValue = 0
+        Me.CE_ALERTS_HD_BLOCKED.Enabled = False
+        Me.CE_ALERTS_HD_BLOCKED.Location = New System.Drawing.Point(419, 5)
+        Me.CE_ALERTS_HD_BLOCKED.MenuManager = Me.BM
+        Me.CE_ALERTS_HD_BLOCKED.Name = "CE_ALERTS_HD_BLOCKED"
+        Me.CE_ALERTS_HD_BLOCKED.Properties.AllowFocused = False
+        Me.CE_ALERTS_HD_BLOCKED.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_ALERTS_HD_BLOCKED.Properties.Appearance.Options.UseFont = True
+        Me.CE_ALERTS_HD_BLOCKED.Properties.Caption = ""
+        Me.CE_ALERTS_HD_BLOCKED.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CE_ALERTS_HD_BLOCKED.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_ALERTS_HD_BLOCKED.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_ALERTS_HD_BLOCKED.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_ALERTS_HD_BLOCKED.Properties.ValueChecked = 1
+        Me.CE_ALERTS_HD_BLOCKED.Properties.ValueUnchecked = 0
+        Me.CE_ALERTS_HD_BLOCKED.Size = New System.Drawing.Size(91, 19)
+        Me.CE_ALERTS_HD_BLOCKED.TabIndex = 74
+        Me.CE_ALERTS_HD_BLOCKED.Tag = "PUSH"
+        Me.CE_PUSH_MODULE_HD.Location = New System.Drawing.Point(5, 5)
+        Me.CE_PUSH_MODULE_HD.MenuManager = Me.BM
+        Me.CE_PUSH_MODULE_HD.Name = "CE_PUSH_MODULE_HD"
+        Me.CE_PUSH_MODULE_HD.Properties.AllowFocused = False
+        Me.CE_PUSH_MODULE_HD.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_PUSH_MODULE_HD.Properties.Appearance.Options.UseFont = True
+        Me.CE_PUSH_MODULE_HD.Properties.Caption = "Hyper Detect"
+        Me.CE_PUSH_MODULE_HD.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_PUSH_MODULE_HD.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_PUSH_MODULE_HD.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_PUSH_MODULE_HD.Properties.ValueChecked = 1
+        Me.CE_PUSH_MODULE_HD.Properties.ValueUnchecked = 0
+        Me.CE_PUSH_MODULE_HD.Size = New System.Drawing.Size(219, 21)
+        Me.CE_PUSH_MODULE_HD.TabIndex = 71
+        Me.CE_PUSH_MODULE_HD.Tag = "PUSHTEST"
+        Me.pnlEventTypeFirewall.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.pnlEventTypeFirewall.Controls.Add(Me.CE_ALERTS_NAD_CURRENT)
+        Me.pnlEventTypeFirewall.Controls.Add(Me.CE_ALERTS_NAD_BLOCKED)
+        Me.pnlEventTypeFirewall.Controls.Add(Me.CE_PUSH_MODULE_NAD)
+        Me.pnlEventTypeFirewall.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlEventTypeFirewall.Location = New System.Drawing.Point(0, 348)
+        Me.pnlEventTypeFirewall.Name = "pnlEventTypeFirewall"
+        Me.pnlEventTypeFirewall.Size = New System.Drawing.Size(876, 30)
+        Me.pnlEventTypeFirewall.TabIndex = 78
+        Me.CE_ALERTS_NAD_CURRENT.EditValue = 0
+        Me.CE_ALERTS_NAD_CURRENT.Enabled = False
+        Me.CE_ALERTS_NAD_CURRENT.Location = New System.Drawing.Point(727, 5)
+        Me.CE_ALERTS_NAD_CURRENT.MenuManager = Me.BM
+        Me.CE_ALERTS_NAD_CURRENT.Name = "CE_ALERTS_NAD_CURRENT"
+        Me.CE_ALERTS_NAD_CURRENT.Properties.AllowFocused = False
+        Me.CE_ALERTS_NAD_CURRENT.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_ALERTS_NAD_CURRENT.Properties.Appearance.Options.UseFont = True
+        Me.CE_ALERTS_NAD_CURRENT.Properties.Caption = ""
+        Me.CE_ALERTS_NAD_CURRENT.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CE_ALERTS_NAD_CURRENT.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_ALERTS_NAD_CURRENT.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_ALERTS_NAD_CURRENT.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_ALERTS_NAD_CURRENT.Properties.ValueChecked = 1
+        Me.CE_ALERTS_NAD_CURRENT.Properties.ValueUnchecked = 0
+        Me.CE_ALERTS_NAD_CURRENT.Size = New System.Drawing.Size(91, 19)
+        Me.CE_ALERTS_NAD_CURRENT.TabIndex = 74
+        Me.CE_ALERTS_NAD_CURRENT.Tag = "PUSH"
+        Me.CE_ALERTS_NAD_BLOCKED.EditValue = 0
+        Me.CE_ALERTS_NAD_BLOCKED.Enabled = False
+        Me.CE_ALERTS_NAD_BLOCKED.Location = New System.Drawing.Point(419, 5)
+        Me.CE_ALERTS_NAD_BLOCKED.MenuManager = Me.BM
+        Me.CE_ALERTS_NAD_BLOCKED.Name = "CE_ALERTS_NAD_BLOCKED"
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.AllowFocused = False
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.Appearance.Options.UseFont = True
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.Caption = ""
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.ValueChecked = 1
+        Me.CE_ALERTS_NAD_BLOCKED.Properties.ValueUnchecked = 0
+        Me.CE_ALERTS_NAD_BLOCKED.Size = New System.Drawing.Size(91, 19)
+        Me.CE_ALERTS_NAD_BLOCKED.TabIndex = 73
+        Me.CE_ALERTS_NAD_BLOCKED.Tag = "PUSH"
+        Me.CE_PUSH_MODULE_NAD.Location = New System.Drawing.Point(5, 5)
+        Me.CE_PUSH_MODULE_NAD.MenuManager = Me.BM
+        Me.CE_PUSH_MODULE_NAD.Name = "CE_PUSH_MODULE_NAD"
+        Me.CE_PUSH_MODULE_NAD.Properties.AllowFocused = False
+        Me.CE_PUSH_MODULE_NAD.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_PUSH_MODULE_NAD.Properties.Appearance.Options.UseFont = True
+        Me.CE_PUSH_MODULE_NAD.Properties.Caption = "Network Attack Defense"
+        Me.CE_PUSH_MODULE_NAD.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_PUSH_MODULE_NAD.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_PUSH_MODULE_NAD.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_PUSH_MODULE_NAD.Properties.ValueChecked = 1
+        Me.CE_PUSH_MODULE_NAD.Properties.ValueUnchecked = 0
+        Me.CE_PUSH_MODULE_NAD.Size = New System.Drawing.Size(219, 21)
+        Me.CE_PUSH_MODULE_NAD.TabIndex = 70
+        Me.CE_PUSH_MODULE_NAD.Tag = "PUSHTEST"
+        Me.pnlEventTypeRW.BackColor = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer))
+        Me.pnlEventTypeRW.Controls.Add(Me.CE_ALERTS_RW_CURRENT)
+        Me.pnlEventTypeRW.Controls.Add(Me.CE_ALERTS_RW_BLOCKED)
+        Me.pnlEventTypeRW.Controls.Add(Me.CE_PUSH_MODULE_RW)
+        Me.pnlEventTypeRW.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlEventTypeRW.Location = New System.Drawing.Point(0, 318)
+        Me.pnlEventTypeRW.Name = "pnlEventTypeRW"
+        Me.pnlEventTypeRW.Size = New System.Drawing.Size(876, 30)
+        Me.pnlEventTypeRW.TabIndex = 79
+        Me.CE_ALERTS_RW_CURRENT.EditValue = 0
+        Me.CE_ALERTS_RW_CURRENT.Enabled = False
+        Me.CE_ALERTS_RW_CURRENT.Location = New System.Drawing.Point(727, 5)
+        Me.CE_ALERTS_RW_CURRENT.MenuManager = Me.BM
+        Me.CE_ALERTS_RW_CURRENT.Name = "CE_ALERTS_RW_CURRENT"
+        Me.CE_ALERTS_RW_CURRENT.Properties.AllowFocused = False
+        Me.CE_ALERTS_RW_CURRENT.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_ALERTS_RW_CURRENT.Properties.Appearance.Options.UseFont = True
+        Me.CE_ALERTS_RW_CURRENT.Properties.Caption = ""
+        Me.CE_ALERTS_RW_CURRENT.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CE_ALERTS_RW_CURRENT.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_ALERTS_RW_CURRENT.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_ALERTS_RW_CURRENT.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_ALERTS_RW_CURRENT.Properties.ValueChecked = 1
+        Me.CE_ALERTS_RW_CURRENT.Properties.ValueUnchecked = 0
+        Me.CE_ALERTS_RW_CURRENT.Size = New System.Drawing.Size(91, 19)
+        Me.CE_ALERTS_RW_CURRENT.TabIndex = 75
+        Me.CE_ALERTS_RW_CURRENT.Tag = "PUSH"
+        Me.CE_ALERTS_RW_BLOCKED.EditValue = 0
+        Me.CE_ALERTS_RW_BLOCKED.Enabled = False
+        Me.CE_ALERTS_RW_BLOCKED.Location = New System.Drawing.Point(419, 5)
+        Me.CE_ALERTS_RW_BLOCKED.MenuManager = Me.BM
+        Me.CE_ALERTS_RW_BLOCKED.Name = "CE_ALERTS_RW_BLOCKED"
+        Me.CE_ALERTS_RW_BLOCKED.Properties.AllowFocused = False
+        Me.CE_ALERTS_RW_BLOCKED.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_ALERTS_RW_BLOCKED.Properties.Appearance.Options.UseFont = True
+        Me.CE_ALERTS_RW_BLOCKED.Properties.Caption = ""
+        Me.CE_ALERTS_RW_BLOCKED.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CE_ALERTS_RW_BLOCKED.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_ALERTS_RW_BLOCKED.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_ALERTS_RW_BLOCKED.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_ALERTS_RW_BLOCKED.Properties.ValueChecked = 1
+        Me.CE_ALERTS_RW_BLOCKED.Properties.ValueUnchecked = 0
+        Me.CE_ALERTS_RW_BLOCKED.Size = New System.Drawing.Size(91, 19)
+        Me.CE_ALERTS_RW_BLOCKED.TabIndex = 74
+        Me.CE_ALERTS_RW_BLOCKED.Tag = "PUSH"
+        Me.CE_PUSH_MODULE_RW.Location = New System.Drawing.Point(5, 5)
+        Me.CE_PUSH_MODULE_RW.MenuManager = Me.BM
+        Me.CE_PUSH_MODULE_RW.Name = "CE_PUSH_MODULE_RW"
+        Me.CE_PUSH_MODULE_RW.Properties.AllowFocused = False
+        Me.CE_PUSH_MODULE_RW.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_PUSH_MODULE_RW.Properties.Appearance.Options.UseFont = True
+        Me.CE_PUSH_MODULE_RW.Properties.Caption = "Ransomware Detection"
+        Me.CE_PUSH_MODULE_RW.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_PUSH_MODULE_RW.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_PUSH_MODULE_RW.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_PUSH_MODULE_RW.Properties.ValueChecked = 1
+        Me.CE_PUSH_MODULE_RW.Properties.ValueUnchecked = 0
+        Me.CE_PUSH_MODULE_RW.Size = New System.Drawing.Size(219, 21)
+        Me.CE_PUSH_MODULE_RW.TabIndex = 71
+        Me.CE_PUSH_MODULE_RW.Tag = "PUSHTEST"
+        Me.pnlEventTypeUC.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.pnlEventTypeUC.Controls.Add(Me.CE_PUSH_MODULE_SA)
+        Me.pnlEventTypeUC.Controls.Add(Me.CE_ALERTS_SA_CURRENT)
+        Me.pnlEventTypeUC.Controls.Add(Me.CE_ALERTS_SA_BLOCKED)
+        Me.pnlEventTypeUC.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlEventTypeUC.Location = New System.Drawing.Point(0, 288)
+        Me.pnlEventTypeUC.Name = "pnlEventTypeUC"
+        Me.pnlEventTypeUC.Size = New System.Drawing.Size(876, 30)
+        Me.pnlEventTypeUC.TabIndex = 76
+        Me.CE_PUSH_MODULE_SA.Location = New System.Drawing.Point(5, 6)
+        Me.CE_PUSH_MODULE_SA.MenuManager = Me.BM
+        Me.CE_PUSH_MODULE_SA.Name = "CE_PUSH_MODULE_SA"
+        Me.CE_PUSH_MODULE_SA.Properties.AllowFocused = False
+        Me.CE_PUSH_MODULE_SA.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte), True)
+        Me.CE_PUSH_MODULE_SA.Properties.Appearance.Options.UseFont = True
+        Me.CE_PUSH_MODULE_SA.Properties.Caption = "Sandbox Analyzer"
+        Me.CE_PUSH_MODULE_SA.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_PUSH_MODULE_SA.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_PUSH_MODULE_SA.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_PUSH_MODULE_SA.Properties.ValueChecked = 1
+        Me.CE_PUSH_MODULE_SA.Properties.ValueUnchecked = 0
+        Me.CE_PUSH_MODULE_SA.Size = New System.Drawing.Size(219, 21)
+        Me.CE_PUSH_MODULE_SA.TabIndex = 71
+        Me.CE_PUSH_MODULE_SA.Tag = "PUSHTEST"
+        Me.CE_ALERTS_SA_CURRENT.EditValue = 0
+        Me.CE_ALERTS_SA_CURRENT.Enabled = False
+        Me.CE_ALERTS_SA_CURRENT.Location = New System.Drawing.Point(727, 8)
+        Me.CE_ALERTS_SA_CURRENT.MenuManager = Me.BM
+        Me.CE_ALERTS_SA_CURRENT.Name = "CE_ALERTS_SA_CURRENT"
+        Me.CE_ALERTS_SA_CURRENT.Properties.AllowFocused = False
+        Me.CE_ALERTS_SA_CURRENT.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(1, Byte), True)
+        Me.CE_ALERTS_SA_CURRENT.Properties.Appearance.Options.UseFont = True
+        Me.CE_ALERTS_SA_CURRENT.Properties.Caption = ""
+        Me.CE_ALERTS_SA_CURRENT.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CE_ALERTS_SA_CURRENT.Properties.LookAndFeel.SkinName = "Office 2013"
+        Me.CE_ALERTS_SA_CURRENT.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.CE_ALERTS_SA_CURRENT.Properties.NullStyle = DevExpress.XtraEditors.Controls.StyleIndeterminate.Unchecked
+        Me.CE_ALERTS_SA_CURRENT.Properties.ValueChecked = 1
+        Me.CE_ALERTS_SA_CURRENT.Properties.ValueUnchecked = 0
+        Me.CE_ALERTS_SA_CURRENT.Size = New System.Drawing.Size(91, 19)
+        Me.CE_ALERTS_SA_CURRENT.TabIndex = 72
+        Me.CE_ALERTS_SA_CURRENT.Tag = "PUSH"
+        Me.CE_ALERTS_SA_BLOCKED.EditValue = 0
+        Me.CE_ALERTS_SA_BLOCKED.Enabled = False
+    End Sub
+
+End Class

@@ -1,0 +1,54 @@
+Partial Class ucComputer
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents RepositoryItemPictureEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+    Friend WithEvents RepositoryItemImageEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemImageEdit
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BBI_ChangeComputerMapping As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_RemoveQuarantinedItems As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_Refresh As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_RestoreQuarantinedItems As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_UninstallGZ As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_InstallGZ As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBI_SaveSettings As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarStaticItem1 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents BAR_OPTIONS As DevExpress.XtraBars.Bar
+    Friend WithEvents SBDC_TOP As DevExpress.XtraBars.StandaloneBarDockControl
+    Friend WithEvents BSI_InstalledVersion As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BAR_STATUS As DevExpress.XtraBars.Bar
+    Friend WithEvents BBI_updateAvailable As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BM As DevExpress.XtraBars.BarManager
+    Friend WithEvents BDC As DevExpress.XtraBars.BarAndDockingController
+    Friend WithEvents PNL_Content As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents XTC As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XTP_Overview As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents NBC As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents NBG_Menu As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NBI_Overview As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents CE_Exclude As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LabelControl8 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents SSM As DevExpress.XtraSplashScreen.SplashScreenManager
+    Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents pnl_ComputerDetails As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents LabelControl4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_PolicyName As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl3 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_productVersion As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_engineVersion As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lbl_LastUpdated As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule6 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule4State As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule5State As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule6State As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule3 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule1State As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblModule2 As DevExpress.XtraEditors.LabelControl
+End Class
