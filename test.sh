@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Builds every project of Enterprise.sln and runs the tests under Mono (windows on Xvfb).
+set -euo pipefail
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build Enterprise.sln -nologo -v q
+xvfb-run -a dotnet test Enterprise.sln --no-build -nologo
