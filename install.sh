@@ -10,3 +10,4 @@ if [ ${#need[@]} -gt 0 ]; then
   apt-get update -qq
   apt-get install -y -qq "${need[@]}" >/dev/null
 fi
+bash "$(dirname "$0")/stubs/Servers/setup.sh"

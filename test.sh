@@ -4,4 +4,5 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Enterprise.sln -nologo -v q
+bash stubs/Servers/start.sh
 xvfb-run -a dotnet test Enterprise.sln --no-build -nologo

@@ -217,3 +217,8 @@ Public Class getCompanyFoldersList_Params
     ''' </summary>
     Public Property parentId As String = Nothing
 End Class
+
+Public Class getCompanyFoldersList_Result
+    Public Property id As String
+    Public Property name As String
+End Class

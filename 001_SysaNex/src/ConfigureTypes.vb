@@ -6,4 +6,6 @@ Public Enum ConfigureTypes
    UsePackageDefaults
    UseCustomPackage
    SyncWithPolicy
+   UseDefaultPackage = UsePackageDefaults
+   CreateDefaultPackage = UsePackageDefaults
 End Enum

@@ -2334,3 +2334,10 @@ Module Database
     End Sub
 
 End Module
+
+Public Class InvalidDataModelDefinitionException
+    Inherits Exception
+    Public Sub New(message As String)
+        MyBase.New(message)
+    End Sub
+End Class

@@ -98,6 +98,7 @@ Public Enum ProductTypes As Integer
     UNDEFINED = -1
     BEST = 0
     EDR = 3
+    EPP = BEST
 
 End Enum
 

@@ -4,4 +4,8 @@
 Public Enum FeaturesSyncMode
     Package = 0
     Policy = 1
+    None = Package
+    SyncWithCompanyProductType = Package
+    SyncWithPolicy = Policy
+    ActivePolicy = Policy
 End Enum

@@ -49,7 +49,7 @@ Partial Module Functions
                             ' page currently set in the params.
                             While i2 < _APIResult.result.pagesCount
                                 _APIResult = CType(BridaTix_API.getPackagesList(_ACCESSURL, _APIKEY, _getPL_Params), BridaTix_API_Response_getPackagesList)
-                                For Each entry As SysaNex.getPackagesList_Items In _APIResult.result.items
+                                For Each entry As getPackagesList_Items In _APIResult.result.items
                                     Dim parameters As New List(Of IQueryParameter)
                                     parameters.Add(New QueryParameter("@packageId", entry.id))
                                     parameters.Add(New QueryParameter("@companyId", _getPL_Params.companyId))

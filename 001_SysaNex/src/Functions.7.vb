@@ -91,7 +91,7 @@ Partial Module Functions
     ''' Deletes a custom rule from BridaTix
     ''' </summary>
     ''' <returns>True or False on success</returns>
-    Public Function DeleteCustomRuleInBridaTix(objHost As IControlCenter, _ACCESSURL As String, _APIKEY As String, params As Bridatix_API.deleteCustomRulesList_Params) As Boolean
+    Public Function DeleteCustomRuleInBridaTix(objHost As IControlCenter, _ACCESSURL As String, _APIKEY As String, params As deleteCustomRulesList_Params) As Boolean
         Try
             LogEvent("DEBUG-ALL: START Functions.deleteCustomRuleInBridaTix")
             LogEvent("DEBUG: Deleting Custom Rule in BridaTix -> " & params.ruleId)
@@ -151,7 +151,7 @@ Partial Module Functions
                 Dim cwaClientName = companiesInfoFromDatabase.Item("Name")
                 Dim gzCompanyId = companiesInfoFromDatabase.Item("GZCustomerID")
 
-                Dim buildApiCall = New Bridatix_API.getLicenseInfo_Params With {.companyId = gzCompanyId}
+                Dim buildApiCall = New getLicenseInfo_Params With {.companyId = gzCompanyId}
                 Dim response = Bridatix_API.getLicenseInfo(_ACCESSURL, _APIKEY, buildApiCall)
                 If response.error Is Nothing Then
                     ' A missing flag counts as True, so only companies whose license explicitly
@@ -315,7 +315,7 @@ Partial Module Functions
                                                 LogEvent("DEBUG: Rule Is Invalid -> " & ruleAddon.name)
                                                 LogEvent("DEBUG: Recreating Rule -> " & ruleAddon.name)
 
-                                                Dim apiPayload = New Bridatix_API.deleteCustomRulesList_Params With {
+                                                Dim apiPayload = New deleteCustomRulesList_Params With {
                                                     .ruleId = rule.id,
                                                     .type = ruleAddon.type
                                                 }
@@ -342,7 +342,7 @@ Partial Module Functions
                                             Dim exlusionRule As CustomRules.CustomRule.Detection = LoadCustomDetectionRule(objHost, ruleId)
                                             LogEvent("DEBUG: Deleting Rule -> " & exlusionRule.name)
 
-                                            Dim apiPayload = New Bridatix_API.deleteCustomRulesList_Params With {
+                                            Dim apiPayload = New deleteCustomRulesList_Params With {
                                                         .ruleId = rule.id,
                                                         .type = exlusionRule.type
                                                     }
@@ -425,7 +425,7 @@ Partial Module Functions
                                                 LogEvent("DEBUG: Rule Is Invalid -> " & ruleAddon.name)
                                                 LogEvent("DEBUG: Recreating Rule -> " & ruleAddon.name)
 
-                                                Dim apiPayload = New Bridatix_API.deleteCustomRulesList_Params With {
+                                                Dim apiPayload = New deleteCustomRulesList_Params With {
                                                     .ruleId = rule.id,
                                                     .type = ruleAddon.type
                                                 }
@@ -447,7 +447,7 @@ Partial Module Functions
                                             Dim exlusionRule As CustomRules.CustomRule.Exclusion = LoadCustomExclusionRule(objHost, ruleId)
                                             LogEvent("DEBUG: Deleting Rule -> " & exlusionRule.name)
 
-                                            Dim apiPayload = New Bridatix_API.deleteCustomRulesList_Params With {
+                                            Dim apiPayload = New deleteCustomRulesList_Params With {
                                                 .ruleId = rule.id,
                                                 .type = exlusionRule.type
                                             }

@@ -146,6 +146,10 @@ Module Globals
     Public Enum IntegrationStatus
         RdOnly
         Active
+        Disabled
+        Uninstalled
+        NoIntegration = -1
+        Enabled = Active
     End Enum
 #End Region
 

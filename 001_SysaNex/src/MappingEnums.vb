@@ -12,6 +12,11 @@ Friend Enum ApiKeyValidationResultType
     MissingEnabledApis
     RootCompanyNotPartner
     RootCompanyId
+    SUCCESS = Valid
+    WRONG_CREDENTIALS = InvalidKey
+    MISSING_API_SCOPE = MissingEnabledApis
+    NOT_PARTNER_ACCOUNT = RootCompanyNotPartner
+    TRIAL_DATE_EXPIRED = RootCompanyId
 End Enum
 
 

@@ -39,4 +39,10 @@ Public Class SynchronizeInventorySettingsDto
 
     Public Property PackageConfigurationLevel As PackageConfigurationLevel
 
+    Public Property PrefixBasedAssociationMissing As Integer
+    Public Property AssociationMissing As Integer
+    Public Property DestinationDeleted As Integer
+    Public Property DestinationMoved As Integer
+    Public Property SyncLevel As Integer
+
 End Class

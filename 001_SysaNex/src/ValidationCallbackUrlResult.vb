@@ -12,3 +12,9 @@ Public Class ValidationCallbackUrlResult
     Public Property ErrorMessage As String
 
 End Class
+
+Public Enum UpdatePushEventHost
+    NotSet = -1
+    Clean = 0
+    Dirty = 1
+End Enum

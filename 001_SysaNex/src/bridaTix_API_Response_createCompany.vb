@@ -9,3 +9,9 @@ Public Class BridaTix_API_Response_createCompany
     Public Property [error] As SysaNex.[error] = Nothing
 
 End Class
+
+Public Class createCompany_CompanyDetails
+    Public Property type As Integer
+    Public Property name As String
+    Public Property licenseSubscription As licenseSubscription
+End Class

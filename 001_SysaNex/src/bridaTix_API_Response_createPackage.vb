@@ -13,6 +13,6 @@ End Class
 Public Class createPackage_Result
 
     Public Property success As Boolean
-    Public Property records As String()
+    Public Property records As List(Of String)
 
 End Class

@@ -14,7 +14,7 @@ Public Class BridaTix_API_Response_deleteEndpoint
 
     Public Property id As String
     Public Property jsonrpc As String
-    Public Property result As List(Of SysaNex.Company.Endpoints.getCustomGroupsList_Result)
+    Public Property result As List(Of getCustomGroupsList_Result)
     Public Property [error] As SysaNex.[error] = Nothing
 
 End Class

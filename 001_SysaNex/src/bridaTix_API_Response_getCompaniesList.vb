@@ -24,7 +24,7 @@ Public Class BridaTix_API_Response_getCompaniesList
 
     Public Property id As String
     Public Property jsonrpc As String
-    Public Property result As List(Of SysaNex.Company.getCompaniesList_Result)
+    Public Property result As List(Of getCompaniesList_Result)
     Public Property [error] As SysaNex.[error] = Nothing
 
 End Class
@@ -37,4 +37,14 @@ Public Class getCompaniesList_Params
 
     Public Property parentId As String = Nothing
 
+End Class
+
+Public Class getCompanyDetails_Result
+    Public Property id As String
+    Public Property name As String
+End Class
+
+Public Class getCompaniesList_Result
+    Public Property id As String
+    Public Property name As String
 End Class

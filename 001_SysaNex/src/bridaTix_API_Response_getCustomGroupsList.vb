@@ -4,7 +4,7 @@ Public Class bridaTix_API_Response_getCustomGroupsList
 
     Public Property id As String
     Public Property jsonrpc As String
-    Public Property result As List(Of SysaNex.Company.Endpoints.getCustomGroupsList_Result)
+    Public Property result As List(Of getCustomGroupsList_Result)
     Public Property [error] As SysaNex.[error] = Nothing
 
 End Class
@@ -18,4 +18,9 @@ Public Class getCustomGroupsList_Params
 
     Public Property parentId As String
 
+End Class
+
+Public Class getCustomGroupsList_Result
+    Public Property id As String
+    Public Property name As String
 End Class

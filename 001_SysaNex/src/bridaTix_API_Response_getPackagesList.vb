@@ -26,5 +26,11 @@ Public Class getPackagesList_Result
     Public Property page As Integer
     Public Property perPage As Integer
     Public Property pagesCount As Integer
-    Public Property items As List(Of SysaNex.Package_Create.getPackagesList_Items)
+    Public Property items As List(Of getPackagesList_Items)
+End Class
+
+Public Class getPackagesList_Items
+    Public Property id As String
+    Public Property name As String
+    Public Property type As Integer
 End Class

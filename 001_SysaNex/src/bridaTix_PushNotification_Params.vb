@@ -155,3 +155,10 @@ Public Class bridaTix_PushNotification_Params
     Public Property events As List(Of bridaTix_PushNotification_Params_Event)
 
 End Class
+
+Public Class bridaTix_PushNotification
+    Public Property jsonrpc As String
+    Public Property method As String
+    Public Property id As String
+    Public Property params As bridaTix_PushNotification_Params
+End Class

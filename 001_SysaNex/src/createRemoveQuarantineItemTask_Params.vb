@@ -3,6 +3,6 @@ Public Class createRemoveQuarantineItemTask_Params
     ''' <summary>
     ''' Takes ids such as getQuarantineItemsList_Item.id; several items share one task.
     ''' </summary>
-    Public Property quarantineItemsIds() As String
+    Public Property quarantineItemsIds As String()
 
 End Class

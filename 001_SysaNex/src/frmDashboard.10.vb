@@ -7,7 +7,6 @@ Imports System.ComponentModel
 Partial Public Class frmDashboard
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Property objHost As IControlCenter6
 
     ''' <summary>
     ''' Runs on every tab switch. It first hides every tab-specific toolbar button, then the Select

@@ -12,7 +12,6 @@ Imports LabTech.Interfaces
 Partial Public Class frmDashboard
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Property objHost As IControlCenter6
 
     Private Sub RepositoryItemButtonEditHasIssues_ButtonClick(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles RepositoryItemButtonEditHasIssues.ButtonClick
         Dim gzCompanyOld = GV_ManageMappings.GetFocusedRowCellValue("BridaTixCompanyOldName")

@@ -13,7 +13,6 @@ Imports SysaNex.Services
 Partial Public Class frmDashboard
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Property objHost As IControlCenter6
 
 
     ''' <summary>

@@ -242,7 +242,7 @@ Partial Public Class frmDashboard
                                             (New LabTech.Interfaces.QueryParameter With {.Name = "@CreateGroups", .Data = CStr(l_createGroups)}),
                                                 (New LabTech.Interfaces.QueryParameter With {.Name = "@PackageSettings", .Data = Functions.AesEncrypt(objHost, F_CA.DeploymentPackageJSON)})
                                         }
-                                objHost.setSQLValue("INSERT INTO `plugin_ixrotix_gz_clientmapping` (`ClientID`, `GZCustomerID`, `createGroups`, `PackageSettings`, `LastUpdated`) VALUES (@ClientID, @GZCustomerID, @CreateGroups, @PackageSettings, NOW()) ON DUPLICATE KEY UPDATE `GZCustomerID` = VALUES(`GZCustomerID`), `PackageSettings` = VALUES(`PackageSettings`), `createGroups` = VALUES(`createGroups`), `LastUpdated` = VALUES(`LastUpdated`)", l_qParams)
+                                Database.setSQLValue(objHost, "INSERT INTO `plugin_ixrotix_gz_clientmapping` (`ClientID`, `GZCustomerID`, `createGroups`, `PackageSettings`, `LastUpdated`) VALUES (@ClientID, @GZCustomerID, @CreateGroups, @PackageSettings, NOW()) ON DUPLICATE KEY UPDATE `GZCustomerID` = VALUES(`GZCustomerID`), `PackageSettings` = VALUES(`PackageSettings`), `createGroups` = VALUES(`createGroups`), `LastUpdated` = VALUES(`LastUpdated`)", l_qParams)
 
                                 ' EDR RULES
                                 If l_createCompanyParam.licenseSubscription.manageEventCorrelator = True Then
@@ -275,7 +275,7 @@ Partial Public Class frmDashboard
                                             (New LabTech.Interfaces.QueryParameter With {.Name = "@CreateGroups", .Data = CStr(l_createGroups)}),
                                                 (New LabTech.Interfaces.QueryParameter With {.Name = "@PackageSettings", .Data = l_packageSettings})
                                         }
-                            objHost.setSQLValue("INSERT INTO `plugin_ixrotix_gz_clientmapping` (`ClientID`, `GZCustomerID`, `createGroups`, `PackageSettings`, `LastUpdated`) VALUES (@ClientID, @GZCustomerID, @CreateGroups, @PackageSettings, NOW()) ON DUPLICATE KEY UPDATE `GZCustomerID` = VALUES(`GZCustomerID`), `PackageSettings` = VALUES(`PackageSettings`), `createGroups` = VALUES(`createGroups`), `LastUpdated` = VALUES(`LastUpdated`)", l_qParams)
+                            Database.setSQLValue(objHost, "INSERT INTO `plugin_ixrotix_gz_clientmapping` (`ClientID`, `GZCustomerID`, `createGroups`, `PackageSettings`, `LastUpdated`) VALUES (@ClientID, @GZCustomerID, @CreateGroups, @PackageSettings, NOW()) ON DUPLICATE KEY UPDATE `GZCustomerID` = VALUES(`GZCustomerID`), `PackageSettings` = VALUES(`PackageSettings`), `createGroups` = VALUES(`createGroups`), `LastUpdated` = VALUES(`LastUpdated`)", l_qParams)
 
 
                             ' EDR RULES
@@ -407,7 +407,7 @@ Partial Public Class frmDashboard
                                     New LabTech.Interfaces.QueryParameter("@companyId", pkg.companyId),
                                     New LabTech.Interfaces.QueryParameter("@name", pkg.packageName)
                                 }
-                                objHost.setSQLValue("INSERT INTO `plugin_ixrotix_gz_packages` (`packageId`, `companyId`, `name`) VALUES (@packageId, @companyId, @name) ON DUPLICATE KEY UPDATE `companyId` = VALUES(companyId), `name` = VALUES(name)", l_qParams)
+                                Database.setSQLValue(objHost, "INSERT INTO `plugin_ixrotix_gz_packages` (`packageId`, `companyId`, `name`) VALUES (@packageId, @companyId, @name) ON DUPLICATE KEY UPDATE `companyId` = VALUES(companyId), `name` = VALUES(name)", l_qParams)
 
                                 If Not IsNothing(F_CA) AndAlso Not F_CA.IsDisposed Then
                                     ' Convert.ToInt32 turns checked into 1 and unchecked into 0,
@@ -421,7 +421,7 @@ Partial Public Class frmDashboard
                                     New LabTech.Interfaces.QueryParameter("@LocationID", CStr(LocationID)),
                                     New LabTech.Interfaces.QueryParameter("@PackageID", PackageID),
                                 New LabTech.Interfaces.QueryParameter("@ClientID", CStr(l_cwaID))}
-                                objHost.setSQLValue(
+                                Database.setSQLValue(objHost,
                                         "INSERT INTO `plugin_ixrotix_gz_deployment` (`ClientID`, `LocationID`, `PackageID`, `lastUpdated`) VALUES (@ClientID, @LocationID, @PackageID, UTC_TIMESTAMP()) ON DUPLICATE KEY UPDATE `PackageID` = VALUES(`PackageID`), `lastUpdated` = VALUES(`lastUpdated`)",
                                         l_qParams)
 
@@ -449,7 +449,7 @@ Partial Public Class frmDashboard
                                         New LabTech.Interfaces.QueryParameter("@ClientID", CStr(l_cwaID))
                                     }
 
-                                    objHost.setSQLValue(
+                                    Database.setSQLValue(objHost,
                                         "INSERT INTO `plugin_ixrotix_gz_deployment` (`ClientID`, `LocationID`, `Workstations`, `Servers`, `MacOS`, `Linux`, `lastUpdated`) VALUES (@ClientID, @LocationID, @Workstations, @Servers, @MacOS, @Linux, UTC_TIMESTAMP()) ON DUPLICATE KEY UPDATE `Workstations` = VALUES(`Workstations`), `Servers` = VALUES(`Servers`), `MacOS` = VALUES(`MacOS`), `Linux` = VALUES(`linux`), `lastUpdated` = VALUES(`lastUpdated`)",
                                         l_LocQconfig)
                                 Next
@@ -473,7 +473,7 @@ Partial Public Class frmDashboard
                             }
 
                     Functions.LogEvent($"DEBUG: Saving Client Mapping {l_cwaClient.ClientID} >> {l_GZCompanyId} ", False, Nothing)
-                    objHost.setSQLValue("INSERT INTO `plugin_ixrotix_gz_clientmapping` (`ClientID`, `GZCustomerID`, `createGroups`, `LastUpdated`) VALUES (@ClientID, @GZCustomerID, @CreateGroups, NOW()) ON DUPLICATE KEY UPDATE `GZCustomerID` = VALUES(`GZCustomerID`), `createGroups` = VALUES(`createGroups`), `LastUpdated` = VALUES(`LastUpdated`)", l_qParams)
+                    Database.setSQLValue(objHost, "INSERT INTO `plugin_ixrotix_gz_clientmapping` (`ClientID`, `GZCustomerID`, `createGroups`, `LastUpdated`) VALUES (@ClientID, @GZCustomerID, @CreateGroups, NOW()) ON DUPLICATE KEY UPDATE `GZCustomerID` = VALUES(`GZCustomerID`), `createGroups` = VALUES(`createGroups`), `LastUpdated` = VALUES(`LastUpdated`)", l_qParams)
                     ' Audit is written only when the id changed. Re-saving the same id updates the
                     ' row but records nothing.
                     If Not l_OldGZCompanyId = l_GZCompanyId Then
@@ -486,8 +486,8 @@ Partial Public Class frmDashboard
                 ' These run after the loop, so they see every mapping written above. Deployment
                 ' and EDR rule rows are removed for clients mapped to -1 and for clients that no
                 ' longer have a clientmapping row.
-                objHost.setSQLValue("DELETE FROM `plugin_ixrotix_gz_deployment` WHERE `clientId` IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping WHERE `GZCustomerID` IN (-1)) OR `clientId` NOT IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping)", Nothing)
-                objHost.setSQLValue("DELETE FROM `plugin_ixrotix_gz_rules_edr_mappings` WHERE `clientId` IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping WHERE `GZCustomerID` IN (-1)) OR `clientId` NOT IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping)", Nothing)
+                Database.setSQLValue(objHost, "DELETE FROM `plugin_ixrotix_gz_deployment` WHERE `clientId` IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping WHERE `GZCustomerID` IN (-1)) OR `clientId` NOT IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping)", Nothing)
+                Database.setSQLValue(objHost, "DELETE FROM `plugin_ixrotix_gz_rules_edr_mappings` WHERE `clientId` IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping WHERE `GZCustomerID` IN (-1)) OR `clientId` NOT IN (SELECT `clientId` FROM plugin_ixrotix_gz_clientmapping)", Nothing)
 
 
                 ' F_CA is disposed only after the loop because every row reads from it. A later

@@ -17,7 +17,6 @@ Imports LabTech.Interfaces
 Partial Public Class frmDashboard
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Property objHost As IControlCenter6
 
     ''' <summary>
     ''' Pushes the queued add-on changes for each client row to the console, either through the
@@ -30,7 +29,7 @@ Partial Public Class frmDashboard
             ' Holds grid row handles queued by edits. When it is empty, only the clear and the
             ' focus reset run.
             If changeList.Count > 0 Then
-                If Integrations.CW_Automate.IntegrationStatusService.IsRmmUnificationRegistrationActive(objHost) Then
+                If IntegrationStatusService.IsRmmUnificationRegistrationActive(objHost) Then
                     _clientSubscriptionsService.SaveClientSubscriptions(changeList, mspLicenseInfo, GV_ClientSubscriptions)
                 Else
                     For Each xChange In changeList
@@ -88,7 +87,7 @@ Partial Public Class frmDashboard
                 Dim autoDeploymentForScreenDto = New List(Of AutoDeploymentForScreenDto)()
                 ' Current settings are fetched once, before any change is sent, so the audit below
                 ' compares against the values from before this save.
-                If Integrations.CW_Automate.IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
+                If IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
                     autoDeploymentForScreenDto = ClientApiHttpClient.GetRequest(Of List(Of AutoDeploymentForScreenDto))(objHost, "/api/deploymentinfos", Nothing)
                 End If
                 ' Each entry is a grid row handle. An empty cell converts to 0.
@@ -108,7 +107,7 @@ Partial Public Class frmDashboard
                     ' The same registration check decides where a row is collected and where the
                     ' batch is sent, so only one of the DTO list and the SQL builder ever gets
                     ' filled.
-                    If Integrations.CW_Automate.IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
+                    If IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
                         ' The service takes on/off flags, so any nonzero count becomes True.
                         autoDeploymentTakeoverDto.Add(New AutoDeploymentTakeoverDto With {
                                                    .ClientId = thisCommChange.ClientID,
@@ -140,7 +139,7 @@ Partial Public Class frmDashboard
 
                     rowCounter += 1
 
-                    If Integrations.CW_Automate.IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
+                    If IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
                         Dim result = autoDeploymentForScreenDto.FirstOrDefault(Function(dto) dto.LocationId = thisCommChange.LocationID)
                         oldWS = Convert.ToInt32(result.Workstations)
                         oldServer = Convert.ToInt32(result.Servers)
@@ -167,7 +166,7 @@ Partial Public Class frmDashboard
                     If oldMac <> xMac Then auditFunctions.AuditUpdateAutoDeployment(objHost, OSType.MACOS, thisCommChange, oldMac, xMac)
                     If oldLinux <> xLinux Then auditFunctions.AuditUpdateAutoDeployment(objHost, OSType.LINUX, thisCommChange, oldLinux, xLinux)
                 Next
-                If Integrations.CW_Automate.IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
+                If IntegrationStatusService.IsEndpointManagementRegistrationActive(objHost) Then
                     LogEvent("DEBUG-ALL: Sending changes after save", False, Nothing)
                     _autoDeploymentTakeoverService.SendAutoDeploymentsChanges(autoDeploymentTakeoverDto)
                 Else
@@ -206,7 +205,7 @@ Partial Public Class frmDashboard
         ' it at 203.
         Dim BridaTix_ClientID = GV_ClientSubscriptions.GetRowCellValue(GV_ClientSubscriptions.GetSelectedRows()(0), "ClientID")
 
-        If Integrations.CW_Automate.IntegrationStatusService.IsRmmUnificationRegistrationActive(objHost) Then
+        If IntegrationStatusService.IsRmmUnificationRegistrationActive(objHost) Then
             SSM.SetWaitFormDescription("Updating Company Product Type")
             Try
                 _productTypeService.ChangeProductType(F_CA, BridaTix_ClientID, mspLicenseInfo)

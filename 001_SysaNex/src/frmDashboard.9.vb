@@ -12,7 +12,6 @@ Imports LabTech.Interfaces
 Partial Public Class frmDashboard
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Property objHost As IControlCenter6
 
     ''' <summary>
     ''' Fills the client-to-company mapping grid. With RMM unification active, the data comes from

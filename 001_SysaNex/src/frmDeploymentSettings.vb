@@ -18,7 +18,7 @@ Public Class frmDeploymentSettings
     Public Property LocationID As Integer
     Public Property GZCustomerID As String
 
-    Public Property Location As LabTech.Interfaces.LocationInfo
+    Public Shadows Property Location As LabTech.Interfaces.LocationInfo
 
     Public Property _packagesService As PackagesService
 #End Region

@@ -8,6 +8,6 @@ Public Class getQuarantineItemsList_Result
     Public Property pagesCount As String
     Public Property perPage As String
     Public Property total As String
-    Public Property items() As getQuarantineItemsList_Item
+    Public Property items As List(Of getQuarantineItemsList_Item)
 
 End Class

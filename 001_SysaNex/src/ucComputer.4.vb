@@ -19,11 +19,6 @@ Partial Public Class ucComputer
 #End Region
 
 #Region "Properties"
-    Private Property objHost As IControlCenter6
-    Private Property ComputerID As Integer
-    Private Property ComputerInfo As ComputerInfo
-    Private Property _APIKEY As String
-    Private Property _ACCESSURL As String
 #End Region
 
 #Region "Events"

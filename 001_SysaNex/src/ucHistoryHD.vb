@@ -81,8 +81,8 @@ Public Class ucHistoryHD
             Query.Query = SQLScript.ToString()
             Query.Parameters = pList
 
-            Dim ds As New Data.DataSet
-            Dim newds As New Data.DataSet
+            Dim ds As New System.Data.DataSet
+            Dim newds As New System.Data.DataSet
 
 
             ds = objHost.ParameterizedQuery(Query)
@@ -90,7 +90,7 @@ Public Class ucHistoryHD
             ' text is changed.
             newds = ds.Clone
 
-            For Each r As Data.DataRow In ds.Tables(0).Rows
+            For Each r As System.Data.DataRow In ds.Tables(0).Rows
 
                 ' An empty database value becomes an empty string, and other text is recased, e.g.
                 ' "QUARANTINED" becomes "Quarantined".

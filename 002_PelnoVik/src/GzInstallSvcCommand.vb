@@ -621,17 +621,17 @@ Public Class GzInstallSvcCommand
         End Get
     End Property
 
-    Public Sub Decommision() Implements LabTech.Interfaces.IPlugin.Decommision
+    Public Sub Decommision() Implements LabTech.Interfaces.ISvcCommand.Decommision
         ' After this, ExecuteCommand has no host to use.
         _objHost = Nothing
     End Sub
 
-    Public Sub Initialize(Host As LabTech.Interfaces.IServiceHost2) Implements LabTech.Interfaces.IPlugin.Initialize
+    Public Sub Initialize(Host As LabTech.Interfaces.IServiceHost2) Implements LabTech.Interfaces.ISvcCommand.Initialize
         ' CType throws InvalidCastException if the host does not implement IServiceHost5.
         _objHost = CType(Host, LabTech.Interfaces.IServiceHost5)
     End Sub
 
-    Public ReadOnly Property Name As String Implements LabTech.Interfaces.IPlugin.Name
+    Public ReadOnly Property Name As String Implements LabTech.Interfaces.ISvcCommand.Name
         Get
             Return "Ixrotix BridaTix Remote Agent-GzInstallSvcCommand"
         End Get

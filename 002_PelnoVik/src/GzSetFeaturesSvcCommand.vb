@@ -105,7 +105,7 @@ Public Class GzSetFeaturesSvcCommand
     ''' Applies Windows command-line quoting: backslashes are doubled only before a quote or the
     ''' closing quote. Nothing becomes "". Example: C:\dir\ becomes "C:\dir\\".
     ''' </summary>
-    Private Shared Function QuoteArgument(value As String) As String
+    Friend Shared Function QuoteArgument(value As String) As String
         If value Is Nothing Then value = ""
         Dim sb As New System.Text.StringBuilder("""")
         Dim backslashes As Integer = 0

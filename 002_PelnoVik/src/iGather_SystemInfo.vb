@@ -41,7 +41,7 @@ Public Class iGather_SystemInfo
     End Sub
 
 
-    Public Sub ProcessReturn(data As String)
+    Public Sub ProcessReturn(data As String) Implements IGather.ProcessReturn
         Functions.LogEvent("DEBUG-ALL: Start iGather_SystemInfo - ProcessReturn", False)
         Functions.LogEvent(String.Format("DEBUG-ALL: Gathered data from server = {0}", data), False)
         Dim objAdditionalInfo As New IGatherSystemAdditionalInformation
