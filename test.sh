@@ -5,4 +5,5 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Enterprise.sln -nologo -v q
 bash stubs/Servers/start.sh
+bash stubs/db/start.sh
 xvfb-run -a dotnet test Enterprise.sln --no-build -nologo

@@ -16,15 +16,25 @@ Public Class MainForm
     Public ReadOnly Tabs As New List(Of ITabs)
     Public ReadOnly ToolStrip As New ToolStrip
     Public ReadOnly Tree As New TreeView With {.Dock = DockStyle.Fill}
+    Public ReadOnly Plugin As Assembly
+    ''' <summary>The database agent whose sync the menu runs.</summary>
+    Public Property DbAgent As DbAgent
     Private ReadOnly _screens As New Dictionary(Of String, ScreenForm)
 
     Public Sub New(host As Host, plugin As Assembly)
         Me.Host = host
+        Me.Plugin = plugin
         host.Console = Me
         Text = "Control Center"
         Size = New Drawing.Size(900, 600)
         Controls.Add(Tree)
         Controls.Add(ToolStrip)
+        Dim menu As New MenuStrip
+        Dim hostMenu = CType(menu.Items.Add("Host"), ToolStripMenuItem)
+        hostMenu.DropDownItems.Add("Run database agent sync", Nothing, Sub() Threading.ThreadPool.QueueUserWorkItem(Sub() DbAgent?.Sync()))
+        hostMenu.DropDownItems.Add("Run script function...", Nothing, Sub() ScriptFunctions.ShowDialog(host, plugin, SelectedComputer()))
+        Controls.Add(menu)
+        MainMenuStrip = menu
         If plugin IsNot Nothing Then
             Menus.AddRange(Plugins.Create(Of IMenu2)(plugin))
             Tabs.AddRange(Plugins.Create(Of ITabs)(plugin))
@@ -79,6 +89,11 @@ Public Class MainForm
         Next
         Tree.ExpandAll()
     End Sub
+
+    Private Function SelectedComputer() As Integer
+        Dim tag = TryCast(Tree.SelectedNode?.Tag, Tuple(Of ScreenKind, Integer))
+        Return If(tag IsNot Nothing AndAlso tag.Item1 = ScreenKind.Computer, tag.Item2, 0)
+    End Function
 
     Private Sub OpenNode(node As TreeNode)
         Dim tag = TryCast(node.Tag, Tuple(Of ScreenKind, Integer))

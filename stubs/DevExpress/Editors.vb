@@ -164,6 +164,9 @@ End Namespace
 Namespace Global.DevExpress.XtraEditors.Container
   Partial Public Class ComponentEditorContainer
     Inherits System.ComponentModel.Component
+    Implements System.ComponentModel.ISupportInitialize
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit : End Sub
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit : End Sub
     Public ReadOnly Property [RepositoryItems] As New DevExpress.XtraEditors.Repository.RepositoryItemCollection()
   End Class
 End Namespace

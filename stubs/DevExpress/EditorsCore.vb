@@ -53,10 +53,11 @@ Namespace Global.DevExpress.XtraEditors
       RaiseEvent EditValueChanged(Me, EventArgs.Empty) : PropsBase.RaiseEditValueChanged(Me, EventArgs.Empty)
       Return True
     End Function
-    Private Sub ShowValueSafe()
+    Private Sub ShowValueSafe(Optional apply As Boolean = False)
       If showing Then Return
       showing = True
       Try
+        If apply Then ApplyProperties()
         ShowValue()
       Finally
         showing = False
@@ -76,10 +77,10 @@ Namespace Global.DevExpress.XtraEditors
     Protected Overridable Sub ApplyProperties()
     End Sub
     Protected Overrides Sub OnCreateControl()
-      MyBase.OnCreateControl() : ApplyProperties() : ShowValueSafe()
+      MyBase.OnCreateControl() : ShowValueSafe(True)
     End Sub
     Public Sub RefreshProperties()
-      ApplyProperties() : ShowValueSafe()
+      ShowValueSafe(True)
     End Sub
     Public Function DoValidate() As Boolean
       Dim e As New CancelEventArgs()
@@ -248,7 +249,7 @@ Namespace Global.DevExpress.XtraEditors
     Public Event SelectedIndexChanged As EventHandler
     Public Sub New()
       MyBase.New(New RepositoryItemComboBox(), New ComboBox())
-      AddHandler Properties.Items.Changed, Sub() Fill()
+      AddHandler Properties.Items.Changed, Sub() RefreshProperties()
       AddHandler Combo.SelectedIndexChanged, Sub()
                                                If Not IsShowing Then SetValue(Combo.SelectedItem, False)
                                                RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
@@ -264,9 +265,6 @@ Namespace Global.DevExpress.XtraEditors
         Return DirectCast(PropsBase, RepositoryItemComboBox)
       End Get
     End Property
-    Private Sub Fill()
-      Combo.Items.Clear() : Combo.Items.AddRange(Properties.Items.ToArray()) : ShowValue()
-    End Sub
     Public Property SelectedIndex As Integer
       Get
         Return Properties.Items.IndexOf(Properties.Items.FirstOrDefault(Function(i) Same(i, EditValue)))
@@ -286,10 +284,11 @@ Namespace Global.DevExpress.XtraEditors
     Protected Overrides Sub ApplyProperties()
       Combo.DropDownStyle = If(Properties.TextEditStyle = TextEditStyles.Standard, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList)
       If Properties.DropDownRows IsNot Nothing Then Combo.MaxDropDownItems = Math.Max(1, CInt(Properties.DropDownRows))
+      Combo.Items.Clear() : Combo.Items.AddRange(Properties.Items.ToArray())
     End Sub
     Protected Overrides Sub ShowValue()
       Dim i = SelectedIndex
-      If Combo.Items.Count <> Properties.Items.Count Then Combo.Items.Clear() : Combo.Items.AddRange(Properties.Items.ToArray())
+      If Combo.Items.Count <> Properties.Items.Count Then ApplyProperties()
       Combo.SelectedIndex = i
       If i < 0 AndAlso Combo.DropDownStyle = ComboBoxStyle.DropDown Then Combo.Text = If(EditValue?.ToString(), "")
     End Sub
@@ -300,7 +299,7 @@ Namespace Global.DevExpress.XtraEditors
     Public Sub New()
       MyBase.New(New RepositoryItemLookUpEdit(), New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList})
       AddHandler Properties.SourceChanged, Sub() RefreshProperties()
-      AddHandler Combo.SelectionChangeCommitted, Sub() SetValue(Properties.ValueOf(Combo.SelectedIndex), False)
+      AddHandler Combo.SelectedIndexChanged, Sub() If Not IsShowing Then SetValue(Properties.ValueOf(Combo.SelectedIndex), False)
     End Sub
     Private ReadOnly Property Combo As ComboBox
       Get
@@ -675,6 +674,12 @@ Namespace Global.DevExpress.XtraEditors
     Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
       MyBase.OnDataSourceChanged(e) : LoadChecks()
     End Sub
+    Protected Overrides Sub OnBindingContextChanged(e As EventArgs)
+      MyBase.OnBindingContextChanged(e) : LoadChecks()
+    End Sub
+    Protected Overrides Sub OnHandleCreated(e As EventArgs)
+      MyBase.OnHandleCreated(e) : LoadChecks()
+    End Sub
     Private Sub LoadChecks()
       If String.IsNullOrEmpty(_checkMember) OrElse DataSource Is Nothing Then Return
       binding = True
@@ -758,6 +763,12 @@ Namespace Global.DevExpress.XtraEditors
         _border = v : MyBase.BorderStyle = If(v = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
       End Set
     End Property
+  End Class
+
+  Partial Public Class XtraScrollableControl
+    Public Sub New()
+      AutoScroll = True
+    End Sub
   End Class
 
   Partial Public Class SeparatorControl

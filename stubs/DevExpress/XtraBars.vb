@@ -164,12 +164,10 @@ Namespace Global.DevExpress.XtraBars.Ribbon
     Public Property [Controller] As DevExpress.XtraBars.BarAndDockingController
     Public Property [DrawGroupCaptions] As DevExpress.Utils.DefaultBoolean
     Public Property [DrawGroupsBorderMode] As DevExpress.Utils.DefaultBoolean
-    Public Property [ExpandCollapseItem] As DevExpress.XtraBars.BarItem
     Public Shadows ReadOnly Property [Items] As New DevExpress.XtraBars.Ribbon.RibbonBarItems()
     Public Property [MaxItemId] As Integer
     Public ReadOnly Property [Pages] As New DevExpress.XtraBars.Ribbon.RibbonPageCollection()
     Public Property [RibbonStyle] As DevExpress.XtraBars.Ribbon.RibbonControlStyle
-    Public Property [SearchEditItem] As DevExpress.XtraBars.BarItem
     Public Property [SelectedPage] As DevExpress.XtraBars.Ribbon.RibbonPage
     Public Property [ShowApplicationButton] As DevExpress.Utils.DefaultBoolean
     Public Property [ShowDisplayOptionsMenuButton] As DevExpress.Utils.DefaultBoolean

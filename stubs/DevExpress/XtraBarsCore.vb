@@ -15,6 +15,16 @@ Namespace Global.DevExpress.XtraBars
     Public Property Caption As String
     Public Property Visibility As BarItemVisibility = BarItemVisibility.Always
   End Class
+  Partial Public Class BarButtonItem
+    ''' <summary>Raises ItemClick, as a click on one of the item's links does.</summary>
+    Public Sub PerformClick()
+      RaiseEvent ItemClick(Me, New ItemClickEventArgs With {.Item = Me})
+    End Sub
+  End Class
+  Partial Public Class ItemClickEventArgs
+    Public Property Item As BarItem
+    Public Property Link As Object
+  End Class
   Partial Public Class BarManager
     Public Sub New()
     End Sub
@@ -28,5 +38,12 @@ Namespace Global.DevExpress.XtraBars
     Public Sub New(container As IContainer)
       container.Add(Me)
     End Sub
+  End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraBars.Ribbon
+  Partial Public Class RibbonControl
+    Public ReadOnly Property ExpandCollapseItem As BarItem = New BarButtonItem()
+    Public ReadOnly Property SearchEditItem As BarItem = New BarButtonItem()
   End Class
 End Namespace

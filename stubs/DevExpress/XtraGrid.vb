@@ -100,6 +100,9 @@ End Namespace
 Namespace Global.DevExpress.XtraGrid.Views.Base
   Partial Public Class BaseView
     Inherits System.ComponentModel.Component
+    Implements System.ComponentModel.ISupportInitialize
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit : End Sub
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit : End Sub
   End Class
   Partial Public Class CellValueChangedEventArgs
     Inherits System.EventArgs

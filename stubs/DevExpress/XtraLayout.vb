@@ -4,6 +4,9 @@
 Namespace Global.DevExpress.XtraLayout
   Partial Public Class BaseLayoutItem
     Inherits System.ComponentModel.Component
+    Implements System.ComponentModel.ISupportInitialize
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit : End Sub
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit : End Sub
     Public Property [Name] As String
     Public Property [Parent] As DevExpress.XtraLayout.LayoutControlGroup
   End Class
@@ -20,7 +23,6 @@ Namespace Global.DevExpress.XtraLayout
     Public ReadOnly Property [LookAndFeel] As New DevExpress.LookAndFeel.UserLookAndFeel()
     Public ReadOnly Property [OptionsCustomizationForm] As New DevExpress.XtraLayout.OptionsCustomizationForm()
     Public ReadOnly Property [OptionsView] As New DevExpress.XtraLayout.LayoutOptionsView()
-    Public Property [Root] As DevExpress.XtraLayout.LayoutControlGroup
   End Class
   Partial Public Class LayoutControlGroup
     Inherits DevExpress.XtraLayout.BaseLayoutItem

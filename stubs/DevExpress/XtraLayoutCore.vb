@@ -3,9 +3,19 @@ Imports DevExpress.XtraLayout.Utils
 
 Namespace Global.DevExpress.XtraLayout
   Partial Public Class LayoutControl
+    Private _root As LayoutControlGroup
     Public Sub New()
-      Root.OwnerControl = Me
+      Root = New LayoutControlGroup()
     End Sub
+    Public Property Root As LayoutControlGroup
+      Get
+        Return _root
+      End Get
+      Set(v As LayoutControlGroup)
+        _root = v
+        If v IsNot Nothing Then v.OwnerControl = Me
+      End Set
+    End Property
     Public Sub BeginUpdate()
       SuspendLayout()
     End Sub

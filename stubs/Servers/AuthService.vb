@@ -107,10 +107,20 @@ Module AuthService
         End If
         Dim now = DateTimeOffset.UtcNow
         Dim claims As New JObject From {{"tenant", t("id")}, {"NotBefore", now}, {"NotAfter", now.AddMinutes(Math.Max(1, Math.Min(minutes, 1440)))},
-            {"Permissions", New JArray(If(permissions, New JArray))}, {"Identifiers", ids}, {"nonce", Secret(8)}}
+            {"Permissions", If(TryCast(permissions, JArray)?.DeepClone, New JArray)}, {"Identifiers", ids}, {"nonce", Secret(8)}}
         Dim message = Convert.ToBase64String(Encoding.UTF8.GetBytes(claims.ToString(Newtonsoft.Json.Formatting.None)))
         Dim sig = Signer.SignData(Encoding.ASCII.GetBytes(message), HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
         Return New JObject From {{"message", message}, {"certificate", Convert.ToBase64String(sig)}}
+    End Function
+
+    ''' <summary>True when a request carries a valid token of this service with resource server access to the given address.</summary>
+    Public Function Authorized(req As HttpRequest, resource As String) As Boolean
+        Dim message = req.Header("X-AuthServer-Token"), certificate = req.Header("X-AuthServer-Certificate")
+        If message Is Nothing OrElse certificate Is Nothing Then Return False
+        Dim v = Validate(message, certificate)
+        If CBool(v("HasErrors")) Then Return False
+        Return v("DecodedToken")("Permissions").Any(Function(p) CStr(p) = "resourceserveraccess") AndAlso
+            v("DecodedToken")("Identifiers").Any(Function(i) CStr(i("Type")) = "resourceserveraddress" AndAlso SameSite(CStr(i("Value")), resource))
     End Function
 
     ''' <summary>Decodes a token; it has errors unless this service signed it, its tenant still exists and it is valid now.</summary>

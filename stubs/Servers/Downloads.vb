@@ -77,7 +77,7 @@ Module Downloads
         put(Convert.ToString(CLng((DateTime.UtcNow - New DateTime(1970, 1, 1)).TotalSeconds), 8).PadLeft(11, "0"c), 136)
         put("        ", 148) : put("0", 156) : put("ustar", 257) : put("00", 263)
         put(Convert.ToString(h.Sum(Function(b) CInt(b)), 8).PadLeft(6, "0"c) & ChrW(0) & " ", 148)
-        Dim body((data.Length + 511) \ 512 * 512 - 1) As Byte
+        Dim body(((data.Length + 511) \ 512) * 512 - 1) As Byte
         data.CopyTo(body, 0)
         Return h.Concat(body).Concat(New Byte(1023) {}).ToArray()
     End Function

@@ -1,6 +1,7 @@
-' Stand-in of the outside HTTPS servers the plug-ins call: one listener on 127.0.0.1:443 (TcpListener + SslStream)
-' that tells the servers apart by the Host header. Run with mono:
-'   Servers.exe [--data seed.json] [--cert server.pfx] [--port 443]
+' Stand-in of the outside HTTPS servers the plug-ins call, one listener on 127.0.0.1:443 (TcpListener + SslStream)
+' telling them apart by the Host header: the console JSON-RPC API (ConsoleApi), the authorization service
+' (AuthService), the PSA relay (PsaRelay), the download server and the cloud installer host (Downloads). Run with mono:
+'   Servers.exe [--data seed.json] [--cert server.pfx] [--port 443] [--tool-dir <RMM tool stand-in build>]
 '   Servers.exe --event <endpoint id|name|hardware id> <module> [field=value ...]   (an endpoint reports an event)
 Imports System.Net.Security
 Imports System.Net.Sockets
@@ -49,6 +50,7 @@ Module Program
             Routes(h) = AddressOf AuthService.Handle
         Next
         Downloads.ToolDir = Arg(args, "--tool-dir", Path.Combine(baseDir, "../../../../Agent/EpsRmm/bin/Debug/net48"))
+        Routes("cwpsa.rmm.example") = AddressOf PsaRelay.Handle
         Routes("download.ixrotix.com") = AddressOf Downloads.Handle
         Routes("download.vendor.example") = AddressOf Downloads.Handle
         Routes("install.cloud.vendor.example") = AddressOf Downloads.Installer
@@ -69,7 +71,12 @@ Module Program
                 Dim req = ReadRequest(ssl)
                 If req Is Nothing Then Return
                 Dim handler As Func(Of HttpRequest, HttpResponse) = Nothing
-                Dim resp = If(Routes.TryGetValue(req.Host, handler), handler(req), New HttpResponse(404, "Unknown host", "text/plain"))
+                Dim resp As HttpResponse
+                Try
+                    resp = If(Routes.TryGetValue(req.Host, handler), handler(req), New HttpResponse(404, "Unknown host", "text/plain"))
+                Catch ex As Exception
+                    resp = New HttpResponse(500, ex.ToString, "text/plain")
+                End Try
                 Console.WriteLine($"{req.Method} https://{req.Host}{req.Path} -> {resp.Status}")
                 Dim body = resp.Data
                 Dim head = $"HTTP/1.1 {resp.Status} {If(resp.Status < 400, "OK", "Error")}{vbCrLf}Content-Type: {resp.ContentType}{vbCrLf}" &

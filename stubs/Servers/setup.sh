@@ -11,7 +11,8 @@ mkdir -p "$dir" && cd "$dir"
 subj="/O=stubs.ixrotix.work"
 [ -f ca.key ] || openssl req -x509 -newkey rsa:2048 -nodes -keyout ca.key -out ca.crt -days 3650 \
   -subj "$subj/CN=Ixrotix stand-in CA" 2>/dev/null
-sans=$(printf 'DNS:%s,' "${names[@]}"); sans=${sans%,}
+# plus the wildcard subjects the agent part checks installer downloads against
+sans=$(printf 'DNS:%s,' "${names[@]}" '*.cloud.vendor.example' '*.bridatix.ixrotix.com'); sans=${sans%,}
 if [ ! -f server.pfx ] || [ "$(cat sans 2>/dev/null)" != "$sans" ]; then
   openssl req -newkey rsa:2048 -nodes -keyout server.key -out server.csr -subj "$subj/CN=${names[0]}" 2>/dev/null
   printf 'subjectAltName=%s\nbasicConstraints=CA:FALSE\nkeyUsage=digitalSignature,keyEncipherment\nextendedKeyUsage=serverAuth\n' \

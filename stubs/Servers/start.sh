@@ -1,11 +1,11 @@
 #!/usr/bin/env bash
-# Starts the server stand-ins in the background on 127.0.0.1:443 (idempotent; --restart replaces a running one).
-# Log: /tmp/ixrotix-servers.log. Needs setup.sh (run by install.sh) for the certificate and host names.
+# Starts the server stand-ins in the background on 127.0.0.1:443 (idempotent: a running one is kept unless its build
+# changed since it started, or --restart is given). Log: /tmp/ixrotix-servers.log. Needs setup.sh (run by install.sh).
 set -euo pipefail
 cd "$(dirname "$0")"
 pidf=/tmp/ixrotix-servers.pid
 if [ -f $pidf ] && kill -0 "$(cat $pidf)" 2>/dev/null; then
-  [ "${1:-}" = "--restart" ] || exit 0
+  [ "${1:-}" = "--restart" ] || find bin/Debug/net48 -newer $pidf | grep -q . || exit 0
   kill "$(cat $pidf)"; sleep 1
 fi
 [ -f bin/Debug/net48/Servers.exe ] || dotnet build Servers.vbproj -nologo -v q >/dev/null

@@ -14,7 +14,7 @@ if ! ok; then
   sql -e SHUTDOWN 2>/dev/null && while sql -e 'SELECT 1' >/dev/null 2>&1; do sleep 1; done
   $S install -d -o mysql -g mysql /run/mysqld
   [ -d /var/lib/mysql/mysql ] || $S mariadb-install-db --user=mysql >/dev/null
-  $S setsid mysqld_safe --defaults-extra-file="$PWD/mariadb.cnf" >/dev/null 2>&1 < /dev/null &
+  $S setsid mysqld_safe --defaults-extra-file="$PWD/mariadb.cnf" >/dev/null 2>&1 </dev/null 9>&- &
   for _ in $(seq 60); do ok && break; sleep 1; done
   ok || { echo "MariaDB did not start with $PWD/mariadb.cnf" >&2; exit 1; }
 fi

@@ -1,12 +1,14 @@
 ' Stand-in for the vendor's RMM tool (epsrmm.exe / eps.rmm) on an endpoint. It keeps the endpoint's
 ' state in a file (EPSRMM_STATE, default <temp>/epsrmm.state: installed, features, company, group,
-' hardware id, reboot needed, pending challenge) and answers the switches the plug-ins use, with the
+' hardware id, reboot needed, competitor products, pending challenge) and answers the switches the plug-ins use, with the
 ' output formats and exit codes they parse. "-runInstaller"/"-runSetupDownloader" take company and
 ' group from the installer XML (elements companyId, groupId) and the features from its <feature>
 ' elements (text or @name), unless -coreInstall is given.
+Imports System.Web.Script.Serialization
+
 Public Module Tool
     Private Const Success = 0, AccessDenied = 5, InvalidParam = 87, UnknownProduct = 1605, BadArguments = 160
-    Private Const AlreadyInstalled = 1638, PendingSystemRestart = 3015
+    Private Const AlreadyInstalled = 1638, PendingSystemRestart = 350 ' (Linux keeps the low 8 bits of an exit code)
     Private ReadOnly StatePath As String = If(Environment.GetEnvironmentVariable("EPSRMM_STATE"), Path.Combine(Path.GetTempPath(), "epsrmm.state"))
     Private ReadOnly State As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
@@ -32,6 +34,8 @@ Public Module Tool
                 State("challengeToken") = o(op)(0)
                 Console.Write(State("challenge"))
             Case "editfeatures" : code = EditFeatures(o)
+            Case "uninstall" : code = Uninstall(o)
+            Case "competitorproductsremoval" : code = RemoveCompetitors(o)
             Case Else
                 Console.Write("Unknown switch: " & String.Join(" ", args))
                 Return InvalidParam
@@ -117,15 +121,45 @@ Public Module Tool
         Return code
     End Function
 
-    ''' <summary>-editfeatures -set|-remove "f"… -authToken t -certificate c -executionTime time, after -getchallenge t.</summary>
-    Private Function EditFeatures(o As Dictionary(Of String, List(Of String))) As Integer
-        Dim isSet = o.ContainsKey("set")
-        Dim list = If(isSet, o("set"), If(o.ContainsKey("remove"), o("remove"), New List(Of String)))
-        If list.Count = 0 OrElse {"authToken", "certificate", "executionTime"}.Any(Function(k) Not o.ContainsKey(k) OrElse o(k).FirstOrDefault() = "") Then Return BadArguments
+    ''' <summary>-authToken t -certificate c -executionTime time, after -getchallenge t: 0 when allowed, else the exit code.</summary>
+    Private Function Authorize(o As Dictionary(Of String, List(Of String))) As Integer
+        If {"authToken", "certificate", "executionTime"}.Any(Function(k) Not o.ContainsKey(k) OrElse o(k).FirstOrDefault() = "") Then Return BadArguments
         If S("installed") <> "1" Then Return UnknownProduct
         If S("challenge") = "" OrElse S("challengeToken") <> o("authToken")(0) Then Return AccessDenied
         State.Remove("challenge") : State.Remove("challengeToken")
-        State("features") = String.Join(",", If(isSet, list, Features().Where(Function(f) Not list.Contains(f, StringComparer.OrdinalIgnoreCase)).ToList()))
         Return Success
+    End Function
+
+    ''' <summary>-editfeatures -set|-remove "f"… (authorized).</summary>
+    Private Function EditFeatures(o As Dictionary(Of String, List(Of String))) As Integer
+        Dim isSet = o.ContainsKey("set")
+        Dim list = If(isSet, o("set"), If(o.ContainsKey("remove"), o("remove"), New List(Of String)))
+        Dim code = If(list.Count = 0, BadArguments, Authorize(o))
+        If code = Success Then State("features") = String.Join(",", If(isSet, list, Features().Where(Function(f) Not list.Contains(f, StringComparer.OrdinalIgnoreCase)).ToList()))
+        Return code
+    End Function
+
+    ''' <summary>-uninstall (authorized): the product leaves the endpoint, its hardware id stays.</summary>
+    Private Function Uninstall(o As Dictionary(Of String, List(Of String))) As Integer
+        Dim code = Authorize(o)
+        If code = Success Then
+            For Each k In {"installed", "features", "company", "group"}
+                State.Remove(k)
+            Next
+        End If
+        Return code
+    End Function
+
+    ''' <summary>-competitorProductsRemoval (authorized): removes the endpoint's competitor products (state
+    ''' "competitors", comma-separated names) and prints a JSON list of {Id, Name, Status}.</summary>
+    Private Function RemoveCompetitors(o As Dictionary(Of String, List(Of String))) As Integer
+        Dim code = Authorize(o)
+        If code = Success Then
+            Dim names = S("competitors").Split({","c}, StringSplitOptions.RemoveEmptyEntries)
+            Console.Write(New JavaScriptSerializer().Serialize(names.Select(Function(n, i) New Dictionary(Of String, String) From {
+                {"Id", (i + 1).ToString()}, {"Name", n.Trim()}, {"Status", "Removed"}})))
+            State.Remove("competitors")
+        End If
+        Return code
     End Function
 End Module

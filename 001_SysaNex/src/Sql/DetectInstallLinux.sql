@@ -1,0 +1,8 @@
+SELECT c.`ComputerID` AS `computerId`
+FROM `computers` c
+JOIN `plugin_ixrotix_gz_clientmapping` cm ON cm.`ClientID` = c.`ClientID` AND cm.`GZCustomerID` <> ''
+LEFT JOIN `plugin_ixrotix_gz_computers` gzc ON gzc.`computerId` = c.`ComputerID`
+WHERE LOCATE('mac', c.`OS`) = 0 AND LOCATE('microsoft', c.`OS`) = 0
+AND c.`LastContact` > DATE_SUB(NOW(), INTERVAL 5 MINUTE)
+AND IFNULL(gzc.`excludeInstall`, 0) <> 1
+AND (gzc.`computerId` IS NULL OR gzc.`lastUpdated` < DATE_SUB(NOW(), INTERVAL 720 MINUTE))

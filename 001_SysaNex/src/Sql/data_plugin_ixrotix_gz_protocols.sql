@@ -1,0 +1,1 @@
+INSERT INTO `plugin_ixrotix_gz_protocols` (`protocolId`, `name`) VALUES ('0', 'HOPOPT'), ('1', 'ICMP'), ('2', 'IGMP'), ('4', 'IPv4'), ('6', 'TCP'), ('17', 'UDP'), ('41', 'IPv6'), ('47', 'GRE'), ('50', 'ESP'), ('51', 'AH'), ('58', 'ICMPv6'), ('112', 'VRRP'), ('132', 'SCTP'), ('255', 'Any') ON DUPLICATE KEY UPDATE `name` = VALUES(`name`)

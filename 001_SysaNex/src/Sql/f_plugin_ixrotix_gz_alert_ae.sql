@@ -1,0 +1,2 @@
+CREATE FUNCTION `f_plugin_ixrotix_gz_alert_ae`(p_id BIGINT) RETURNS TEXT READS SQL DATA
+RETURN (SELECT CONCAT_WS('\r\n', CONCAT('Threat Name: ', h.`threatName`), CONCAT('Exploit Technique: ', h.`exploitTechnique`), CONCAT('Action: ', f_plugin_ixrotix_gz_alert_getStatus(h.`action`)), CONCAT('Process: ', h.`path`, ' (PID ', h.`pid`, ')'), CONCAT('Parent Process: ', h.`parentPath`, ' (PID ', h.`parentPID`, ')'), CONCAT('CVE: ', NULLIF(h.`cve`, '')), CONCAT('User: ', h.`username`), CONCAT('Detected: ', h.`timestamp`)) FROM `plugin_ixrotix_gz_history_ae` h WHERE h.`id` = p_id)

@@ -1,0 +1,2 @@
+CREATE FUNCTION `f_plugin_ixrotix_gz_alert_aph`(p_id BIGINT) RETURNS TEXT READS SQL DATA
+RETURN (SELECT CONCAT_WS('\r\n', CONCAT('Type: ', f_plugin_ixrotix_gz_alert_getStatus(h.`aphType`)), CONCAT('URL: ', h.`url`), CONCAT('Status: ', f_plugin_ixrotix_gz_alert_getStatus(h.`status`)), CONCAT('Last Blocked: ', h.`lastBlocked`), CONCAT('Count: ', h.`count`)) FROM `plugin_ixrotix_gz_history_aph` h WHERE h.`id` = p_id)

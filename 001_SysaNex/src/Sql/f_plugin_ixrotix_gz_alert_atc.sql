@@ -1,0 +1,2 @@
+CREATE FUNCTION `f_plugin_ixrotix_gz_alert_atc`(p_id BIGINT) RETURNS TEXT READS SQL DATA
+RETURN (SELECT CONCAT_WS('\r\n', CONCAT('Exploit Type: ', h.`exploitType`), CONCAT('Process Path: ', h.`exploitPath`), CONCAT('Command Line: ', h.`processCommandLine`), CONCAT('Parent Process: ', h.`parentProcessPath`, ' (', h.`parentProcessId`, ')'), CONCAT('Status: ', f_plugin_ixrotix_gz_alert_getStatus(h.`status`)), CONCAT('Last Blocked: ', h.`lastBlocked`), CONCAT('Count: ', h.`count`)) FROM `plugin_ixrotix_gz_history_atc` h WHERE h.`id` = p_id)

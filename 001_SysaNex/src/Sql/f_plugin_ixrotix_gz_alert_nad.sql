@@ -1,0 +1,2 @@
+CREATE FUNCTION `f_plugin_ixrotix_gz_alert_nad`(p_id BIGINT) RETURNS TEXT READS SQL DATA
+RETURN (SELECT CONCAT_WS('\r\n', CONCAT('Detection: ', h.`detectionName`), CONCAT('Attack Technique: ', f_plugin_ixrotix_gz_ucfirst_words(h.`detectionAttackTechnique`)), CONCAT('Action Taken: ', f_plugin_ixrotix_gz_alert_getStatus(h.`actionTaken`)), CONCAT('Source IP: ', h.`sourceIp`), CONCAT('Victim IP: ', h.`victimIp`), CONCAT('Local Port: ', h.`localPort`), CONCAT('Detected: ', h.`timestamp`)) FROM `plugin_ixrotix_gz_history_nad` h WHERE h.`id` = p_id)

@@ -1,0 +1,2 @@
+CREATE FUNCTION `f_plugin_ixrotix_gz_alert_sa`(p_id BIGINT) RETURNS TEXT READS SQL DATA
+RETURN (SELECT CONCAT_WS('\r\n', CONCAT('Threat Type: ', f_plugin_ixrotix_gz_alert_getStatus(h.`threatType`)), CONCAT('Detected: ', h.`detectionTime`), (SELECT CONCAT('Files: ', GROUP_CONCAT(CONCAT(f.`filePath`, ' (', f_plugin_ixrotix_gz_alert_getStatus(f.`remediationAction`), ')') SEPARATOR ', ')) FROM `plugin_ixrotix_gz_history_sa_files` f WHERE f.`eventGuid` = h.`eventGuid`)) FROM `plugin_ixrotix_gz_history_sa` h WHERE h.`id` = p_id)

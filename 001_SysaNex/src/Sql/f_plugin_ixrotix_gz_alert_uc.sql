@@ -1,0 +1,2 @@
+CREATE FUNCTION `f_plugin_ixrotix_gz_alert_uc`(p_id BIGINT) RETURNS TEXT READS SQL DATA
+RETURN (SELECT CONCAT_WS('\r\n', CONCAT('Type: ', f_plugin_ixrotix_gz_alert_getStatus(h.`ucType`)), CONCAT('URL: ', h.`url`), CONCAT('Block Type: ', f_plugin_ixrotix_gz_alert_getStatus(h.`blockType`)), CONCAT('Categories: ', NULLIF(h.`categories`, '')), CONCAT('Status: ', f_plugin_ixrotix_gz_alert_getStatus(h.`status`)), CONCAT('Last Blocked: ', h.`lastBlocked`), CONCAT('Count: ', h.`count`)) FROM `plugin_ixrotix_gz_history_uc` h WHERE h.`id` = p_id)

@@ -1,0 +1,8 @@
+SELECT c.`ComputerID`, cl.`Name` AS `client`, l.`Name` AS `location`, c.`Name` AS `computer`, h.`id`, h.`ucType`, h.`url`, h.`blockType`, h.`categories`, h.`status`, h.`lastBlocked`, h.`count`
+FROM `plugin_ixrotix_gz_history_uc` h
+JOIN `computers` c ON c.`ComputerID` = h.`computerId`
+JOIN `clients` cl ON cl.`ClientID` = c.`ClientID`
+JOIN `locations` l ON l.`LocationID` = c.`LocationID`
+JOIN `usersec` us ON us.`ComputerID` = c.`ComputerID`
+JOIN `users` u ON u.`UserID` = us.`UserID`
+WHERE u.`Name` = @UserName
