@@ -12,6 +12,9 @@ Namespace Global.DevExpress.Utils
       For Each i In items : Add(CType(i, T)) : Next
     End Sub
     Public Event Changed As EventHandler
+    Protected Sub OnChanged()
+      RaiseEvent Changed(Me, EventArgs.Empty)
+    End Sub
     Protected Overrides Sub InsertItem(index As Integer, item As T)
       MyBase.InsertItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
     End Sub

@@ -43,7 +43,7 @@ Namespace Global.DevExpress.XtraEditors
     End Property
     ''' <summary>Takes a new value: EditValueChanging may cancel it, then the view follows and EditValueChanged is raised.</summary>
     Protected Function SetValue(v As Object, updateView As Boolean) As Boolean
-      If Same(v, _value) AndAlso (v Is Nothing OrElse v.GetType() Is _value.GetType()) Then Return True
+      If Same(v, _value) AndAlso (v Is Nothing OrElse _value IsNot Nothing AndAlso v.GetType() Is _value.GetType()) Then Return True
       Dim e As New ChangingEventArgs With {.OldValue = _value, .NewValue = v}
       RaiseEvent EditValueChanging(Me, e) : PropsBase.RaiseEditValueChanging(Me, e)
       If e.Cancel Then ShowValueSafe() : Return False
@@ -107,7 +107,9 @@ Namespace Global.DevExpress.XtraEditors
     ''' <summary>Values are equal when Equals says so or, across number types, when their text is equal.</summary>
     Friend Shared Function Same(a As Object, b As Object) As Boolean
       If a Is Nothing OrElse b Is Nothing OrElse TypeOf a Is DBNull OrElse TypeOf b Is DBNull Then Return (a Is Nothing OrElse TypeOf a Is DBNull) AndAlso (b Is Nothing OrElse TypeOf b Is DBNull)
-      Return a.Equals(b) OrElse (Not TypeOf a Is String Xor TypeOf b Is String) AndAlso a.ToString() = b.ToString() AndAlso Not TypeOf a Is Boolean AndAlso Not TypeOf b Is Boolean
+      If a.Equals(b) Then Return True
+      If Not TypeOf a Is IConvertible OrElse Not TypeOf b Is IConvertible OrElse TypeOf a Is Boolean OrElse TypeOf b Is Boolean Then Return False
+      Return a.ToString() = b.ToString()
     End Function
   End Class
 
@@ -226,6 +228,15 @@ Namespace Global.DevExpress.XtraEditors
       Set(v As Object)
         If v IsNot Nothing AndAlso Not TypeOf v Is DBNull Then v = Clamp(Convert.ToDecimal(v))
         MyBase.EditValue = v
+      End Set
+    End Property
+    Public Overrides Property Text As String
+      Get
+        Return MyBase.Text
+      End Get
+      Set(v As String)
+        Dim d As Decimal
+        If Decimal.TryParse(v, d) Then Value = d Else MyBase.Text = v
       End Set
     End Property
     Private Function Clamp(v As Decimal) As Decimal
@@ -835,14 +846,29 @@ Namespace Global.DevExpress.XtraEditors.Controls
     Public Property OldValue As Object
   End Class
   Public Class RadioGroupItem
+    Private _description As String
+    Friend Event Changed As EventHandler
     Public Property Value As Object
     Public Property Description As String
+      Get
+        Return _description
+      End Get
+      Set(v As String)
+        _description = v : RaiseEvent Changed(Me, EventArgs.Empty)
+      End Set
+    End Property
     Public Property Enabled As Boolean = True
     Public Property Tag As Object
     Public Sub New()
     End Sub
     Public Sub New(value As Object, description As String)
       Me.Value = value : Me.Description = description
+    End Sub
+  End Class
+  Partial Public Class RadioGroupItemCollection
+    Protected Overrides Sub InsertItem(index As Integer, item As RadioGroupItem)
+      AddHandler item.Changed, Sub() OnChanged()
+      MyBase.InsertItem(index, item)
     End Sub
   End Class
   Public Class LookUpColumnInfo

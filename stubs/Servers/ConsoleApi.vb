@@ -3,7 +3,8 @@
 ' in memory (seeded from seed.json), and push events posted to the URL set by setPushEventSettings.
 Public Class RpcError
     Inherits Exception
-    Public ReadOnly Code, Status As Integer
+    Public ReadOnly Code As Integer
+    Public Status As Integer
     Public Sub New(code As Integer, message As String, details As String, Optional status As Integer = 200)
         MyBase.New(message & "|" & details)
         Me.Code = code : Me.Status = status
@@ -147,7 +148,12 @@ Module ConsoleApi
             If key Is Nothing Then Throw New RpcError(-32001, "Unauthorized", "Invalid API key", 401)
             If req.Method = "POST" AndAlso req.Path = "/stub/events" Then
                 SyncLock Gate
-                    Return New HttpResponse(200, Report(JObject.Parse(req.Body), key).ToString(Newtonsoft.Json.Formatting.None))
+                    Try
+                        Return New HttpResponse(200, Report(JObject.Parse(req.Body), key).ToString(Newtonsoft.Json.Formatting.None))
+                    Catch ex As RpcError
+                        ex.Status = 400 ' the switch's caller exits with an error
+                        Throw
+                    End Try
                 End SyncLock
             End If
             Dim m = RegularExpressions.Regex.Match(req.Path, "^/api/v1\.0/jsonrpc/(.+)$")
@@ -429,6 +435,7 @@ Module ConsoleApi
     Function Report(body As JObject, key As JObject) As JObject
         Dim who = Str(body, "endpoint"), [module] = Str(body, "module")
         Dim e = CType(S("endpoints").FirstOrDefault(Function(x) {"id", "name", "hardwareId"}.Any(Function(n) String.Equals(CStr(x(n)), who, StringComparison.OrdinalIgnoreCase))), JObject)
+        If e Is Nothing AndAlso [module] = "install" Then e = Enrol(who, If(TryCast(body("fields"), JObject), New JObject), key)
         If e Is Nothing OrElse Not IsUnder(CStr(e("id")), CStr(key("companyId"))) Then Throw Fail("endpoint")
         e("lastSeen") = Stamp()
         For Each t In S("tasks").Where(Function(x) x("pending").Any(Function(i) CStr(i) = CStr(e("id")))).ToList
@@ -456,6 +463,27 @@ Module ConsoleApi
         End If
         Push(ev)
         Return ev
+    End Function
+
+    ''' <summary>A newly installed agent (hardware id; fields name, groupId or companyId, macs, ip, os) joins the inventory, managed with its company's policy.</summary>
+    Function Enrol(hardwareId As String, f As JObject, key As JObject) As JObject
+        Dim group = Str(f, "groupId")
+        If group Is Nothing AndAlso Str(f, "companyId") IsNot Nothing Then
+            group = Str(Children("groups", CStr(Company(Str(f, "companyId"), key)("id"))).FirstOrDefault(Function(g) CStr(g("name")) = "Computers and Groups"), "id")
+        End If
+        If Str(f, "name") Is Nothing OrElse Find("groups", group) Is Nothing OrElse Not IsUnder(group, CStr(key("companyId"))) Then Throw Fail("groupId")
+        Dim c = CompanyOf(group)
+        Dim pol = If(S("policies").FirstOrDefault(Function(x) CStr(x("companyId")) = CStr(c("id"))), S("policies").FirstOrDefault(Function(x) CStr(x("companyId")) = CStr(key("companyId"))))
+        Dim e As New JObject From {{"id", NewId()}, {"name", f("name")}, {"label", ""}, {"fqdn", Str(f, "name").ToLowerInvariant}, {"ip", If(Str(f, "ip"), "")},
+            {"macs", New JArray(If(Str(f, "macs"), "").Split({","c}, StringSplitOptions.RemoveEmptyEntries))}, {"ssid", ""}, {"hardwareId", hardwareId},
+            {"groupId", group}, {"isManaged", True}, {"managedWithBest", True}, {"managedRelay", False}, {"managedExchangeServer", False},
+            {"machineType", 1}, {"kind", "computers"}, {"operatingSystemVersion", If(Str(f, "os"), "")}, {"policyId", pol?("id")}, {"policyApplied", True},
+            {"state", 1}, {"moveState", 0}, {"malwareStatus", New JObject From {{"detection", False}, {"infected", False}}},
+            {"agent", New JObject From {{"type", 3}, {"productVersion", "7.9.12.336"}, {"engineVersion", "7.98571"}, {"lastUpdate", Stamp()}, {"licensed", 1}}},
+            {"modules", New JObject From {{"antimalware", True}}}}
+        Add("endpoints", e)
+        For Each n In {"name", "groupId", "companyId", "macs", "ip", "os"} : f.Remove(n) : Next
+        Return e
     End Function
 
     ''' <summary>Posts one event as a JSON-RPC push to the configured URL, when push is on and subscribed to the module and company.</summary>

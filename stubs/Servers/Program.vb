@@ -44,6 +44,7 @@ Module Program
 
         ConsoleApi.Load(Arg(args, "--data", Path.Combine(baseDir, "seed.json")))
         Routes(ApiHost) = AddressOf ConsoleApi.Handle
+        Routes(ClientApi.HostName) = ClientApi.Start(args)
         Dim cert As New X509Certificate2(Arg(args, "--cert", "/etc/ixrotix-stubs/server.pfx"), "")
         AuthService.Signer = CType(cert.PrivateKey, Security.Cryptography.RSA)
         For Each h In {"authorization-service.rmm.example", "authorization-service.vendor.example", "authorization-service.rmm.ixrotix.com"}

@@ -3,7 +3,7 @@
 # (or runs without those settings), then creates database `labtech` when missing (always with --reset):
 # schema.sql first, then every other *.sql here in name order. Safe to run again and from several shells.
 # Accounts: user `labtech`, password `labtech` (TCP 127.0.0.1:3306 or socket /run/mysqld/mysqld.sock),
-# all rights on labtech.*; root through the socket.
+# all rights on labtech.* (and on labtech_test.*, which tests build from these files); root through the socket.
 set -euo pipefail
 cd "$(dirname "$0")"
 S=; [ "$(id -u)" = 0 ] || S=sudo
@@ -25,5 +25,5 @@ if [ "${1:-}" = --reset ] || [ -z "$(sql -N -e "SHOW DATABASES LIKE 'labtech'")"
   done
 fi
 for h in localhost 127.0.0.1; do
-  sql -e "CREATE USER IF NOT EXISTS 'labtech'@'$h' IDENTIFIED BY 'labtech'; GRANT ALL ON labtech.* TO 'labtech'@'$h'"
+  sql -e "CREATE USER IF NOT EXISTS 'labtech'@'$h' IDENTIFIED BY 'labtech'; GRANT ALL ON labtech.* TO 'labtech'@'$h'; GRANT ALL ON labtech_test.* TO 'labtech'@'$h'"
 done

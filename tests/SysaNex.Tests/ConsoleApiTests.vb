@@ -1,9 +1,12 @@
 Imports System.Diagnostics
 Imports System.IO
 Imports System.Runtime.CompilerServices
+Imports ControlCenter
+Imports LabTech.Interfaces
 
 ' The console API jobs through the plug-in's own client (BridaTix_API) against the server stand-ins that
 ' test.sh starts (stubs/Servers/start.sh; names and key as in the README).
+<Collection("Server stand-ins")>
 Public Class ConsoleApiTests
     Const Url As String = "https://bridatix-api.rmm.example/api"
     Const Key As String = "ixr0stub4f9c2a7e5b1d8c3f6a0e9b2d7c4f1a85"
@@ -40,6 +43,40 @@ Public Class ConsoleApiTests
             .quarantineItemsIds = {item.id}}), bridatix_API_Response_createRestoreQuarantineItemTask)
         Assert.True(task.result)
         Assert.Equal("2", list().Single(Function(i) i.id = item.id).actionStatus)
+    End Sub
+
+    ''' <summary>The host database (stubs/db) with the plug-in's tables and the settings Plugin Settings saves for the stand-ins.</summary>
+    Friend Shared Function ConfiguredHost() As ControlCenter.Host
+        Dim h = ControlCenter.Host.FromConfig()
+        Call New iPermissions().Initialize(h)
+        Database.generateHash(h) ' the database agent's sync makes the key of the settings' encryption
+        Dim settings = {"APIKEY", Functions.AesEncrypt(h, Key), "APIACCESSURL", Functions.AesEncrypt(h, Url), "APIVALIDATED", Functions.AesEncrypt(h, "True"),
+                        "CallbackUrl", "https://ltweb.rmm.example:8443/Labtech/callback.aspx"}
+        For i = 0 To settings.Length - 1 Step 2
+            h.ParameterizedNonQuery(New ParameterizedQuery With {.Query = "INSERT INTO plugin_ixrotix_gz_settings (name, value) VALUES (@n, @v) ON DUPLICATE KEY UPDATE value = @v",
+                .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@n", settings(i)), New QueryParameter("@v", settings(i + 1))}})
+        Next
+        Return h
+    End Function
+
+    <Fact>
+    Public Sub PushedMalwareEvent_ReachesTheWebHost_AndLandsInTheHistory()
+        Dim h = ConfiguredHost()
+        Dim web As New WebHost(h, GetType(iPermissions).Assembly, ControlCenter.Host.Settings().AppSettings.Settings("Certificate").Value)
+        BridaTix_API.setPushEventSettings(Url, Key, New setPushEventSettings_Params With {
+            .serviceSettings = New PushEventSettings_ServiceSettings With {.requireValidSslCertificate = True,
+                .url = $"https://ltweb.rmm.example:{web.Start(0)}/Labtech/callback.aspx?PluginID=76456&PluginData=PushEvent"},
+            .subscribeToEventTypes = New PushEventSettings_SubscribeToEventTypes With {.av = True}})
+        Call New iPermissions().Initialize(h) ' the database agent's start gives the push service the token the callback checks
+        Dim count = Function() CInt(h.ParameterizedScalarQuery(New ParameterizedQuery With {
+            .Query = "SELECT COUNT(*) FROM plugin_ixrotix_gz_history_malware WHERE endpointId = '5f1a00000000000000000304'"}))
+        Dim before = count()
+        EndpointReports("FL-LAPTOP07")
+        For i = 1 To 50
+            If count() > before Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Assert.Equal(before + 1, count())
     End Sub
 
     <Fact>

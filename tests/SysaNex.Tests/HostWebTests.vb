@@ -2,8 +2,8 @@ Imports System.Net
 Imports ControlCenter
 Imports LabTech.Interfaces
 
-' The web host and script-function runner of the host stand-in reaching the plug-in's classes (needs MariaDB
-' and the certificate of stubs/Servers/setup.sh).
+' The web host, script-function runner and database agent of the host stand-in reaching the plug-in's classes
+' (needs MariaDB, the server stand-ins and the certificate of stubs/Servers/setup.sh).
 Public Class HostWebTests
     Private Shared Function Post(target As String, body As String) As String
         Dim host = ControlCenter.Host.FromConfig()
@@ -23,5 +23,24 @@ Public Class HostWebTests
     <Fact>
     Public Sub GatherEndpoint_LogResult_ReachesItsProcess()
         Assert.Equal("OK", Post("/Labtech/gather.aspx?ComputerID=1&ConfigurationNumber=2008181732", "LOGRESULT=done"))
+    End Sub
+
+    <Fact>
+    Public Sub ScriptFunction_RMMToolDownloadURL_UsesTheDownloadServersVersion()
+        Dim latest = New WebClient().DownloadString("https://download.ixrotix.com/SMB/RMM/Tools/Win/latest.dat")
+        Assert.Equal("Success" & vbLf & $"@ixrotixrmmtooldownloadurl@ = https://download.ixrotix.com/SMB/RMM/Tools/Win/{latest}/x64/eps.rmm.exe",
+                     ScriptFunctions.Run(ControlCenter.Host.FromConfig(), GetType(iSync2).Assembly, "Ixrotix BridaTix - Get Download URL for RMM Tool", {"1"}))
+    End Sub
+
+    <Fact>
+    Public Sub DbAgent_InitializesAndSyncs_TheSyncClassesRecordTheirVersion()
+        Dim h = ControlCenter.Host.FromConfig()
+        Dim agent As New DbAgent(h, GetType(iSync2).Assembly)
+        h.ParameterizedNonQuery(New ParameterizedQuery With {.Query = "DELETE FROM plugin_ixrotix_gz_settings WHERE name = 'DBAGENT'"})
+        agent.Start(0)
+        agent.Sync()
+        Assert.Equal({"IxrotixGZ-iSync", "IxrotixGZ-iSync2"}, agent.Syncs.Select(Function(s) s.Name).Concat(agent.Syncs2.Select(Function(s) s.Name)))
+        Assert.Equal(GetType(iSync).Assembly.GetName().Version.ToString(),
+                     h.ParameterizedScalarQuery(New ParameterizedQuery With {.Query = "SELECT value FROM plugin_ixrotix_gz_settings WHERE name = 'DBAGENT'"}))
     End Sub
 End Class

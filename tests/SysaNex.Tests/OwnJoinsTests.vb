@@ -2,7 +2,7 @@ Imports System.Web.Script.Serialization
 
 ' Install job: the server part (001) serialises the install parameters, the agent part (002) reads
 ' them back with its own class (same file compiled into both, over each part's own GZParams base).
-Partial Public Class OwnJoinsTests
+Public Class OwnJoinsTests
     <Fact>
     Public Sub InstallParams_WrittenBy001_AreReadBy002()
         Dim js As New JavaScriptSerializer()
@@ -18,5 +18,15 @@ Partial Public Class OwnJoinsTests
         Assert.Equal(1, read.RebootIfNeeded)
         Assert.Equal(90000UL, read.downloadtimeoutMS)
         Assert.True(read.useSetupDownloader AndAlso read.automaticDeployment AndAlso read.isEndpointManagementRegistrationActive)
+    End Sub
+
+    ' Scan job: the targets go to the console API as a JSON array.
+    <Fact>
+    Public Sub CreateScanTask_SendsTargetIdsAsArray()
+        Using api As New RpcCapture("{""id"":""1"",""jsonrpc"":""2.0"",""result"":true}")
+            SysaNex.BridaTix_API.createScanTask(api.Url, "key", New SysaNex.createScanTask_Params With {.targetIds = {"e1", "e2"}, .type = 1, .name = "scan"})
+
+            Assert.Equal({"e1", "e2"}, api.Body("params")("targetIds").Select(Function(t) CStr(t)))
+        End Using
     End Sub
 End Class

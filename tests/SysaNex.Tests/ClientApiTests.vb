@@ -1,0 +1,77 @@
+Imports LabTech.Interfaces
+Imports SysaNex
+
+' The client API stand-in (stubs/Servers, S2, started by test.sh) through the plug-in's own services: the tenant
+' registration and its activation callback (77455) on the host stand-in's web host, the associations the plug-in
+' posts and looks up, and a computer event handled from the list the plug-in shows.
+Public Class ClientApiTests
+    Private Shared ReadOnly Host As ControlCenter.Host = ControlCenter.Host.FromConfig()
+    Private Shared ReadOnly Web As ControlCenter.WebHost
+    Const Northwind As String = "5f1a00000000000000000003", Fabrikam As String = "5f1a00000000000000000004"
+
+    Shared Sub New()
+        Database.BuildDatabaseTables(Host)
+        Database.generateHash(Host)
+        Web = New ControlCenter.WebHost(Host, GetType(iSync2).Assembly, ControlCenter.Host.Settings().AppSettings.Settings("Certificate").Value)
+        Dim site = $"https://ltweb.rmm.example:{Web.Start(0)}"
+        Setting("APIKEY", AesEncrypt(Host, "ixr0stub4f9c2a7e5b1d8c3f6a0e9b2d7c4f1a85"))
+        Setting("APIACCESSURL", AesEncrypt(Host, "https://bridatix-api.rmm.example/api"))
+        Setting("CallbackUrl", site & "/Labtech/callback.aspx")
+        Database.setSQLValue(Host, "DELETE FROM plugin_ixrotix_gz_settings WHERE name IN ('AUTHAPIKEY1', 'AUTHAPIKEY2', 'AUTHGZAPIKEYHASH');" &
+            "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '" & Northwind & "', 0, NOW()), (2, '" & Fabrikam & "', 0, NOW())")
+    End Sub
+
+    Private Shared Sub Setting(name As String, value As String)
+        Database.setSQLValue(Host, "REPLACE INTO plugin_ixrotix_gz_settings (name, value) VALUES (@name, @value)",
+            New List(Of IQueryParameter) From {New QueryParameter("@name", name), New QueryParameter("@value", value)})
+    End Sub
+
+    ''' <summary>The registration iSync2's first sync makes; only the stand-in's activation callback writes the status back.</summary>
+    Private Shared Function Register() As Boolean
+        Database.setSQLValue(Host, "DELETE FROM plugin_ixrotix_gz_settings WHERE name = 'RmmUnificationRegistrationStatus'")
+        Call New PushConnectWiseDataService(Host).RegisterTenant(Globals.IntegrationStatus.Active)
+        For i = 1 To 100
+            If IntegrationStatusService.IsRmmUnificationRegistrationActive(Host) Then Return True
+            Threading.Thread.Sleep(200)
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub TenantRegistration_ActivationCallbackSwitchesThePluginToUnifiedMode()
+        Assert.True(Register())
+    End Sub
+
+    <Fact>
+    Public Sub AssociationLookups_ChooseTheRowsThePluginPosted()
+        Register()
+        Dim companies As New CompanyAssociationsService(Host)
+        Assert.Equal(Fabrikam, companies.GetBridaTixCompanyIdByAssociation("2"))
+        Assert.Equal("1", companies.GetRmmCompanyIdByAssociation(Northwind))
+        Assert.Null(companies.GetClientAssociation("99"))
+
+        Call New ComputerCommandService(Host).SendComputerCommandResult(New ComputerCommandResultDto With {.ComputerId = "4", .IsSuccessful = "True",
+            .OperationType = ComputerOperationType.DetectInstall, .ExitCode = "0", .Output = $"1|{Fabrikam}|g|8f2d6c1e-4b7a-4e39-9a51-0c1d2e3f4a04"})
+        Dim computers As New ComputerAssociationsService(Host)
+        Assert.Equal("5f1a00000000000000000304", computers.GetBridaTixComputerIdFromAssociation("4"))
+        Assert.Equal("4", computers.GetRmmComputerIdFromAssociation("5f1a00000000000000000304"))
+    End Sub
+
+    <Fact>
+    Public Sub ComputerEvent_HandledAutomatically_LeavesTheListAndAssociatesTheEndpoint()
+        Register()
+        Call New ComputerCommandService(Host).SendComputerCommandResult(New ComputerCommandResultDto With {.ComputerId = "3", .IsSuccessful = "True",
+            .OperationType = ComputerOperationType.DetectInstall, .ExitCode = "0", .Output = "0|||"})
+        Database.setSQLValue(Host, "DELETE FROM plugin_ixrotix_gz_last_seen_computers")
+        Call New ComputerService(Host).EnsureComputersAreUpToDate()
+
+        Dim events As New ComputerEventsService(Host)
+        Dim row = events.LoadComputerEvents().Select("ComputerName = 'NW-MACBOOK'").Single()
+        Assert.Equal("Missing Association Found", row("EventType"))
+        events.HandleEvents(New List(Of ComputerEventHandleDto) From {New ComputerEventHandleDto With {.EventId = CInt(row("EventId")),
+            .EventOptions = New ComputerEventHandleOptionsDto With {.EventHandleInfo = New ComputerEventActionDto With {.ActionType = EventActionType.Auto}}}})
+
+        Assert.Empty(events.LoadComputerEvents().Select($"EventId = {row("EventId")}"))
+        Assert.Equal("5f1a00000000000000000303", New ComputerAssociationsService(Host).GetBridaTixComputerIdFromAssociation("3"))
+    End Sub
+End Class
