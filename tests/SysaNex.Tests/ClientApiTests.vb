@@ -7,18 +7,21 @@ Imports SysaNex
 Public Class ClientApiTests
     Private Shared ReadOnly Host As ControlCenter.Host = ControlCenter.Host.FromConfig()
     Private Shared ReadOnly Web As ControlCenter.WebHost
-    Const Northwind As String = "5f1a00000000000000000003", Fabrikam As String = "5f1a00000000000000000004"
+    Const Northwind As String = "5f1a00000000000000000003", Fabrikam As String = "5f1a00000000000000000004", Contoso As String = "5f1a00000000000000000005"
 
     Shared Sub New()
         Database.BuildDatabaseTables(Host)
         Database.generateHash(Host)
         Web = New ControlCenter.WebHost(Host, GetType(iSync2).Assembly, ControlCenter.Host.Settings().AppSettings.Settings("Certificate").Value)
-        Dim site = $"https://ltweb.rmm.example:{Web.Start(0)}"
+        Try
+            Web.Start(8443) ' config.RedirHostName's port
+        Catch ex As Net.Sockets.SocketException ' taken by the console stand-in's web host: the same plug-in on the same database
+        End Try
         Setting("APIKEY", AesEncrypt(Host, "ixr0stub4f9c2a7e5b1d8c3f6a0e9b2d7c4f1a85"))
         Setting("APIACCESSURL", AesEncrypt(Host, "https://bridatix-api.rmm.example/api"))
-        Setting("CallbackUrl", site & "/Labtech/callback.aspx")
+        Setting("CallbackUrl", "https://ltweb.rmm.example:8443/Labtech/callback.aspx")
         Database.setSQLValue(Host, "DELETE FROM plugin_ixrotix_gz_settings WHERE name IN ('AUTHAPIKEY1', 'AUTHAPIKEY2', 'AUTHGZAPIKEYHASH');" &
-            "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '" & Northwind & "', 0, NOW()), (2, '" & Fabrikam & "', 0, NOW())")
+            "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '" & Northwind & "', 0, NOW()), (901, '" & Contoso & "', 0, NOW())")
     End Sub
 
     Private Shared Sub Setting(name As String, value As String)
@@ -46,7 +49,7 @@ Public Class ClientApiTests
     Public Sub AssociationLookups_ChooseTheRowsThePluginPosted()
         Register()
         Dim companies As New CompanyAssociationsService(Host)
-        Assert.Equal(Fabrikam, companies.GetBridaTixCompanyIdByAssociation("2"))
+        Assert.Equal(Contoso, companies.GetBridaTixCompanyIdByAssociation("901"))
         Assert.Equal("1", companies.GetRmmCompanyIdByAssociation(Northwind))
         Assert.Null(companies.GetClientAssociation("99"))
 

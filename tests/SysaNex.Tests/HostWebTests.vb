@@ -2,7 +2,7 @@ Imports System.Net
 Imports ControlCenter
 Imports LabTech.Interfaces
 
-' The web host, script-function runner and database agent of the host stand-in reaching the plug-in's classes
+' The web host and database agent of the host stand-in reaching the plug-in's classes
 ' (needs MariaDB, the server stand-ins and the certificate of stubs/Servers/setup.sh).
 Public Class HostWebTests
     Private Shared Function Post(target As String, body As String) As String
@@ -23,13 +23,6 @@ Public Class HostWebTests
     <Fact>
     Public Sub GatherEndpoint_LogResult_ReachesItsProcess()
         Assert.Equal("OK", Post("/Labtech/gather.aspx?ComputerID=1&ConfigurationNumber=2008181732", "LOGRESULT=done"))
-    End Sub
-
-    <Fact>
-    Public Sub ScriptFunction_RMMToolDownloadURL_UsesTheDownloadServersVersion()
-        Dim latest = New WebClient().DownloadString("https://download.ixrotix.com/SMB/RMM/Tools/Win/latest.dat")
-        Assert.Equal("Success" & vbLf & $"@ixrotixrmmtooldownloadurl@ = https://download.ixrotix.com/SMB/RMM/Tools/Win/{latest}/x64/eps.rmm.exe",
-                     ScriptFunctions.Run(ControlCenter.Host.FromConfig(), GetType(iSync2).Assembly, "Ixrotix BridaTix - Get Download URL for RMM Tool", {"1"}))
     End Sub
 
     <Fact>

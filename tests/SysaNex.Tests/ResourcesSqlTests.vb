@@ -8,11 +8,13 @@ Public Class ResourcesSqlFixture
     Public ReadOnly Host As Host
     Public ReadOnly Permissions As New iPermissions()
 
+    Private Shared Function ThisFile(<Runtime.CompilerServices.CallerFilePath> Optional f As String = Nothing) As String
+        Return f
+    End Function
+
     Public Sub New()
         Dim cs = ControlCenter.Host.Settings().ConnectionStrings.ConnectionStrings("labtech").ConnectionString
-        Dim dir = New DirectoryInfo(AppContext.BaseDirectory)
-        Do Until File.Exists(Path.Combine(dir.FullName, "stubs/db/schema.sql")) : dir = dir.Parent : Loop
-        Dim db = Path.Combine(dir.FullName, "stubs/db")
+        Dim db = Path.Combine(Path.GetDirectoryName(ThisFile()), "../../stubs/db")
         Call New Host(cs, 1).ParameterizedNonQuery(New ParameterizedQuery With {.Query = "DROP DATABASE IF EXISTS labtech_test; CREATE DATABASE labtech_test"})
         Host = New Host(cs.Replace("Database=labtech;", "Database=labtech_test;"), 1)
         For Each f In Directory.GetFiles(db, "*.sql").OrderBy(Function(x) If(x.EndsWith("schema.sql"), "", x))
