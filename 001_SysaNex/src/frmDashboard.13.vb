@@ -367,6 +367,111 @@ Partial Public Class frmDashboard
         End If
 
     End Sub
+    ''' <summary>
+    ''' Runs on the worker before saving. Marks each missing value: the keys (a stored private key
+    ''' counts), the billing defaults while their editors are enabled (credentials validated) and the
+    ''' ticket priority while tickets are on (an unlisted stored id kept in Tag counts).
+    ''' </summary>
+    Private Function areManageSettingsValid() As Boolean
+        Dim missing As New List(Of BaseEdit)
+        If String.IsNullOrWhiteSpace(teManageApiUrl.EditValue) Then missing.Add(teManageApiUrl)
+        If String.IsNullOrWhiteSpace(teConnectWiseCompanyId.EditValue) Then missing.Add(teConnectWiseCompanyId)
+        If String.IsNullOrWhiteSpace(tePublicKey.EditValue) Then missing.Add(tePublicKey)
+        If String.IsNullOrWhiteSpace(tePrivateKey.EditValue) AndAlso (tePrivateKey.Tag Is Nothing OrElse tePrivateKey.Tag.IsInitialConfig) Then missing.Add(tePrivateKey)
+        If lueAgreementType.Enabled AndAlso lueAgreementType.EditValue Is Nothing Then missing.Add(lueAgreementType)
+        If leProduct.Enabled AndAlso leProduct.EditValue Is Nothing Then missing.Add(leProduct)
+        If checkEditPSATicketIfNoAgr.Checked AndAlso lueTicketPriority.EditValue Is Nothing AndAlso lueTicketPriority.Tag Is Nothing Then missing.Add(lueTicketPriority)
+        missing.ForEach(Sub(c) c.BackColor = Color.LavenderBlush)
+        Return missing.Count = 0
+    End Function
+    ''' <summary>
+    ''' Registers the panel's settings with the PSA relay, which keeps them and answers with the
+    ''' registration id. Active agreements always count; a private key left blank is sent as
+    ''' Nothing, so the relay keeps the stored one. False when the relay or the network refuses.
+    ''' </summary>
+    Private Function saveManageSettings() As Boolean
+        Try
+            Dim statuses = AgreementStatusesDto.Active Or
+                If(checkEditAgrStatusCancelled.Checked, AgreementStatusesDto.Cancelled, 0) Or
+                If(checkEditAgrStatusExpired.Checked, AgreementStatusesDto.Expired, 0) Or
+                If(checkEditAgrStatusInactive.Checked, AgreementStatusesDto.Inactive, 0)
+            _cwManageService.Register(New CWManageRegistrationDto With {
+                .IsEnabled = True,
+                .Url = teManageApiUrl.EditValue,
+                .ManageCompanyId = teConnectWiseCompanyId.EditValue,
+                .PublicKey = tePublicKey.EditValue,
+                .PrivateKey = If(String.IsNullOrEmpty(tePrivateKey.EditValue), Nothing, tePrivateKey.EditValue),
+                .AgreementStatuses = statuses,
+                .NotifyMissingActiveAgreementViaTicket = checkEditPSATicketIfNoAgr.Checked,
+                .TicketPriorityId = If(lueTicketPriority.EditValue, lueTicketPriority.Tag),
+                .DefaultBillingInfo = New CWManageBillingInfoDto With {.DefaultAgreementTypeId = lueAgreementType.EditValue, .DefaultProductId = leProduct.EditValue}
+            })
+            Return True
+        Catch ex As Exception
+            LogEvent("ERROR: " & ex.Message, False, Nothing)
+            Return False
+        End Try
+    End Function
+    Private Sub showSaveManageSettingsError()
+        lbl_Manage_Validation.Text = "An error occurred while saving the settings. Please check the logs."
+        lbl_Manage_Validation.Visible = True
+    End Sub
+    Private Sub showInvalidSettingsError()
+        lbl_Manage_Validation.Text = "Please fill in the highlighted fields before saving."
+        lbl_Manage_Validation.Visible = True
+    End Sub
+    ''' <summary>
+    ''' Valid credentials unlock the billing and ticket fields. Their lists are fetched for these
+    ''' credentials unless the caches still hold them (key edits drop the caches).
+    ''' </summary>
+    Private Sub UpdateManageCredentialsValidationOk()
+        lbl_ManageCredentials_Validation.Text = "Credentials are valid"
+        lbl_ManageCredentials_Validation.ForeColor = Color.Green
+        lbl_ManageCredentials_Validation.Visible = True
+        tePublicKey.BackColor = Color.FromArgb(192, 255, 192)
+        tePrivateKey.BackColor = Color.FromArgb(192, 255, 192)
+
+        If _manageProductsCache Is Nothing OrElse _manageAgreementsCache Is Nothing OrElse _manageServicePrioritiesCache Is Nothing Then
+            Dim url As String = teManageApiUrl.EditValue, companyId As String = teConnectWiseCompanyId.EditValue
+            Dim publicKey As String = tePublicKey.EditValue, privateKey As String = tePrivateKey.EditValue
+            UpdateDropdowns(_cwManageService.GetProducts(url, companyId, publicKey, privateKey),
+                            _cwManageService.GetAgreements(url, companyId, publicKey, privateKey),
+                            _cwManageService.GetServicePriorities(url, companyId, publicKey, privateKey))
+        End If
+
+        lueAgreementType.Enabled = True
+        leProduct.Enabled = True
+        checkEditAgrStatusCancelled.Enabled = True
+        checkEditAgrStatusInactive.Enabled = True
+        checkEditAgrStatusExpired.Enabled = True
+        checkEditPSATicketIfNoAgr.Enabled = True
+        lueTicketPriority.Enabled = checkEditPSATicketIfNoAgr.Checked
+        lblTicketPriority.ForeColor = IIf(checkEditPSATicketIfNoAgr.Checked, Color.Black, Color.LightGray)
+    End Sub
+    Private Sub UpdateManageCredentialsValidationFailed()
+        lbl_ManageCredentials_Validation.Text = "Credentials are not valid"
+        lbl_ManageCredentials_Validation.ForeColor = Color.Red
+        lbl_ManageCredentials_Validation.Visible = True
+        tePublicKey.BackColor = Color.LavenderBlush
+        tePrivateKey.BackColor = Color.LavenderBlush
+    End Sub
+    ''' <summary>
+    ''' Binds the PSA lists (Id shown by Name) and keeps them as the caches. A list the relay did not
+    ''' give (Nothing) binds as empty.
+    ''' </summary>
+    Private Sub UpdateDropdowns(products As List(Of CWManageProductDto), agreementTypes As List(Of CWManageAgreementTypeDto), priorities As List(Of CWManageServicePriorityDto))
+        _manageProductsCache = If(products, New List(Of CWManageProductDto))
+        _manageAgreementsCache = If(agreementTypes, New List(Of CWManageAgreementTypeDto))
+        _manageServicePrioritiesCache = If(priorities, New List(Of CWManageServicePriorityDto))
+
+        leProduct.Properties.DataSource = _manageProductsCache
+        lueAgreementType.Properties.DataSource = _manageAgreementsCache
+        lueTicketPriority.Properties.DataSource = _manageServicePrioritiesCache
+        For Each lookup In {leProduct, lueAgreementType, lueTicketPriority}
+            lookup.Properties.ValueMember = "Id"
+            lookup.Properties.DisplayMember = "Name"
+        Next
+    End Sub
     Private Sub tePublicKey_KeyUp(sender As Object, e As EventArgs) Handles tePublicKey.KeyUp
 
         ' Validation needs a public key and either a typed private key or an existing
@@ -414,6 +519,34 @@ Partial Public Class frmDashboard
             showManageMappingsScreenError()
             LogDebugEvent(ex.ToString(), False, Nothing)
         End Try
+    End Sub
+
+    Public Sub UpdateSelectedManageMapping()
+        Try
+            ' Sends only the selected rows (rows with issues are preselected after loading).
+            Dim displayItems = GV_ManageMappings.GetSelectedRows().Select(Function(h) GV_ManageMappings.GetRow(h)).OfType(Of CWManageCompanyMappingDisplayDto)().ToList()
+            LogDebugEvent($"mapping: Count {displayItems.Count}" & displayItems.Aggregate(Of String)(",", Function(a, m) $"{a}, ({m.ManageCompanyName}, {m.ManageId}, {m.BridaTixId})"), False, Nothing)
+            _cwManageService.SaveMappings(displayItems)
+        Catch ex As Exception
+            showManageMappingsScreenError()
+            LogDebugEvent(ex.ToString(), False, Nothing)
+        End Try
+    End Sub
+    Public Sub UpdateUnsyncedManageMapping()
+        Try
+            ' Sends the rows whose mapping differs from the one the relay holds (mapping issues);
+            ' saving does not mend billing issues.
+            Dim displayItems As List(Of CWManageCompanyMappingDisplayDto) = GC_ManageMappings.DataSource
+            displayItems = displayItems.Where(Function(m) (m.Issues And MappingIssueDisplayTypes.MappingIssue) <> 0).ToList()
+            LogDebugEvent($"mapping: Count {displayItems.Count}", False, Nothing)
+            _cwManageService.SaveMappings(displayItems)
+        Catch ex As Exception
+            showManageMappingsScreenError()
+            LogDebugEvent(ex.ToString(), False, Nothing)
+        End Try
+    End Sub
+    Private Sub showManageMappingsScreenError()
+        lbl_ManageMappingsError.Visible = True
     End Sub
 
 End Class

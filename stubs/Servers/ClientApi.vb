@@ -66,8 +66,16 @@ Module ClientApi
         Return a IsNot Nothing AndAlso String.Equals(a, b, StringComparison.OrdinalIgnoreCase)
     End Function
 
+    ''' <summary>What the plug-in logged or reported, and the callbacks made (the latest 1000).</summary>
+    Sub Log(t As JObject, what As String, body As JToken)
+        Dim logs = Arr(t, "logs")
+        logs.Add(New JObject From {{"At", At()}, {"Path", what}, {"Body", body}})
+        If logs.Count > 1000 Then logs.First.Remove()
+    End Sub
+
+    ''' <summary>A partner's state; a new one asks the plug-in to send all its computers again.</summary>
     Function Tenant(partner As String) As JObject
-        If Not Tenants.ContainsKey(partner) Then Tenants(partner) = New JObject From {{"partner", partner}, {"status", New JObject From {{"ResetComputerSync", False}, {"StopComputerSync", False}}}}
+        If Not Tenants.ContainsKey(partner) Then Tenants(partner) = New JObject From {{"partner", partner}, {"status", New JObject From {{"ResetComputerSync", True}, {"StopComputerSync", False}}}}
         Return Tenants(partner)
     End Function
 
@@ -88,7 +96,8 @@ Module ClientApi
             End If
             If Not AuthService.Authorized(req, "https://" & req.Header("Host")) Then Return Text(401, "Missing or invalid auth-service token")
             Dim ids = AuthService.Validate(req.Header("X-AuthServer-Token"), req.Header("X-AuthServer-Certificate"))("DecodedToken")("Identifiers")
-            Dim partner = S(CType(ids, JArray).FirstOrDefault(Function(i) CStr(i("Type")) = "companyid"), "Value")
+            Dim partner = S(CType(ids, JArray).FirstOrDefault(Function(i) CStr(i("Type")) = "companyid" AndAlso CStr(i("VerificationStatus")) = "authserviceverified"), "Value")
+            If partner Is Nothing Then Return Text(401, "The token names no verified company")
             SyncLock Gate
                 Return Dispatch(req, route, path, body, Tenant(partner))
             End SyncLock
@@ -126,7 +135,7 @@ Module ClientApi
                         {"BridaTixClientId", S(Association(t, S(m, "RmmCompanyId")), "BridaTixCompanyId")}, {"ClientId", m("RmmCompanyId")}, {"LocationId", m("RmmGroupId")}}))}})
             Case "POST /api/apikey/validatewithtenant" : Return Json(200, ValidateKey(CType(body, JObject), CStr(t("partner"))))
             Case "POST /api/logging/pluginlog", "POST /api/logging/fastinstall", "POST /api/logging/competitors", "POST /api/integrationstatistics"
-                Arr(t, "logs").Add(New JObject From {{"At", At()}, {"Path", path}, {"Body", body}})
+                Log(t, path, body)
                 Return Json(200, Nothing)
             Case "POST /api/computercommandresult" : Return CommandResult(t, CType(body, JObject))
             Case "GET /api/alerts"
@@ -347,7 +356,7 @@ Module ClientApi
     ''' <summary>Takes the tenant's registration; a status not yet confirmed is activated through the plug-in's callback 77455.</summary>
     Function RegisterTenant(t As JObject, b As JObject) As HttpResponse
         If KeyOf(S(b, "GzApiKey")) Is Nothing OrElse CStr(KeyOf(S(b, "GzApiKey"))("companyId")) <> CStr(t("partner")) Then Return Text(400, "The console API key does not belong to this partner")
-        If t("tenant") Is Nothing Then t("integrationId") = Guid.NewGuid.ToString : t("status")("ResetComputerSync") = True
+        If t("tenant") Is Nothing Then t("integrationId") = Guid.NewGuid.ToString
         t("tenant") = b
         Dim cb = S(b("PushEvents"), "CallbackUrl")
         If cb IsNot Nothing Then t("callbackUrl") = CallbackSite(cb)
@@ -459,7 +468,7 @@ Module ClientApi
         End Try
         SyncLock Gate
             t("reachable") = result.Item1 <> 0
-            Arr(t, "logs").Add(New JObject From {{"At", At()}, {"Path", $"callback {pluginId} {data}"}, {"Body", $"{result.Item1} {result.Item2}"}})
+            Log(t, $"callback {pluginId} {data}", $"{result.Item1} {result.Item2}")
         End SyncLock
         Console.WriteLine($"callback {pluginId} {data} -> {result.Item1} {result.Item2}")
         Return result
@@ -569,7 +578,7 @@ Module ClientApi
 
     ''' <summary>An agent's outcome: "state|company|group|hardware id" sets the install state and the computer's association.</summary>
     Function CommandResult(t As JObject, b As JObject) As HttpResponse
-        Arr(t, "logs").Add(New JObject From {{"At", At()}, {"Path", "/api/computercommandresult"}, {"Body", b}})
+        Log(t, "/api/computercommandresult", b)
         Dim id = S(b, "ComputerId"), parts = If(S(b, "Output"), "").Trim.Split("|"c)
         Dim ok = Same(S(b, "IsSuccessful"), "True")
         Dim state As Integer
@@ -611,7 +620,7 @@ Module ClientApi
         Else
             data = InstallParams(t, Obj(t, "computers")(computerId))
             If data Is Nothing Then
-                Arr(t, "logs").Add(New JObject From {{"At", At()}, {"Path", "ondemandsync"}, {"Body", $"Computer {computerId}: no package mapped to its location"}})
+                Log(t, "ondemandsync", $"Computer {computerId}: no package mapped to its location")
                 Return
             End If
         End If
