@@ -73,8 +73,8 @@ End Class
 
 ''' <summary>
 ''' Turns what the relay reports about a mapping row into the display flags of the grid: changed or
-''' missing companies and mapping problems always count, billing problems only when the row is used
-''' for billing.
+''' missing companies and mapping problems always count (a mapping flag this code does not know is an
+''' UnknownIssue), billing problems only when the row is used for billing.
 ''' </summary>
 Public NotInheritable Class HasIssueHelper
     Public Shared Function GetIssues(item As CWManageCompanyMappingDisplayDto, configurationIssues As ConfigurationIssuesDto) As MappingIssueDisplayTypes
@@ -97,6 +97,9 @@ Public NotInheritable Class HasIssueHelper
         add(mappingIssues.HasFlag(MappingIssuesDto.CwaProblem), MappingIssueDisplayTypes.InvalidMapping)
         add(mappingIssues.HasFlag(MappingIssuesDto.MappingMissing), MappingIssueDisplayTypes.MappingConfirmRequired)
         add(mappingIssues.HasFlag(MappingIssuesDto.InvalidCompanyStatusForTicketsIssue), MappingIssueDisplayTypes.InvalidCompanyStatusForTicketsIssue)
+        Dim knownMappingIssues = MappingIssuesDto.BridaTixCompanyMissing Or MappingIssuesDto.ManageCompanyMissing Or MappingIssuesDto.CwaProblem Or
+            MappingIssuesDto.MappingMissing Or MappingIssuesDto.InvalidCompanyStatusForTicketsIssue Or MappingIssuesDto.BridaTixCompanyChanged
+        add((mappingIssues And Not knownMappingIssues) <> 0, MappingIssueDisplayTypes.UnknownIssue)
         If usedForBilling Then
             add((configurationIssues And ConfigurationIssuesDto.ProductNotFound) <> 0, MappingIssueDisplayTypes.ProductNotFound)
             add((configurationIssues And ConfigurationIssuesDto.AgreementTypeNotFound) <> 0, MappingIssueDisplayTypes.AgreementTypeNotFound)
