@@ -35,6 +35,7 @@ Partial Class UCVersionMismatch
     Me.PNL_Content = New DevExpress.XtraEditors.PanelControl()
     Me.SSM = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(WaitForm1), True, True, DevExpress.XtraSplashScreen.ParentType.UserControl)
     Me.BW = New System.ComponentModel.BackgroundWorker()
+    Me.linkAdditionalDetails = New System.Windows.Forms.LinkLabel()
     CType(Me.BM, System.ComponentModel.ISupportInitialize).BeginInit()
     CType(Me.BDC, System.ComponentModel.ISupportInitialize).BeginInit()
     CType(Me.PNL_Content, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -156,6 +157,7 @@ Partial Class UCVersionMismatch
     Me.PNL_Content.Appearance.BackColor = System.Drawing.Color.White
     Me.PNL_Content.Appearance.Options.UseBackColor = True
     Me.PNL_Content.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
+    Me.PNL_Content.Controls.Add(Me.linkAdditionalDetails)
     Me.PNL_Content.Controls.Add(Me.SBDC_TOP)
     Me.PNL_Content.Dock = System.Windows.Forms.DockStyle.Fill
     Me.PNL_Content.Location = New System.Drawing.Point(0, 0)
@@ -165,6 +167,14 @@ Partial Class UCVersionMismatch
     Me.PNL_Content.Name = "PNL_Content"
     Me.PNL_Content.Size = New System.Drawing.Size(855, 273)
     Me.PNL_Content.TabIndex = 7
+    '
+    'linkAdditionalDetails
+    '
+    Me.linkAdditionalDetails.Dock = System.Windows.Forms.DockStyle.Top
+    Me.linkAdditionalDetails.Name = "linkAdditionalDetails"
+    Me.linkAdditionalDetails.Padding = New System.Windows.Forms.Padding(6)
+    Me.linkAdditionalDetails.Size = New System.Drawing.Size(855, 25)
+    Me.linkAdditionalDetails.Text = "Additional details on updating the plugin"
     '
     'UCVersionMismatch
     '
@@ -196,4 +206,5 @@ Partial Class UCVersionMismatch
   Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
   Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
   Friend WithEvents BAR_MENU As DevExpress.XtraBars.Bar
+  Friend WithEvents linkAdditionalDetails As System.Windows.Forms.LinkLabel
 End Class

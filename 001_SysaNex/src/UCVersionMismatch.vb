@@ -14,7 +14,7 @@ Public Class UCVersionMismatch
     objHost = CType(host, LabTech.Interfaces.IControlCenter6)
   End Sub
 
-  Private Sub linkAdditionalDetails_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+  Private Sub linkAdditionalDetails_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkAdditionalDetails.LinkClicked
     Dim startInfo = New ProcessStartInfo() With {
       .FileName = "https://support.vendor.example/Troubleshoot-Issues-Updating-the-Plugin-for-ConnectWise-Automate-2595.html"
     }

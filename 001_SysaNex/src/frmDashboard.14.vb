@@ -218,9 +218,39 @@ Partial Public Class frmDashboard
 
     End Sub
 
+    Private Sub GV_AutoDeployment_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GV_AutoDeployment.CellValueChanged
+        If Not changeList.Contains(e.RowHandle) Then changeList.Add(e.RowHandle)
+    End Sub
+
+    Private Sub rep_CE_DeploymentSettings_EditValueChanged(sender As Object, e As EventArgs) Handles rep_CE_DeploymentSettings.EditValueChanged
+        GV_AutoDeployment.PostEditor()
+    End Sub
+
+    Private Sub GV_AutoDeployment_CustomDrawEmptyForeground(sender As Object, e As DevExpress.XtraGrid.Views.Base.CustomDrawEventArgs) Handles GV_AutoDeployment.CustomDrawEmptyForeground
+        If TryCast(sender, GridView).RowCount = 0 Then
+            Dim format As New StringFormat With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
+            e.Graphics.DrawString("No Records Found.", e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), format)
+        End If
+    End Sub
+
 #End Region
 
 #Region "Client Mapping"
+
+    Private Sub GV_ClientMapping_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GV_ClientMapping.CellValueChanged
+        ' A row first edited in another column keeps its existing mapping, so it also goes into
+        ' changeList2 and ShowingEditor still asks before that mapping is changed.
+        If e.Column.FieldName = "BDCustomerID" Then
+            changeList2.Remove(e.RowHandle)
+        ElseIf Not changeList.Contains(e.RowHandle) Then
+            changeList2.Add(e.RowHandle)
+        End If
+        If Not changeList.Contains(e.RowHandle) Then changeList.Add(e.RowHandle)
+    End Sub
+
+    Private Sub rep_ce_CreateGroups_EditValueChanged(sender As Object, e As EventArgs) Handles rep_ce_CreateGroups.EditValueChanged, rep_lue_BDCustomers.EditValueChanged
+        GV_ClientMapping.PostEditor()
+    End Sub
 
     Private Sub GV_ClientMapping_ShowingEditor(sender As Object, e As CancelEventArgs) Handles GV_ClientMapping.ShowingEditor
 

@@ -66,9 +66,7 @@ Partial Public Class ucClientLocation
                             UC_QI.LocationID = LocationID
                             XTP_QuarantinedItems.Controls.Add(UC_QI)
                         End If
-                        ' This key must match the Case label in BW_DoWork ("XTP_QuarantineItems"),
-                        ' which differs from the page name XTP_QuarantinedItems.
-                        If Not BW.IsBusy = True Then BW.RunWorkerAsync("XTP_QuarantineItems")
+                        If Not BW.IsBusy = True Then BW.RunWorkerAsync("XTP_QuarantinedItems")
                     Catch ex As Exception
                         MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
                     End Try
@@ -183,10 +181,10 @@ Partial Public Class ucClientLocation
                     UC_AE.GC_History_Antiexploit.BeginInvoke(New MethodInvoker(AddressOf UC_AE.loadAntiexploitHistory))
                     Threading.Thread.Sleep(250)
 
-                Case "XTP_QuarantineItems"
+                Case "XTP_QuarantinedItems"
                     SSM.SetWaitFormCaption("Please Wait")
                     SSM.SetWaitFormDescription("Loading Quarantined Items from BridaTix")
-                    UC_QI.GC_QuarantinedItems.BeginInvoke(New MethodInvoker(AddressOf UC_QI.loadQaurantineItemsList))
+                    If Not UC_QI.BW_LoadData.IsBusy Then UC_QI.BW_LoadData.RunWorkerAsync("LoadQuarantineItemsList")
                     Threading.Thread.Sleep(250)
                 Case "removeQuarantinedItems"
                     SSM.SetWaitFormCaption("Please Wait")
@@ -221,12 +219,7 @@ Partial Public Class ucClientLocation
                             quarantineItems.Add(UC_QI.GV_QuarantinedItems.GetRowCellValue(selectedRow, UC_QI.GC_QuarantinedItems_ItemID))
                         End If
                     Next
-                    Dim data As New createRestoreQuarantineItemTask_Params With {.quarantineItemsIds = quarantineItems.ToArray, .addExclusionInPolicy = F_RQI.CE_addExclusionToPolicy.Checked}
-                    ' A custom path is sent only when the second restore-location option (index 1)
-                    ' is chosen. Otherwise locationToRestore is left unset.
-                    If F_RQI.RG_restoreLocation.SelectedIndex = 1 Then
-                        data.locationToRestore = F_RQI.TE_restorePath.EditValue
-                    End If
+                    Dim data As New createRestoreQuarantineItemTask_Params With {.quarantineItemsIds = quarantineItems.ToArray, .addExclusionInPolicy = restoreExclusion, .locationToRestore = restorePath}
                     BridaTix_API.createRestoreQuarantineItemTask(_ACCESSURL, _APIKEY, data, "computers")
                     SSM.SetWaitFormCaption("Please Wait")
                     SSM.SetWaitFormDescription("Loading Quarantined Items from BridaTix")
@@ -294,9 +287,8 @@ Partial Public Class ucClientLocation
             F_DS.GZCustomerID = Functions._getGZCompanyIDByCWAClientID(objHost, ClientID)
             F_DS.ShowDialog()
             If F_DS.DialogResult = Windows.Forms.DialogResult.OK Then
-                ' The worker is started with "XTP_AutoDeployment" only after the user confirms
-                ' with OK.
-                If Not BW.IsBusy = True Then BW.RunWorkerAsync("XTP_AutoDeployment")
+                ' After OK the page shown is reloaded, as Refresh does.
+                If Not BW.IsBusy = True Then BW.RunWorkerAsync(XTC.SelectedTabPage.Name)
                 F_DS.Dispose()
             Else
                 F_DS.Dispose()
@@ -352,6 +344,10 @@ Partial Public Class ucClientLocation
                         UC_QI.selectedRows.Add(UC_QI.GV_QuarantinedItems.GetSelectedRows(i))
                     End If
                 Next
+                ' The dialog's choices are read here, before it is disposed; a custom path is sent
+                ' only for the second restore-location option (index 1).
+                restoreExclusion = F_RQI.CE_addExclusionToPolicy.Checked
+                restorePath = If(F_RQI.RG_restoreLocation.SelectedIndex = 1, F_RQI.TE_restorePath.EditValue, Nothing)
                 If Not BW.IsBusy = True Then BW.RunWorkerAsync("restoreQuarantinedItems")
                 F_RQI.Dispose()
             Else

@@ -36,6 +36,7 @@ Partial Public Class ucClientLocation
     ''' cannot use Handles and must be wired with AddHandler and removed with RemoveHandler.
     ''' </summary>
     Private F_RQI As SysaNex.frmRestoreQuarantineItems
+    Private restoreExclusion As Boolean, restorePath As Object
     Private F_DS As SysaNex.frmDeploymentSettings
 
     Private UC_MD As SysaNex.ucManualDeployment

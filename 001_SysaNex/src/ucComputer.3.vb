@@ -436,9 +436,10 @@ Partial Public Class ucComputer
 
             F_SCAN.ShowDialog()
 
-            ' The scan task is queued only on OK. The worker is started before the form is
+            ' The scan task is queued only on OK. Its choices are read before the form is
             ' disposed.
             If F_SCAN.DialogResult = System.Windows.Forms.DialogResult.OK Then
+                scanType = F_SCAN.LUE_scanType.EditValue : scanName = F_SCAN.TE_scanTaskName.EditValue
                 If Not BW.IsBusy Then
                     BW.RunWorkerAsync("createScanTask")
                 End If

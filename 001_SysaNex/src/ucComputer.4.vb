@@ -73,6 +73,9 @@ Partial Public Class ucComputer
                         UC_QI.selectedRows.Add(UC_QI.GV_QuarantinedItems.GetSelectedRows(i))
                     End If
                 Next
+                ' Read before the dialog is disposed; a path is sent only for index 1.
+                restoreExclusion = F_RQI.CE_addExclusionToPolicy.Checked
+                restorePath = If(F_RQI.RG_restoreLocation.SelectedIndex = 1, F_RQI.TE_restorePath.EditValue, Nothing)
 
                 If Not BW.IsBusy = True Then
                     BW.RunWorkerAsync("restoreQuarantinedItems")
@@ -202,14 +205,13 @@ Partial Public Class ucComputer
                     ' exactly one target.
                     TL.Add(_getGZComputerIDByCWAComputerID(objHost, ComputerID))
                     CSTParams = New createScanTask_Params With {
-                        .type = CInt(F_SCAN.LUE_scanType.EditValue),
+                        .type = CInt(scanType),
                         .targetIds = TL.ToArray
                     }
 
-                    ' F_SCAN must have been created and filled before this action starts. An empty
-                    ' task name is sent as Nothing rather than as an empty string.
-                    If (F_SCAN.TE_scanTaskName.EditValue.length > 0) Then
-                        CSTParams.name = F_SCAN.TE_scanTaskName.EditValue
+                    ' An empty task name is sent as Nothing rather than as an empty string.
+                    If (scanName.length > 0) Then
+                        CSTParams.name = scanName
                     Else
                         CSTParams.name = Nothing
                     End If
@@ -260,14 +262,9 @@ Partial Public Class ucComputer
 
                     Dim RQIParams As New createRestoreQuarantineItemTask_Params With {
                         .quarantineItemsIds = TL.ToArray,
-                        .addExclusionInPolicy = F_RQI.CE_addExclusionToPolicy.Checked
+                        .addExclusionInPolicy = restoreExclusion,
+                        .locationToRestore = restorePath
                     }
-
-                    ' Only index 1 of the radio group sends a path; any other choice leaves
-                    ' locationToRestore unset.
-                    If F_RQI.RG_restoreLocation.SelectedIndex = 1 Then
-                        RQIParams.locationToRestore = F_RQI.TE_restorePath.EditValue
-                    End If
 
                     BridaTix_API.createRestoreQuarantineItemTask(_ACCESSURL, _APIKEY, RQIParams, "computers")
 
@@ -296,8 +293,8 @@ Partial Public Class ucComputer
                     SSM.SetWaitFormDescription("Loading Quarantined Items from BridaTix")
 
                     ' Unlike most tabs, no pause follows, so the wait form may close as soon as
-                    ' the load is queued.
-                    UC_QI.GC_QuarantinedItems.BeginInvoke(New MethodInvoker(AddressOf UC_QI.loadQaurantineItemsList))
+                    ' the load is started.
+                    If Not UC_QI.BW_LoadData.IsBusy Then UC_QI.BW_LoadData.RunWorkerAsync("LoadQuarantineItemsList")
 
                 Case "XTP_History_ThreatControl"
                     SSM.SetWaitFormCaption("Please Wait")

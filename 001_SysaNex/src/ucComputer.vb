@@ -50,6 +50,7 @@ Partial Public Class ucComputer
     ''' </summary>
     Private F_RQI As frmRestoreQuarantineItems  'Form for restoring quarantine items
     Private F_SCAN As frmCreateScanTask
+    Private scanType As Object, scanName As Object, restoreExclusion As Boolean, restorePath As Object
     Private F_CCM As frmChangeComputerMapping
     ''' <summary>
     ''' Each history tab has a matching field and XtraTabPage declared above. A new history type

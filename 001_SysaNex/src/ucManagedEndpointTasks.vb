@@ -39,6 +39,7 @@ Public Class ucManagedEndpointTasks
     Dim SearchFolderListLoaded As Boolean = False
     Dim SearchListLoaded As Boolean = False
     Private F_SCAN As frmCreateScanTask
+    Private scanType As Object, scanName As Object
     Private objHost As LabTech.Interfaces.IControlCenter6
     Private selectedRows As New ArrayList
     Private _APIKEY As String
@@ -442,12 +443,12 @@ Public Class ucManagedEndpointTasks
                     list.Add(Functions._getGZComputerIDByCWAComputerID(objHost, CInt(value)))
                 Next
 
-                Dim scan As New createScanTask_Params With {.type = F_SCAN.LUE_scanType.EditValue,
+                Dim scan As New createScanTask_Params With {.type = scanType,
                                                       .targetIds = list.ToArray()}
 
                 ' An empty task name sends Nothing, so the request carries no name.
-                If F_SCAN.TE_scanTaskName.EditValue.length > 0 Then
-                    scan.name = F_SCAN.TE_scanTaskName.EditValue
+                If scanName.length > 0 Then
+                    scan.name = scanName
                 Else
                     scan.name = Nothing
                 End If
@@ -635,7 +636,9 @@ Public Class ucManagedEndpointTasks
                         selectedRows.Add(GV_EndpointTasks.GetSelectedRows()(i))
                     End If
                 Next
-                ' If the worker is busy, the task is not created and no message is shown.
+                ' The dialog's choices are read before it is disposed. If the worker is busy, the
+                ' task is not created and no message is shown.
+                scanType = F_SCAN.LUE_scanType.EditValue : scanName = F_SCAN.TE_scanTaskName.EditValue
                 If Not BW_LoadData.IsBusy Then BW_LoadData.RunWorkerAsync("CreateScanTask")
                 F_SCAN.Dispose()
             Else

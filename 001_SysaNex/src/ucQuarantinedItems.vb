@@ -169,12 +169,12 @@ Public Class ucQuarantinedItems
 
     End Sub
 
-    Private Sub BW_LoadData_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BW_LoadData_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BW_LoadData.RunWorkerCompleted
 
 
     End Sub
 
-    Private Sub BW_LoadData_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BW_LoadData_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BW_LoadData.DoWork
 
         Dim loadType As String = e.Argument
 

@@ -18,6 +18,7 @@ Namespace Global.DevExpress.XtraEditors
 
     Protected Sub New(inner As Control, props As RepositoryItem)
       Me.Inner = inner : PropsBase = props : props.OwnerEdit = Me
+      SetStyle(ControlStyles.SupportsTransparentBackColor, True)
       Size = New Size(100, 20)
       If inner IsNot Nothing Then
         inner.Dock = DockStyle.Fill : Controls.Add(inner)
@@ -785,7 +786,7 @@ Namespace Global.DevExpress.XtraEditors
   Partial Public Class SeparatorControl
     Public Property LineColor As Color = SystemColors.ControlDark
     Public Sub New()
-      Size = New Size(100, 20)
+      Size = New Size(100, 20) : SetStyle(ControlStyles.SupportsTransparentBackColor Or ControlStyles.ResizeRedraw, True)
     End Sub
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
       MyBase.OnPaint(e)

@@ -9,13 +9,10 @@ Namespace Global.DevExpress.XtraBars
     Public Property [CanDockStyle] As DevExpress.XtraBars.BarCanDockStyle
     Public Property [DockCol] As Integer
     Public Property [DockRow] As Integer
-    Public Property [DockStyle] As DevExpress.XtraBars.BarDockStyle
     Public Property [FloatSize] As System.Drawing.Size
     Public ReadOnly Property [LinksPersistInfo] As New DevExpress.XtraBars.LinksInfo()
     Public ReadOnly Property [OptionsBar] As New DevExpress.XtraBars.BarOptions()
-    Public Property [StandaloneBarDockControl] As DevExpress.XtraBars.StandaloneBarDockControl
     Public Property [Text] As String
-    Public Property [Visible] As Boolean
   End Class
   Partial Public Class BarAndDockingController
     Inherits System.ComponentModel.Component
@@ -27,10 +24,7 @@ Namespace Global.DevExpress.XtraBars
   End Class
   Partial Public Class BarButtonItem
     Inherits DevExpress.XtraBars.BarItem
-    Public Property [Alignment] As DevExpress.XtraBars.BarItemLinkAlignment
-    Public Property [Enabled] As Boolean
     Public Property [Glyph] As System.Drawing.Image
-    Public ReadOnly Property [ImageOptions] As New DevExpress.XtraBars.BarItemImageOptions()
     Public ReadOnly Property [ItemAppearance] As New DevExpress.XtraBars.BarItemAppearances()
     Public Property [LargeGlyph] As System.Drawing.Image
     Public Property [PaintStyle] As DevExpress.XtraBars.BarItemPaintStyle
@@ -38,7 +32,6 @@ Namespace Global.DevExpress.XtraBars
   End Class
   Partial Public Class BarDockControl
     Inherits System.Windows.Forms.Panel
-    Public Property [Manager] As DevExpress.XtraBars.BarManager
   End Class
   Partial Public Class BarDockControls
     Inherits DevExpress.Utils.StandInCollection(Of System.Windows.Forms.Control)
@@ -53,7 +46,6 @@ Namespace Global.DevExpress.XtraBars
     Public ReadOnly Property [Pressed] As New DevExpress.Utils.AppearanceObject()
   End Class
   Partial Public Class BarItemImageOptions
-    Public Property [Image] As System.Drawing.Image
     Public Property [LargeImage] As System.Drawing.Image
   End Class
   Partial Public Class BarItems
@@ -92,12 +84,10 @@ Namespace Global.DevExpress.XtraBars
   End Class
   Partial Public Class BarStaticItem
     Inherits DevExpress.XtraBars.BarItem
-    Public Property [Alignment] As DevExpress.XtraBars.BarItemLinkAlignment
     Public Property [AllowRightClickInMenu] As Boolean
     Public Property [AutoSize] As DevExpress.XtraBars.BarStaticItemSize
     Public Property [Border] As DevExpress.XtraEditors.Controls.BorderStyles
     Public Property [Glyph] As Object
-    Public ReadOnly Property [ImageOptions] As New DevExpress.XtraBars.BarItemImageOptions()
     Public Property [PaintStyle] As DevExpress.XtraBars.BarItemPaintStyle
     Public Property [Size] As System.Drawing.Size
     Public Property [TextAlignment] As System.Drawing.StringAlignment
@@ -105,7 +95,6 @@ Namespace Global.DevExpress.XtraBars
   End Class
   Partial Public Class BarSubItem
     Inherits DevExpress.XtraBars.BarItem
-    Public Property [Alignment] As DevExpress.XtraBars.BarItemLinkAlignment
     Public ReadOnly Property [ItemAppearance] As New DevExpress.XtraBars.BarItemAppearances()
     Public ReadOnly Property [LinksPersistInfo] As New DevExpress.XtraBars.LinksInfo()
   End Class
@@ -121,13 +110,16 @@ Namespace Global.DevExpress.XtraBars
   Partial Public Class StandaloneBarDockControl
     Inherits System.Windows.Forms.Panel
     Public Shadows ReadOnly Property [Appearance] As New DevExpress.Utils.AppearanceObject()
-    Public Property [Manager] As DevExpress.XtraBars.BarManager
   End Class
   Public Enum BarCanDockStyle
     [Bottom]
   End Enum
   Public Enum BarDockStyle
+    [None]
+    [Top]
     [Bottom]
+    [Left]
+    [Right]
     [Standalone]
   End Enum
   Public Enum BarItemLinkAlignment
@@ -168,7 +160,6 @@ Namespace Global.DevExpress.XtraBars.Ribbon
     Public Property [MaxItemId] As Integer
     Public ReadOnly Property [Pages] As New DevExpress.XtraBars.Ribbon.RibbonPageCollection()
     Public Property [RibbonStyle] As DevExpress.XtraBars.Ribbon.RibbonControlStyle
-    Public Property [SelectedPage] As DevExpress.XtraBars.Ribbon.RibbonPage
     Public Property [ShowApplicationButton] As DevExpress.Utils.DefaultBoolean
     Public Property [ShowDisplayOptionsMenuButton] As DevExpress.Utils.DefaultBoolean
     Public Property [ShowExpandCollapseButton] As DevExpress.Utils.DefaultBoolean
@@ -182,7 +173,6 @@ Namespace Global.DevExpress.XtraBars.Ribbon
   Partial Public Class RibbonPage
     Inherits System.ComponentModel.Component
     Public Property [Name] As String
-    Public Property [Text] As String
   End Class
   Partial Public Class RibbonPageCollection
     Inherits DevExpress.Utils.StandInCollection(Of DevExpress.XtraBars.Ribbon.RibbonPage)

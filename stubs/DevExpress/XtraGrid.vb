@@ -57,9 +57,7 @@ Namespace Global.DevExpress.XtraGrid.Columns
     Public ReadOnly Property [OptionsFilter] As New DevExpress.XtraGrid.Columns.OptionsColumnFilter()
     Public Property [ToolTip] As String
     Public Property [UnboundDataType] As Object
-    Public Property [Visible] As Boolean
-    Public Property [VisibleIndex] As Integer
-    Public Property [Width] As Integer
+    Public Property [Width] As Integer = 75
   End Class
   Partial Public Class GridColumnCollection
     Inherits DevExpress.Utils.StandInCollection(Of DevExpress.XtraGrid.Columns.GridColumn)
@@ -70,8 +68,8 @@ Namespace Global.DevExpress.XtraGrid.Columns
     Inherits DevExpress.Utils.StandInCollection(Of DevExpress.XtraGrid.Columns.GridColumnSortInfo)
   End Class
   Partial Public Class OptionsColumn
-    Public Property [AllowEdit] As Boolean
-    Public Property [AllowFocus] As Boolean
+    Public Property [AllowEdit] As Boolean = True
+    Public Property [AllowFocus] As Boolean = True
     Public Property [AllowGroup] As DevExpress.Utils.DefaultBoolean
     Public Property [AllowIncrementalSearch] As Boolean
     Public Property [AllowMerge] As DevExpress.Utils.DefaultBoolean
@@ -144,7 +142,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
   End Class
   Partial Public Class GridOptionsBehavior
     Public Property [AutoExpandAllGroups] As Boolean
-    Public Property [Editable] As Boolean
+    Public Property [Editable] As Boolean = True
     Public Property [EditorShowMode] As DevExpress.Utils.EditorShowMode
   End Class
   Partial Public Class GridOptionsDetail
@@ -162,7 +160,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
   Partial Public Class GridOptionsSelection
     Public Property [CheckBoxSelectorColumnWidth] As Integer
     Public Property [EnableAppearanceFocusedCell] As Boolean
-    Public Property [EnableAppearanceFocusedRow] As Boolean
+    Public Property [EnableAppearanceFocusedRow] As Boolean = True
     Public Property [EnableAppearanceHideSelection] As Boolean
     Public Property [MultiSelect] As Boolean
     Public Property [MultiSelectMode] As DevExpress.XtraGrid.Views.Grid.GridMultiSelectMode
@@ -176,19 +174,18 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     Public Property [EnableAppearanceOddRow] As Boolean
     Public Property [GroupDrawMode] As DevExpress.XtraGrid.Views.Grid.GroupDrawMode
     Public Property [ShowButtonMode] As DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum
-    Public Property [ShowColumnHeaders] As Boolean
+    Public Property [ShowColumnHeaders] As Boolean = True
     Public Property [ShowDetailButtons] As Boolean
     Public Property [ShowFilterPanelMode] As DevExpress.XtraGrid.Views.Base.ShowFilterPanelMode
     Public Property [ShowGroupedColumns] As Boolean
     Public Property [ShowGroupPanel] As Boolean
     Public Property [ShowHorizontalLines] As DevExpress.Utils.DefaultBoolean
-    Public Property [ShowIndicator] As Boolean
+    Public Property [ShowIndicator] As Boolean = True
     Public Property [ShowVerticalLines] As DevExpress.Utils.DefaultBoolean
     Public Property [WaitAnimationOptions] As DevExpress.XtraEditors.WaitAnimationOptions
   End Class
   Partial Public Class GridView
     Inherits DevExpress.XtraGrid.Views.Base.ColumnView
-    Public Property [ActiveFilterString] As Object
     Public ReadOnly Property [Appearance] As New DevExpress.XtraGrid.Views.Grid.GridViewAppearances()
     Public Property [BorderStyle] As DevExpress.XtraEditors.Controls.BorderStyles
     Public Property [DetailHeight] As Integer
@@ -253,7 +250,7 @@ End Namespace
 Namespace Global.DevExpress.XtraGrid.Views.Grid.ViewInfo
   Partial Public Class GridCellInfo
     Public ReadOnly Property [Appearance] As New DevExpress.Utils.AppearanceObject()
-    Public Property [Bounds] As Object
+    Public Property [Bounds] As System.Drawing.Rectangle
   End Class
   Partial Public Class GridHitInfo
     Public Property [InRow] As Boolean

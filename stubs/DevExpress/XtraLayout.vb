@@ -9,6 +9,7 @@ Namespace Global.DevExpress.XtraLayout
     Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit : End Sub
     Public Property [Name] As String
     Public Property [Parent] As DevExpress.XtraLayout.LayoutControlGroup
+    Public Property [Location] As System.Drawing.Point
   End Class
   Partial Public Class HiddenItemsCollection
     Inherits DevExpress.Utils.StandInCollection(Of DevExpress.XtraLayout.BaseLayoutItem)
@@ -32,7 +33,6 @@ Namespace Global.DevExpress.XtraLayout
     Public Property [EnableIndentsWithoutBorders] As DevExpress.Utils.DefaultBoolean
     Public Property [GroupBordersVisible] As Boolean
     Public ReadOnly Property [Items] As New DevExpress.XtraLayout.LayoutGroupItemCollection()
-    Public Property [Location] As System.Drawing.Point
     Public Property [Padding] As DevExpress.XtraLayout.Utils.Padding
     Public Property [Size] As System.Drawing.Size
     Public Property [Spacing] As DevExpress.XtraLayout.Utils.Padding
@@ -48,7 +48,6 @@ Namespace Global.DevExpress.XtraLayout
     Public Property [ControlMinSize] As System.Drawing.Size
     Public Property [FillControlToClientArea] As Boolean
     Public Property [ImageAlignment] As System.Drawing.ContentAlignment
-    Public Property [Location] As System.Drawing.Point
     Public Property [MaxSize] As System.Drawing.Size
     Public Property [MinSize] As System.Drawing.Size
     Public Property [Padding] As DevExpress.XtraLayout.Utils.Padding
@@ -59,8 +58,7 @@ Namespace Global.DevExpress.XtraLayout
     Public Property [Text] As String
     Public Property [TextLocation] As DevExpress.Utils.Locations
     Public Property [TextSize] As System.Drawing.Size
-    Public Property [TextVisible] As Boolean
-    Public Property [Visibility] As DevExpress.XtraLayout.Utils.LayoutVisibility
+    Public Property [TextVisible] As Boolean = True
   End Class
   Partial Public Class LayoutGroupItemCollection
     Inherits DevExpress.Utils.StandInCollection(Of DevExpress.XtraLayout.BaseLayoutItem)
@@ -80,7 +78,6 @@ Namespace Global.DevExpress.XtraLayout
   End Class
   Partial Public Class TabbedControlGroup
     Inherits DevExpress.XtraLayout.BaseLayoutItem
-    Public Property [Location] As System.Drawing.Point
     Public Property [SelectedTabPage] As DevExpress.XtraLayout.LayoutControlGroup
     Public Property [Size] As System.Drawing.Size
     Public ReadOnly Property [TabPages] As New DevExpress.XtraLayout.TabbedGroupsCollection()

@@ -21,23 +21,17 @@ Namespace Global.DevExpress.XtraNavBar
     Public Property [NavigationPaneMaxVisibleGroups] As Integer
     Public ReadOnly Property [OptionsNavPane] As New DevExpress.XtraNavBar.OptionsNavPane()
     Public Property [PaintStyleKind] As DevExpress.XtraNavBar.NavBarViewKind
-    Public Property [SelectedLink] As DevExpress.XtraNavBar.NavBarItemLink
     Public Property [View] As DevExpress.XtraNavBar.ViewInfo.StandardSkinExplorerBarViewInfoRegistrator
     Public Event SelectedLinkChanged As System.EventHandler(Of DevExpress.XtraNavBar.ViewInfo.NavBarSelectedLinkChangedEventArgs)
   End Class
   Partial Public Class NavBarGroup
     Inherits System.ComponentModel.Component
     Public ReadOnly Property [Appearance] As New DevExpress.Utils.AppearanceObject()
-    Public Property [Caption] As String
     Public Property [DragDropFlags] As DevExpress.XtraNavBar.NavBarDragDrop
-    Public Property [Expanded] As Boolean
     Public Property [GroupCaptionUseImage] As DevExpress.XtraNavBar.NavBarImage
     Public Property [Name] As String
-    Public Property [SelectedLink] As DevExpress.XtraNavBar.NavBarItemLink
-    Public Property [SelectedLinkIndex] As Integer
     Public Property [SmallImage] As System.Drawing.Image
     Public Property [Tag] As String
-    Public Property [Visible] As Boolean
   End Class
   Partial Public Class NavBarGroupCollection
     Inherits DevExpress.Utils.StandInCollection(Of DevExpress.XtraNavBar.NavBarGroup)
@@ -54,13 +48,10 @@ Namespace Global.DevExpress.XtraNavBar
     Public ReadOnly Property [AppearanceHotTracked] As New DevExpress.Utils.AppearanceObject()
     Public ReadOnly Property [AppearancePressed] As New DevExpress.Utils.AppearanceObject()
     Public Property [CanDrag] As Boolean
-    Public Property [Caption] As String
-    Public Property [Enabled] As Boolean
     Public Property [Hint] As String
     Public ReadOnly Property [ImageOptions] As New DevExpress.XtraNavBar.NavBarImageOptions()
     Public Property [Name] As String
     Public Property [Tag] As Object
-    Public Property [Visible] As Boolean
     Public Event LinkClicked As NavBarLinkEventHandler
   End Class
   Partial Public Class NavBarItemLink

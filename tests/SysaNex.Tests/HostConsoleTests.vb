@@ -16,9 +16,9 @@ Public Class HostConsoleTests
         Assert.Equal("Fabrikam Legal", rows.Single().Name)
     End Sub
 
-    <Fact(Skip:="until iTabs.vb is in the SysaNex build")>
+    <Fact>
     Public Sub ComputerScreen_ShowsThePluginTab_WithItsIcon()
-        Dim console As New MainForm(Host.FromConfig(), GetType(Database).Assembly)
+        Dim console As New MainForm(Host.FromConfig(), GetType(iTabs).Assembly)
         Dim screen = console.OpenScreen(ScreenKind.Computer, 1, "Ixrotix BridaTix")
         Dim tab = screen.TabControl.SelectedTab
         Assert.Equal("Ixrotix BridaTix", tab.Text)
