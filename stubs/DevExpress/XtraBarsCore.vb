@@ -154,6 +154,7 @@ Namespace Global.DevExpress.XtraBars
       If host Is Nothing Then Return
       host.Controls.Add(Strip)
       If TypeOf host Is BarDockControl Then host.Height = host.Controls.OfType(Of ToolStrip)().Sum(Function(s) s.Height)
+      TryCast(host, StandaloneBarDockControl)?.Appearance.ApplyTo(Strip)
     End Sub
   End Class
 

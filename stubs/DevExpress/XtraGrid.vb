@@ -8,8 +8,12 @@ Namespace Global.DevExpress.XtraGrid
   Partial Public Class GridControl
     Inherits System.Windows.Forms.Control
     Implements System.ComponentModel.ISupportInitialize
-    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit : End Sub
-    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit : End Sub
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+      BeginUpdate()
+    End Sub
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+      EndUpdate()
+    End Sub
     Public ReadOnly Property [EmbeddedNavigator] As New DevExpress.XtraGrid.ControlNavigator()
     Public ReadOnly Property [LevelTree] As New DevExpress.XtraGrid.GridLevelTree()
     Public ReadOnly Property [LookAndFeel] As New DevExpress.LookAndFeel.UserLookAndFeel()

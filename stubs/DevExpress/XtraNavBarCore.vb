@@ -4,7 +4,7 @@ Namespace Global.DevExpress.XtraNavBar
 
   ''' <summary>Stacks each visible group's header and, when expanded, its visible links; tells of each newly selected link.</summary>
   Partial Public Class NavBarControl
-    Private _selected As NavBarItemLink
+    Private _selected As NavBarItemLink, laying As Boolean
     Public Sub New()
       AddHandler Groups.Changed, Sub()
                                    For Each g In Groups : g.Owner = Me : Next
@@ -25,21 +25,33 @@ Namespace Global.DevExpress.XtraNavBar
       If link IsNot Nothing Then RaiseEvent SelectedLinkChanged(Me, New ViewInfo.NavBarSelectedLinkChangedEventArgs With {.Link = link})
     End Sub
     Friend Sub Reshow()
-      Controls.Clear() : PerformLayout()
+      laying = True
+      Try
+        Dim keep = Groups.SelectMany(Function(g) {g.Header}.Concat(g.ItemLinks.Select(Function(l) l.View))).ToList()
+        For Each c In Controls.Cast(Of Control)().Except(keep).ToList() : Controls.Remove(c) : Next
+      Finally
+        laying = False
+      End Try
+      PerformLayout()
     End Sub
     Protected Overrides Sub OnLayout(e As LayoutEventArgs)
       MyBase.OnLayout(e)
-      Dim y = 0
-      For Each g In Groups
-        Dim views = {g.Header}.Concat(g.ItemLinks.Select(Function(l) l.View))
-        For Each v In views.Where(Function(c) c.Parent IsNot Me).ToList() : Controls.Add(v) : Next
-        g.Header.Visible = g.Visible
-        If g.Visible Then g.Header.SetBounds(0, y, Width, 26) : y += 26
-        For Each l In g.ItemLinks
-          l.View.Visible = g.Visible AndAlso g.Expanded AndAlso l.Item.Visible
-          If l.View.Visible Then l.View.SetBounds(0, y, Width, 24) : y += 24
+      If laying Then Return
+      laying = True
+      Try
+        Dim y = 0
+        For Each g In Groups
+          Place(g.Header, g.Visible, y, 26)
+          For Each l In g.ItemLinks : Place(l.View, g.Visible AndAlso g.Expanded AndAlso l.Item.Visible, y, 24) : Next
         Next
-      Next
+      Finally
+        laying = False
+      End Try
+    End Sub
+    Private Sub Place(v As Control, shown As Boolean, ByRef y As Integer, h As Integer)
+      If v.Parent IsNot Me Then Controls.Add(v)
+      v.Visible = shown
+      If shown Then v.SetBounds(0, y, Width, h) : y += h
     End Sub
   End Class
 

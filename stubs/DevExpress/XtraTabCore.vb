@@ -49,6 +49,10 @@ Namespace Global.DevExpress.XtraTab
 
   Partial Public Class XtraTabPage
     Private hiddenFrom As TabControl, hiddenAt As Integer
+    ''' <summary>A page tells of being shown or hidden only once it is on a form, not while its screen is still being built.</summary>
+    Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+      If FindForm() IsNot Nothing Then MyBase.OnVisibleChanged(e)
+    End Sub
     ''' <summary>False takes the page out of its tab control; True puts it back where it was.</summary>
     Public Property PageVisible As Boolean
       Get

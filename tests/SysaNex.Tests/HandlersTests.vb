@@ -28,6 +28,7 @@ Public Class HandlersTests
         Try
             Using d As New frmDashboard(H)
                 d.Show()
+                WaitUntil(Function() Not d.BW.IsBusy)
                 d.XTC.SelectedTabPage = page(d)
                 WaitUntil(Function() Not d.BW.IsBusy AndAlso d.GV_AutoDeployment.RowCount + d.GV_ClientMapping.RowCount > 0)
                 test(d)

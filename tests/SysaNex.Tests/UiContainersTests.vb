@@ -38,7 +38,7 @@ Public Class UiContainersTests
             Dim step1 = f.Controls.OfType(Of SysaNex.ucRule_EDR_Details).Single()
             step1.teName.EditValue = "UI containers " & Guid.NewGuid().ToString("N")
             step1.sbAddCriteria.PerformClick()
-            Dim rows = step1.criteriaGroups.Select(Function(g) g.Items.Cast(Of DevExpress.XtraLayout.LayoutControlItem).ToDictionary(Function(i) CStr(i.Tag), Function(i) i.Control)).ToList()
+            Dim rows = step1.criteriaGroups.Select(Function(g) g.Items.Cast(Of DevExpress.XtraLayout.LayoutControlItem).ToDictionary(Function(i) If(CStr(i.Tag), "delete"), Function(i) i.Control)).ToList()
             Dim value = Function(r As Integer) rows(r)("value")
             For r = 0 To 1
                 CType(rows(r)("field"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = r
