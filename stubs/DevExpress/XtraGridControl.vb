@@ -103,7 +103,9 @@ Namespace Global.DevExpress.XtraGrid
         e.Value = IsChecked(v, DirectCast(c.ColumnEdit, RepositoryItemCheckEdit))
       ElseIf TypeOf c.ColumnEdit Is RepositoryItemLookUpEdit Then
         e.Value = DirectCast(c.ColumnEdit, RepositoryItemLookUpEdit).GetDisplayText(v)
-      ElseIf TypeOf c.ColumnEdit Is RepositoryItemButtonEdit AndAlso Not TypeOf c.ColumnEdit Is RepositoryItemHyperLinkEdit Then
+      ElseIf TypeOf c.ColumnEdit Is RepositoryItemHyperLinkEdit Then
+        e.Value = DirectCast(c.ColumnEdit, RepositoryItemHyperLinkEdit).GetDisplayText(v)
+      ElseIf TypeOf c.ColumnEdit Is RepositoryItemButtonEdit Then
         Dim b = DirectCast(c.ColumnEdit, RepositoryItemButtonEdit).Buttons.FirstOrDefault(Function(x) x.Visible)
         e.Value = If(String.IsNullOrEmpty(b?.Caption), If(TypeOf v Is DBNull, Nothing, v)?.ToString(), b.Caption)
       Else
@@ -122,7 +124,7 @@ Namespace Global.DevExpress.XtraGrid
     End Sub
 
     ''' <summary>A click toggles the selector check box, or works the cell's editor: a check box flips, a lookup
-    ''' drops down its list, a button raises ButtonClick. In a multi-select view a click on a read-only cell selects that row.</summary>
+    ''' drops down its list, a button raises ButtonClick, a hyperlink opens. In a multi-select view a click on a read-only cell selects that row.</summary>
     Private Sub Table_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles Table.CellMouseClick
       If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.Button <> MouseButtons.Left Then Return
       Dim v = _view, h = e.RowIndex, c = ColumnOf(e.ColumnIndex), item = c.ColumnEdit
@@ -135,7 +137,8 @@ Namespace Global.DevExpress.XtraGrid
         If (ModifierKeys And Keys.Control) = 0 Then v.ClearSelection()
         v.SelectRow(h) : v.EndSelection()
       End If
-      If item Is Nothing OrElse TypeOf item Is RepositoryItemHyperLinkEdit OrElse Not v.CanShowEditor(h, c) Then Return
+      If TypeOf item Is RepositoryItemHyperLinkEdit Then DirectCast(item, RepositoryItemHyperLinkEdit).OpenLink(v.GetRowCellValue(h, c)) : Return
+      If item Is Nothing OrElse Not v.CanShowEditor(h, c) Then Return
       If TypeOf item Is RepositoryItemCheckEdit Then
         Dim ck = DirectCast(item, RepositoryItemCheckEdit)
         v.EditCell(h, c, If(IsChecked(v.GetRowCellValue(h, c), ck), ck.ValueUnchecked, ck.ValueChecked))
@@ -215,6 +218,26 @@ Namespace Global.DevExpress.XtraGrid
       Dim args As New CustomDrawEventArgs With {.Graphics = e.Graphics, .Bounds = b}
       args.Appearance.Font = Table.Font
       _view.RaiseCustomDrawEmptyForeground(args)
+    End Sub
+  End Class
+End Namespace
+
+Namespace Global.DevExpress.XtraEditors.Repository
+  Partial Public Class RepositoryItemHyperLinkEdit
+    ''' <summary>The text a cell shows for a link: the value, unless a CustomDisplayText handler gives another.</summary>
+    Public Function GetDisplayText(value As Object) As String
+      If value Is Nothing OrElse TypeOf value Is DBNull Then Return ""
+      Dim e As New CustomDisplayTextEventArgs With {.Value = value, .DisplayText = value.ToString()}
+      RaiseEvent CustomDisplayText(Me, e)
+      Return e.DisplayText
+    End Function
+    ''' <summary>Opens the link (the cell's value) with the system's handler, as a click on the link does.</summary>
+    Public Sub OpenLink(value As Object)
+      If value Is Nothing OrElse TypeOf value Is DBNull OrElse String.IsNullOrWhiteSpace(value.ToString()) Then Return
+      Try
+        Process.Start(value.ToString())
+      Catch ex As ComponentModel.Win32Exception
+      End Try
     End Sub
   End Class
 End Namespace

@@ -37,9 +37,6 @@ Namespace Global.DevExpress.XtraGrid
     Public Sub ForceInitialize()
       _view?.OnDataSourceChanged()
     End Sub
-    Public Sub RefreshDataSource()
-      _view?.RefreshData()
-    End Sub
   End Class
 End Namespace
 
@@ -96,7 +93,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Base
   Partial Public Class ColumnView
     Public Const InvalidRowHandle As Integer = Integer.MinValue
     Private _focused As Integer = InvalidRowHandle
-    Public Event FocusedRowChanged As EventHandler
     Public Property FocusedRowHandle As Integer
       Get
         Return _focused
@@ -104,7 +100,6 @@ Namespace Global.DevExpress.XtraGrid.Views.Base
       Set(v As Integer)
         If v = _focused Then Return
         _focused = v : OnFocusedRowChanged()
-        RaiseEvent FocusedRowChanged(Me, EventArgs.Empty)
       End Set
     End Property
     Protected Overridable Sub OnFocusedRowChanged()
@@ -202,7 +197,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     Private Sub SourceListChanged(sender As Object, e As ListChangedEventArgs)
       If e.ListChangedType = ListChangedType.ItemChanged AndAlso SortInfo.Count = 0 AndAlso _filter Is Nothing Then GridControl?.Invalidate(True) Else RefreshData()
     End Sub
-    Public Sub RefreshData()
+    Friend Sub RefreshData()
       shown = Nothing
       If FocusedRowHandle >= RowCount Then FocusedRowHandle = If(RowCount > 0, RowCount - 1, InvalidRowHandle)
       GridControl?.Sync()
@@ -213,22 +208,11 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
         Return Map.Count
       End Get
     End Property
-    Public ReadOnly Property DataRowCount As Integer
-      Get
-        Return RowCount
-      End Get
-    End Property
     Public Function IsValidRowHandle(rowHandle As Integer) As Boolean
       Return rowHandle >= 0 AndAlso rowHandle < RowCount
     End Function
-    Public Function IsDataRow(rowHandle As Integer) As Boolean
-      Return IsValidRowHandle(rowHandle)
-    End Function
     Public Function GetRow(rowHandle As Integer) As Object
       Return If(IsValidRowHandle(rowHandle), Rows(Map(rowHandle)), Nothing)
-    End Function
-    Public Function GetDataRow(rowHandle As Integer) As DataRow
-      Return TryCast(GetRow(rowHandle), DataRowView)?.Row
     End Function
     Public Overrides Function GetRowCellValue(rowHandle As Integer, fieldName As String) As Object
       Return Field(GetRow(rowHandle), fieldName)

@@ -3,7 +3,8 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ' The grid stand-in (issue ui-grid) under Xvfb, through the plug-in's own pages: rows of the host database shown,
-' a check box clicked in a cell reaching the page's handler, a row ticked in the selector column reaching the page's selection check.
+' a check box clicked in a cell reaching the page's handler, rows ticked in the
+' selector column reaching the page's selection check and its action.
 <Collection("Own UI")>
 Public Class UiGridTests
     Private Shared ReadOnly Host As ControlCenter.Host = ControlCenter.Host.FromConfig()
@@ -67,6 +68,23 @@ Public Class UiGridTests
             Click(page.GC_QuarantinedItems, "DX$CheckboxSelectorColumn", 1)
             closer.Stop()
             Assert.Equal({0}, page.GV_QuarantinedItems.GetSelectedRows())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ComputerTickedInTheSelectorColumn_IsTheOneIncluded()
+        SysaNex.Database.setSQLValue(Host, "INSERT INTO plugin_ixrotix_gz_computers (computerId, excludeInstall) VALUES (4, 1) ON DUPLICATE KEY UPDATE excludeInstall = 1", Nothing)
+        Using form As New Form, page As New SysaNex.ucDeploymentExclusions(Host, True, 3) With {.ClientID = 2, .Dock = DockStyle.Fill}
+            form.Controls.Add(page) : form.Show()
+            page.LoadExcludeComputerList()
+            Dim view = page.GV_DeploymentExclusions
+            Click(page.GC_DeploymentExclusions, "DX$CheckboxSelectorColumn", Enumerable.Range(0, view.RowCount).Single(Function(h) CInt(view.GetRowCellValue(h, "ComputerID")) = 4))
+            page.ActionDisableExclude(Nothing, Nothing)
+            Dim until = Date.Now.AddSeconds(20)
+            While (page.BW_LoadData.IsBusy OrElse view.SelectedRowsCount > 0) AndAlso Date.Now < until
+                Application.DoEvents()
+            End While
+            Assert.Equal(0, CInt(SysaNex.Database.GetSQLDataSet(Host, "SELECT excludeInstall FROM plugin_ixrotix_gz_computers WHERE computerId = 4").Tables(0).Rows(0)(0)))
         End Using
     End Sub
 End Class
