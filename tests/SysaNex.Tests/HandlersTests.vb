@@ -71,10 +71,11 @@ Public Class HandlersTests
     <Fact>
     Public Sub QuarantineRefresh_ReloadsTheItems()
         Database.setSQLValue(H, "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '5f1a00000000000000000003', 0, NOW())", Nothing)
+        EndpointReports("NW-FRONTDESK")
         Using f As New Form With {.Size = New Drawing.Size(1000, 700)}, screen As New ucClientLocation(H, 1, 1) With {.Dock = DockStyle.Fill}
             f.Controls.Add(screen) : f.Show() : screen.Focus()
             screen.NBG.SelectedLink = screen.NBI_Quarantine.Links(0)
-            Dim items = Function() screen.XTP_QuarantinedItems.Controls.OfType(Of ucQuarantinedItems)().FirstOrDefault()?.GV_QuarantinedItems.RowCount
+            Dim items = Function() If(screen.XTP_QuarantinedItems.Controls.OfType(Of ucQuarantinedItems)().FirstOrDefault()?.GV_QuarantinedItems.RowCount, 0)
             WaitUntil(Function() items() > 0 AndAlso Not screen.BW.IsBusy)
             Dim before = items()
             EndpointReports("NW-FRONTDESK")
