@@ -4,6 +4,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Enterprise.sln -nologo -v q
-bash stubs/Servers/start.sh
-bash stubs/db/start.sh
+# The tests start from fresh server stand-ins and a freshly built `labtech` database.
+bash stubs/Servers/start.sh --restart
+bash stubs/db/start.sh --reset
 xvfb-run -a dotnet test Enterprise.sln --no-build -nologo

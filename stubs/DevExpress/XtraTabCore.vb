@@ -5,6 +5,18 @@ Namespace Global.DevExpress.XtraTab
     Private _header As TabHeaderLocation
     Private previous As XtraTabPage
     Public Event SelectedPageChanged As EventHandler(Of TabPageChangedEventArgs)
+    Private ReadOnly _pages As New XtraTabPageCollection(Me)
+    ''' <summary>Every page, hidden ones included (the WinForms collection holds only the shown pages).</summary>
+    Public Shadows ReadOnly Property TabPages As XtraTabPageCollection
+      Get
+        Return _pages
+      End Get
+    End Property
+    Friend ReadOnly Property ShownPages As TabPageCollection
+      Get
+        Return MyBase.TabPages
+      End Get
+    End Property
     Public Shadows Property Padding As System.Windows.Forms.Padding
     Public Property SelectedTabPage As XtraTabPage
       Get
@@ -43,26 +55,47 @@ Namespace Global.DevExpress.XtraTab
     End Sub
   End Class
 
+  Public Class XtraTabPageCollection
+    Inherits System.Collections.ObjectModel.Collection(Of XtraTabPage)
+    Private ReadOnly owner As XtraTabControl
+    Friend Sub New(owner As XtraTabControl)
+      Me.owner = owner
+    End Sub
+    Public Sub AddRange(pages As XtraTabPage())
+      For Each p In pages : Add(p) : Next
+    End Sub
+    Protected Overrides Sub InsertItem(index As Integer, page As XtraTabPage)
+      MyBase.InsertItem(index, page)
+      If page.PageVisible Then owner.ShownPages.Add(page) Else page.HiddenIn = owner
+    End Sub
+    Protected Overrides Sub RemoveItem(index As Integer)
+      owner.ShownPages.Remove(Me(index))
+      MyBase.RemoveItem(index)
+    End Sub
+  End Class
+
   Partial Public Class TabPageChangedEventArgs
     Public Property PrevPage As XtraTabPage
   End Class
 
   Partial Public Class XtraTabPage
-    Private hiddenFrom As TabControl, hiddenAt As Integer
+    Friend HiddenIn As XtraTabControl
     ''' <summary>A page tells of being shown or hidden only once it is on a form, not while its screen is still being built.</summary>
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
       If FindForm() IsNot Nothing Then MyBase.OnVisibleChanged(e)
     End Sub
-    ''' <summary>False takes the page out of its tab control; True puts it back where it was.</summary>
+    ''' <summary>False takes the page off its tab control's headers; True puts it back in its place among the shown pages.</summary>
     Public Property PageVisible As Boolean
       Get
-        Return hiddenFrom Is Nothing
+        Return HiddenIn Is Nothing
       End Get
       Set(v As Boolean)
-        If Not v AndAlso hiddenFrom Is Nothing AndAlso TypeOf Parent Is TabControl Then
-          hiddenFrom = DirectCast(Parent, TabControl) : hiddenAt = hiddenFrom.TabPages.IndexOf(Me) : hiddenFrom.TabPages.Remove(Me)
-        ElseIf v AndAlso hiddenFrom IsNot Nothing Then
-          hiddenFrom.TabPages.Insert(Math.Min(hiddenAt, hiddenFrom.TabPages.Count), Me) : hiddenFrom = Nothing
+        Dim owner = TryCast(Parent, XtraTabControl)
+        If Not v AndAlso HiddenIn Is Nothing AndAlso owner IsNot Nothing Then
+          HiddenIn = owner : owner.ShownPages.Remove(Me)
+        ElseIf v AndAlso HiddenIn IsNot Nothing Then
+          owner = HiddenIn : HiddenIn = Nothing
+          owner.ShownPages.Insert(owner.TabPages.TakeWhile(Function(p) p IsNot Me).Count(Function(p) p.PageVisible), Me)
         End If
       End Set
     End Property
