@@ -13,6 +13,8 @@ Public Class Host
     Public ReadOnly Property UserID As Integer
     ''' <summary>The console window that shows client/location/computer screens (Nothing without a window).</summary>
     Public Property Console As MainForm
+    ''' <summary>The agent plug-in's console-side command classes; a command's output passes through the one of its number.</summary>
+    Public ReadOnly Property ControlCommands As New List(Of IControlCommand)
 
     Public Sub New(connectionString As String, userId As Integer)
         Me.ConnectionString = connectionString
@@ -64,6 +66,14 @@ Public Class Host
         Return Run(query, Function(cmd) cmd.ExecuteNonQuery())
     End Function
 
+    ''' <summary>Creates and initialises every IControlCommand class of the agent plug-in, as the console does.</summary>
+    Public Sub LoadControlCommands(agentPlugin As Reflection.Assembly)
+        For Each cc In Plugins.Create(Of IControlCommand)(agentPlugin)
+            cc.Initialize(Me)
+            ControlCommands.Add(cc)
+        Next
+    End Sub
+
     Private Function Row(sql As String, id As Integer) As DataRow
         Dim t = ParameterizedQuery(New ParameterizedQuery With {.Query = sql, .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@id", id)}}).Tables(0)
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0))
@@ -101,8 +111,11 @@ Public Class Host
 
     ''' <summary>The output the agent wrote back for a command; empty while it has none.</summary>
     Public Function GetCommandOutput(commandId As Integer) As String Implements IControlCenter.GetCommandOutput
-        Dim r = Row("SELECT Output FROM commands WHERE CmdID = @id", commandId)
-        Return If(r Is Nothing, "", r("Output").ToString())
+        Dim r = Row("SELECT c.Output, c.Command, c.ComputerID, c.Parameters, p.Name FROM commands c LEFT JOIN computers p ON p.ComputerID = c.ComputerID WHERE c.CmdID = @id", commandId)
+        If r Is Nothing Then Return ""
+        Dim cc = ControlCommands.FirstOrDefault(Function(x) x.CommandNumber = CInt(r("Command")))
+        If cc Is Nothing Then Return r("Output").ToString()
+        Return cc.ProcessCommand(r("Output").ToString(), commandId, CInt(r("ComputerID")), r("Parameters").ToString(), "", "", r("Name").ToString(), Nothing)
     End Function
 
     Public ReadOnly Property Command As HostCommand Implements IControlCenter.Command

@@ -9,6 +9,7 @@ Public Module Program
         Dim host = ControlCenter.Host.FromConfig()
         Dim settings = ControlCenter.Host.Settings().AppSettings.Settings
         Dim plugin = Plugins.Load(settings("PluginPath").Value)
+        host.LoadControlCommands(Plugins.Load(settings("AgentPluginPath").Value))
         If args.Length >= 2 AndAlso args(0) = "--function" Then
             System.Console.WriteLine(ScriptFunctions.Run(host, plugin, args(1), args.Skip(2).ToArray()))
             Return
