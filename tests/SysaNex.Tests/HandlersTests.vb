@@ -10,6 +10,14 @@ Imports LabTech.Interfaces
 Public Class HandlersTests
     Private Shared ReadOnly H As ControlCenter.Host = ConsoleApiTests.ConfiguredHost()
 
+    ''' <summary>The dashboard opens its pages only when its database and web agents have registered this version.</summary>
+    Public Sub New()
+        For Each agent In {"DBAGENT", "ASPAGENT"}
+            H.ParameterizedNonQuery(New ParameterizedQuery With {.Query = "REPLACE INTO plugin_ixrotix_gz_settings (name, value) VALUES (@n, @v)",
+                .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@n", agent), New QueryParameter("@v", GetType(frmDashboard).Assembly.GetName().Version.ToString())}})
+        Next
+    End Sub
+
     Private Shared Function Value(sql As String) As Object
         Return H.ParameterizedScalarQuery(New ParameterizedQuery With {.Query = sql})
     End Function

@@ -13,6 +13,11 @@ Public Class OwnServicesTests
         SysaNex.Database.BuildDatabaseTables(Host)
     End Sub
 
+    ''' <summary>These rules are the plug-in's own tables' (RMM unification off).</summary>
+    Public Sub New()
+        SysaNex.Database.setSQLValue(Host, "REPLACE INTO plugin_ixrotix_gz_settings (name, value) VALUES ('UseRmmIntegration', @v)", New List(Of IQueryParameter) From {New QueryParameter("@v", "0")})
+    End Sub
+
     Private Shared Function Rows(sql As String) As DataRowCollection
         Return SysaNex.Database.GetSQLDataSet(Host, sql).Tables(0).Rows
     End Function
