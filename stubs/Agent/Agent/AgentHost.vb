@@ -178,11 +178,18 @@ Public Class AgentHost
 
     ''' <summary>The inventory pass: each IGather's data goes to the gather endpoint and the reply back to its ProcessReturn.
     ''' (Replies to IGatherProcessSendData are not handed back: iGather_SystemInfo.ProcessReturn sends its detect
-    ''' result to its own number, whose reply would start it again without end.)</summary>
+    ''' result to its own number, whose reply would start it again without end.) A GatherData that throws (here at
+    ''' wintrust) leaves the host's status collection to be sent as it stands.</summary>
     Public Sub GatherSystemInfo()
         For Each g In Gathers
             Try
-                Dim reply = PostGather(g.GatherData(New NameValueCollection()), g.ConfigurationNumber)
+                Dim status As New NameValueCollection()
+                Try
+                    status = g.GatherData(status)
+                Catch ex As Exception
+                    Log($"gather {g.Name}: {ex.Message}")
+                End Try
+                Dim reply = PostGather(status, g.ConfigurationNumber)
                 Log($"gathered {g.ConfigurationNumber}: {reply}")
                 g.ProcessReturn(reply)
             Catch ex As Exception
