@@ -15,28 +15,11 @@ Public Class FeaturesCommandTests
     Private Const UninstallKey = "SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\IxrotixTestAgent"
 
     Private Class Host
-        Implements IServiceHost5
-        Public ReadOnly Base As String = Path.Combine(Path.GetTempPath(), "pv-" & Guid.NewGuid().ToString("N"))
-        Public ReadOnly Sent As New List(Of Tuple(Of Integer, String, String))
-        Public ReadOnly Property BasePath As String Implements IServiceHost5.BasePath
-            Get
-                Return Base
-            End Get
-        End Property
-        Public Sub EnqueueCommand(command As Integer, parameters As String) Implements IServiceHost4.EnqueueCommand
-        End Sub
-        Public Sub IGatherProcessSendData(data As NameValueCollection, configurationNumber As Integer) Implements IServiceHost5.IGatherProcessSendData
-            For Each key In data.AllKeys
-                Sent.Add(Tuple.Create(configurationNumber, key, data(key)))
-            Next
-        End Sub
-        Public Function Run(cmd As ISvcCommand, params As GZFeaturesParams, ByRef errorLevel As Integer) As String
-            Directory.CreateDirectory(Path.Combine(Base, "packages", "BridaTix"))
-            File.WriteAllText(Base & "\packages\BridaTix\epsrmm.exe", "not a signed binary")
-            cmd.Initialize(Me)
+        Inherits AgentTestHost
+        Public Overloads Function Run(cmd As ISvcCommand, params As GZFeaturesParams, ByRef errorLevel As Integer) As String
             params.Features = New List(Of String) From {"FileScan", "Firewall"}
             params.DownloadURLRMMTool = "https://download.vendor.example/t/eps.rmm.exe"
-            Return cmd.ExecuteCommand(HttpUtility.UrlEncode(Functions.EncodeBase64(New JavaScriptSerializer().Serialize(params))), errorLevel)
+            Return MyBase.Run(cmd, params, errorLevel)
         End Function
         Public Function Logs() As String()
             Return Sent.Where(Function(s) s.Item1 = 2008181732 AndAlso s.Item2 = "LOGRESULT").Select(Function(s) New JavaScriptSerializer().Deserialize(Of Dictionary(Of String, String))(s.Item3)("ReturnValue")).ToArray()

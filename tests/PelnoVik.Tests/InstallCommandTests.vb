@@ -9,29 +9,7 @@ Imports PelnoVik
 ' signed and wintrust.dll is not to be had here, so the job stops at its own validation-failure path.
 Public Class InstallCommandTests
     Private Class Host
-        Implements IServiceHost5
-        Public ReadOnly Base As String = Path.Combine(Path.GetTempPath(), "pv-" & Guid.NewGuid().ToString("N"))
-        Public ReadOnly Sent As New List(Of Tuple(Of Integer, String, String))
-        Public ReadOnly Enqueued As New List(Of String)
-        Public ReadOnly Property BasePath As String Implements IServiceHost5.BasePath
-            Get
-                Return Base
-            End Get
-        End Property
-        Public Sub EnqueueCommand(command As Integer, parameters As String) Implements IServiceHost4.EnqueueCommand
-            Enqueued.Add(command & "|" & parameters)
-        End Sub
-        Public Sub IGatherProcessSendData(data As NameValueCollection, configurationNumber As Integer) Implements IServiceHost5.IGatherProcessSendData
-            For Each key In data.AllKeys
-                Sent.Add(Tuple.Create(configurationNumber, key, data(key)))
-            Next
-        End Sub
-        Public Function ToolPath() As String
-            Directory.CreateDirectory(Path.Combine(Base, "packages", "BridaTix"))
-            Dim file = Base & "\packages\BridaTix\epsrmm.exe"
-            System.IO.File.WriteAllText(file, "not a signed binary")
-            Return file
-        End Function
+        Inherits AgentTestHost
     End Class
 
     Private Shared Function Encode(params As Object) As String

@@ -8,26 +8,11 @@ Imports PelnoVik
 ' download URL the tool's -detect output ("state|company|group|hardware") and exit code are sent up.
 Public Class SystemInfoGatherTests
     Private Class Host
-        Implements IServiceHost5
-        Public ReadOnly Base As String = Path.Combine(Path.GetTempPath(), "pv-" & Guid.NewGuid().ToString("N"))
-        Public ReadOnly Sent As New List(Of Tuple(Of Integer, String, String))
-        Public ReadOnly Property BasePath As String Implements IServiceHost5.BasePath
-            Get
-                Return Base
-            End Get
-        End Property
-        Public Sub EnqueueCommand(command As Integer, parameters As String) Implements IServiceHost4.EnqueueCommand
-        End Sub
-        Public Sub IGatherProcessSendData(data As NameValueCollection, configurationNumber As Integer) Implements IServiceHost5.IGatherProcessSendData
-            For Each key In data.AllKeys
-                Sent.Add(Tuple.Create(configurationNumber, key, data(key)))
-            Next
-        End Sub
+        Inherits AgentTestHost
         ' A tool that prints the given -detect line and exits with the given code (MONO_IOMAP=all maps
         ' the plug-in's backslash path onto these folders).
         Public Sub Tool(detectLine As String, exitCode As Integer)
-            Directory.CreateDirectory(Path.Combine(Base, "packages", "BridaTix"))
-            Dim file = Base & "\packages\BridaTix\epsrmm.exe"
+            Dim file = ToolPath()
             System.IO.File.WriteAllText(file, $"#!/bin/sh{vbLf}[ ""$1"" = -detect ] && printf '{detectLine}' && exit {exitCode}{vbLf}exit 1{vbLf}")
             Process.Start("chmod", "+x " & Path.Combine(Base, "packages", "BridaTix", "epsrmm.exe")).WaitForExit()
         End Sub

@@ -9,27 +9,7 @@ Imports PelnoVik
 ' disk is unsigned, so both end at the code's own validation-failure path (no wintrust.dll here).
 Public Class UninstallDetectCommandTests
     Private Class Host
-        Implements IServiceHost5
-        Public ReadOnly Base As String = Path.Combine(Path.GetTempPath(), "pv-" & Guid.NewGuid().ToString("N"))
-        Public ReadOnly Sent As New List(Of Tuple(Of Integer, String, String))
-        Public ReadOnly Property BasePath As String Implements IServiceHost5.BasePath
-            Get
-                Return Base
-            End Get
-        End Property
-        Public Sub EnqueueCommand(command As Integer, parameters As String) Implements IServiceHost4.EnqueueCommand
-        End Sub
-        Public Sub IGatherProcessSendData(data As NameValueCollection, configurationNumber As Integer) Implements IServiceHost5.IGatherProcessSendData
-            For Each key In data.AllKeys
-                Sent.Add(Tuple.Create(configurationNumber, key, data(key)))
-            Next
-        End Sub
-        Public Function Run(cmd As ISvcCommand, params As Object, ByRef errorLevel As Integer) As String
-            Directory.CreateDirectory(Path.Combine(Base, "packages", "BridaTix"))
-            File.WriteAllText(Base & "\packages\BridaTix\epsrmm.exe", "not a signed binary")
-            cmd.Initialize(Me)
-            Return cmd.ExecuteCommand(HttpUtility.UrlEncode(Functions.EncodeBase64(New JavaScriptSerializer().Serialize(params))), errorLevel)
-        End Function
+        Inherits AgentTestHost
         Public Function Sent1(key As String, number As Integer) As EPSRMM.Detect
             Return New JavaScriptSerializer().Deserialize(Of EPSRMM.Detect)(Sent.Single(Function(s) s.Item2 = key AndAlso s.Item1 = number).Item3)
         End Function
