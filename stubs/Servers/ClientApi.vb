@@ -755,17 +755,6 @@ Module ClientApi
     ''' <summary>Client side of --callback: statistics | mappings id...</summary>
     Function AskPlugin(args As String(), port As String) As Integer
         If args.Length = 0 OrElse Not {"statistics", "mappings"}.Contains(args(0)) Then Console.Error.WriteLine("--callback statistics | --callback mappings <PSA company id> ...") : Return 2
-        Using wc As New WebClient()
-            wc.Headers("Authorization") = "Basic " & Convert.ToBase64String(Encoding.UTF8.GetBytes(ConsoleApi.S("apiKeys")(0)("key").ToString & ":"))
-            wc.Headers("Content-Type") = "application/json"
-            Try
-                Console.WriteLine(wc.UploadString($"https://{HostName}:{port}/stub/callback", New JObject From {{"kind", args(0)}, {"ids", New JArray(args.Skip(1).ToArray)}}.ToString))
-                Return 0
-            Catch ex As WebException
-                Dim r = TryCast(ex.Response, HttpWebResponse)
-                Console.Error.WriteLine(If(r Is Nothing, ex.Message, New StreamReader(r.GetResponseStream).ReadToEnd))
-                Return 1
-            End Try
-        End Using
+        Return PostSwitch($"https://{HostName}:{port}/stub/callback", ConsoleApi.S("apiKeys")(0)("key").ToString, New JObject From {{"kind", args(0)}, {"ids", New JArray(args.Skip(1).ToArray)}}.ToString)
     End Function
 End Module

@@ -138,11 +138,16 @@ Module Program
             If i > 0 Then fields(kv.Substring(0, i)) = ConsoleApi.Typed(kv.Substring(i + 1))
         Next
         Dim body As New JObject From {{"endpoint", args(1)}, {"module", args(2)}, {"fields", fields}}
+        Return PostSwitch($"https://{ApiHost}:{port}/stub/events", seed("apiKeys")(0)("key").ToString, body.ToString)
+    End Function
+
+    ''' <summary>A command-line switch's request to the running stand-in (Basic auth with the API key); prints the answer.</summary>
+    Function PostSwitch(url As String, apiKey As String, body As String) As Integer
         Using wc As New WebClient()
-            wc.Headers("Authorization") = "Basic " & Convert.ToBase64String(Encoding.UTF8.GetBytes(seed("apiKeys")(0)("key").ToString & ":"))
+            wc.Headers("Authorization") = "Basic " & Convert.ToBase64String(Encoding.UTF8.GetBytes(apiKey & ":"))
             wc.Headers("Content-Type") = "application/json"
             Try
-                Console.WriteLine(wc.UploadString($"https://{ApiHost}:{port}/stub/events", body.ToString))
+                Console.WriteLine(wc.UploadString(url, body))
                 Return 0
             Catch ex As WebException
                 Dim r = TryCast(ex.Response, HttpWebResponse)
