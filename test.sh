@@ -3,6 +3,8 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# the plug-ins log to %windir%\Temp (a Windows host's folder); here a folder of this machine
+export windir=${windir:-/tmp/ltwindows}; mkdir -p "$windir/Temp"
 dotnet build Enterprise.sln -nologo -v q
 # The tests start from fresh server stand-ins and a freshly built `labtech` database.
 bash stubs/Servers/start.sh --restart

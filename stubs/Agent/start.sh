@@ -10,6 +10,8 @@ if [ ! -f $exe ] || [ -n "$(find Agent EpsRmm ../../002_PelnoVik/src ../LabTech.
   dotnet build Agent/Agent.vbproj -nologo -v q >/dev/null
 fi
 mkdir -p /tmp/ltagent
+# the agent plug-in logs to %windir%\Temp (a Windows host's folder); here a folder of this machine
+export windir=${windir:-/tmp/ltwindows}; mkdir -p "$windir/Temp"
 pid=/tmp/ltagent/$id.pid
 if [ -f $pid ] && kill -0 "$(cat $pid)" 2>/dev/null; then echo "agent for computer $id already runs (pid $(cat $pid))"; exit 0; fi
 cd Agent/bin/Debug/net48

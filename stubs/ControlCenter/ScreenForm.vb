@@ -1,5 +1,5 @@
 ' STAND-IN for the RMM host's client, location and computer screens: a tab control holding the host's
-' own details tab and each plug-in's tab from ClientInit / LocationInit / ComputerInit; closing the
+' own details tab (a computer's also its commands) and each plug-in's tab from ClientInit / LocationInit / ComputerInit; closing the
 ' screen calls the matching ClientClose / LocationClose / ComputerClose.
 Public Class ScreenForm
     Inherits Form
@@ -16,6 +16,7 @@ Public Class ScreenForm
         Size = New Drawing.Size(1000, 700)
         Controls.Add(TabControl)
         TabControl.TabPages.Add(DetailsTab())
+        If kind = ScreenKind.Computer Then TabControl.TabPages.Add(CommandsTab())
         For Each t In console.Tabs
             Try
                 Dim page = If(kind = ScreenKind.Client, t.ClientInit(id), If(kind = ScreenKind.Location, t.LocationInit(id), t.ComputerInit(id)))
@@ -45,6 +46,25 @@ Public Class ScreenForm
         End Select
         Dim page As New TabPage("Details")
         page.Controls.Add(New Label With {.Dock = DockStyle.Fill, .Text = String.Join(vbCrLf, lines)})
+        Return page
+    End Function
+
+    ''' <summary>The computer's commands, newest first, each output as the host gives it (through the agent plug-in's
+    ''' IControlCommand of its number); reloaded whenever the tab is selected.</summary>
+    Private Function CommandsTab() As TabPage
+        Dim page As New TabPage("Commands")
+        Dim grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill}
+        Dim load = Sub()
+                       Dim t = _console.Host.ParameterizedQuery(New ParameterizedQuery With {.Query = "SELECT CmdID, Command, Parameters, ELT(Status + 1, 'Pending', 'Unknown', 'Executing', 'Complete', 'Failed') AS Status, Output FROM commands WHERE ComputerID = @id ORDER BY CmdID DESC",
+                           .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@id", Id)}}).Tables(0)
+                       For Each r As DataRow In t.Rows
+                           r("Output") = _console.Host.GetCommandOutput(CInt(r("CmdID")))
+                       Next
+                       grid.DataSource = t
+                   End Sub
+        load()
+        AddHandler TabControl.Selected, Sub(s, e) If e.TabPage Is page Then load()
+        page.Controls.Add(grid)
         Return page
     End Function
 

@@ -1,5 +1,5 @@
 ' Stand-in for the RMM host's remote agent on one computer: loads the agent plug-in's ISvcCommand and
-' IGather classes, runs the commands queued for its computer in the host's `commands` table (plug-in
+' IGather classes (on Windows computers), runs the commands queued for its computer in the host's `commands` table (plug-in
 ' commands through the class with that CommandNumber; the host's own GetFile / RunShellCommand / 123
 ' itself), downloads files for EnqueueCommand and posts gathered data to the web host's gather endpoint.
 Imports System.Collections.Specialized
@@ -24,9 +24,13 @@ Public Class AgentHost
         Directory.CreateDirectory(BasePath)
         ' the RMM tool run by this agent keeps this endpoint's state here
         Environment.SetEnvironmentVariable("EPSRMM_STATE", Path.Combine(BasePath, "epsrmm.state"))
-        Dim types As Type()
+        ' The host's agent loads .NET plug-ins only on Windows; macOS/Linux get shell commands from the server side.
+        Dim os As String, types As Type() = {}
+        Using cmd = Sql("SELECT OS FROM computers WHERE ComputerID = @p0", computerId), cn = cmd.Connection
+            os = $"{cmd.ExecuteScalar()}"
+        End Using
         Try
-            types = Assembly.LoadFrom(pluginPath).GetTypes()
+            If os.Contains("Windows") Then types = Assembly.LoadFrom(pluginPath).GetTypes()
         Catch ex As ReflectionTypeLoadException
             types = ex.Types.Where(Function(t) t IsNot Nothing).ToArray()
         End Try
@@ -41,7 +45,7 @@ Public Class AgentHost
                 Gathers.Add(g)
             End If
         Next
-        Log($"computer {computerId}: commands {String.Join(", ", Commands.Keys)}; gathers {String.Join(", ", Gathers.Select(Function(g) g.Name))}")
+        Log($"computer {computerId} ({os}): commands {String.Join(", ", Commands.Keys)}; gathers {String.Join(", ", Gathers.Select(Function(g) g.Name))}")
     End Sub
 
     Public Shared Sub Log(message As String)
