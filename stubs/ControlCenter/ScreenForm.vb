@@ -61,7 +61,6 @@ Public Class ScreenForm
                            r("Output") = _console.Host.GetCommandOutput(CInt(r("CmdID")))
                        Next
                        grid.DataSource = t
-                       grid.Columns("Output").FillWeight = 300
                    End Sub
         load()
         AddHandler TabControl.Selected, Sub(s, e) If e.TabPage Is page Then load()
