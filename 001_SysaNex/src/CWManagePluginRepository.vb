@@ -120,13 +120,14 @@ Friend NotInheritable Class CWManagePluginRepository
             Dim ids = manageIds.Aggregate("", Function(a, x) $"{a},{x}").Trim(","c)
             clause = $" AND CWCompanyRecID in ({ids})"
         End If
-        LogDebugEvent(
+        Dim sql As String =
             $"SELECT m.CWCompanyRecID, m.ClientID, i.TargetType from {_manageClientMappingTable} m " &
             $"    LEFT OUTER JOIN {_manageIgnoreTable} i " &
             $"    ON i.CWTargetRecID = m.CWCompanyRecID AND i.TargetType = {Convert.ToInt32(3)} " &
-            $"WHERE i.TargetType Is null {clause} ", False, Nothing)
+            $"WHERE i.TargetType Is null {clause} "
+        LogDebugEvent(sql, False, Nothing)
         ' Info: m.ClientID represents the ConnectWise Automate ID!
-        Using manageMappingsSet As DataSet = GetSQLDataSet(_objHost, $"select * from {_manageClientMappingTable}", Nothing)
+        Using manageMappingsSet As DataSet = GetSQLDataSet(_objHost, sql, Nothing)
             LogDebugEvent("Checking table row count... ", False, Nothing)
             LogDebugEvent($"manageMappingsSet Is Nothing {(manageMappingsSet Is Nothing)} ", False, Nothing)
             If manageMappingsSet Is Nothing Then

@@ -737,7 +737,7 @@ Public Class FrmCompanySync
                         ConfigureTypes = ConfigureTypes.SyncWithPolicy
                     End If
                     LoadPackageReviewStep2UC()
-                    Me.Controls.Remove(ucPackageReviewStep1)
+                    Me.Controls.Remove(ucPackageReviewStep12)
                 Case SyncSteps.PackageReviewStep2
                     If ucPackageReviewStep1.RG_UseDefaultPackage.SelectedIndex.Equals(0) Then
                         ConfigureTypes = ConfigureTypes.UsePackageDefaults

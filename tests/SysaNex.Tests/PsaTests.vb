@@ -28,4 +28,12 @@ Public Class PsaTests
         Assert.Equal(MappingIssueDisplayTypes.PSACompanyChanged Or MappingIssueDisplayTypes.MappingConfirmRequired Or MappingIssueDisplayTypes.AgreementTypeMismatch Or
                      MappingIssueDisplayTypes.AgreementTypeNotFound, HasIssueHelper.GetIssues(row, ConfigurationIssuesDto.AgreementTypeNotFound))
     End Sub
+
+    ' Callback 78010's lookup in the PSA plug-in's tables (stubs/db/psa_plugin.sql maps 250 -> 1 and 251 -> 2).
+    <Fact>
+    Public Sub ManageToAutomateMapping_AnswersOnlyTheAskedCompanies()
+        Dim h = ControlCenter.Host.FromConfig()
+        Database.setSQLValue(h, "CREATE TABLE IF NOT EXISTS plugin_cw_ignoredentities (CWTargetRecID INT NOT NULL, TargetType INT NOT NULL)")
+        Assert.Equal({New KeyValuePair(Of Integer, Integer)(250, 1)}, New CWManageService(h).GetManageToAutomateMapping({250}))
+    End Sub
 End Class

@@ -88,4 +88,17 @@ Public Class ResourcesSqlTests
         Dim due = Rows(Resource("InstallCheck.sql"), New QueryParameter("@CmdID", 1070), New QueryParameter("@deployRetry", 60)).Cast(Of DataRow).Select(Function(r) CInt(r("ComputerID")))
         Assert.Equal({1, 5}, due.OrderBy(Function(x) x).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub InUnifiedMode_InstallCheckAndDetection_PickTheComputersOfAClientWithDeploymentRows()
+        Exec("UPDATE computers SET LastContact = NOW(); DELETE FROM plugin_ixrotix_gz_clientmapping; DELETE FROM plugin_ixrotix_gz_computers; DELETE FROM commands; " &
+            "DELETE FROM plugin_ixrotix_gz_deployment; INSERT INTO plugin_ixrotix_gz_deployment (ClientID, LocationID, Workstations) VALUES (2, 0, 0), (2, 3, 1); " &
+            "REPLACE INTO plugin_ixrotix_gz_settings (name, value) VALUES ('UseRmmIntegration', '1'), ('RmmUnificationRegistrationStatus', '1')")
+        Dim picked = Function(sql As String) Rows(Resource(sql), New QueryParameter("@CmdID", 1070), New QueryParameter("@deployRetry", 60)).Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray()
+        Assert.Equal({4}, picked("InstallCheck.sql"))
+        Assert.Equal({5}, picked("DetectInstallLinux.sql"))
+        Assert.Empty(picked("DetectInstallMacOS.sql")) ' client 1 has no deployment rows
+        Exec("DELETE FROM plugin_ixrotix_gz_settings WHERE name = 'UseRmmIntegration'")
+        Assert.Empty(picked("InstallCheck.sql"))
+    End Sub
 End Class
