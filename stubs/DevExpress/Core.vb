@@ -49,9 +49,10 @@ Namespace Global.DevExpress.Utils
         _fore = v : Options.UseForeColor = True : RaiseEvent Changed(Me, EventArgs.Empty)
       End Set
     End Property
+    ''' <summary>The font set, else the default font (as in the library).</summary>
     Public Property Font As Font
       Get
-        Return _font
+        Return If(_font, Control.DefaultFont)
       End Get
       Set(v As Font)
         _font = v : Options.UseFont = v IsNot Nothing : RaiseEvent Changed(Me, EventArgs.Empty)
@@ -118,6 +119,18 @@ Namespace Global.DevExpress.Utils.Layout
     End Sub
     Public Function CalcBestSize() As Size
       Return GetPreferredSize(Size.Empty)
+    End Function
+    ''' <summary>As under .NET, a call goes through the first of the panel and its parents whose window exists (Mono would run it on the calling thread).</summary>
+    Public Shadows Function Invoke(method As [Delegate]) As Object
+      Return Marshaller().Invoke(method)
+    End Function
+    Public Shadows Function BeginInvoke(method As [Delegate]) As IAsyncResult
+      Return Marshaller().BeginInvoke(method)
+    End Function
+    Private Function Marshaller() As Control
+      Dim c As Control = Me
+      While Not c.IsHandleCreated AndAlso c.Parent IsNot Nothing : c = c.Parent : End While
+      Return c
     End Function
   End Class
 End Namespace

@@ -26,9 +26,9 @@ Namespace Global.DevExpress.XtraEditors
     Private Shared Function Show(owner As IWin32Window, lf As DevExpress.LookAndFeel.UserLookAndFeel, text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
       Dim palette = DevExpress.Skins.CommonSkins.GetSkin(If(lf, DevExpress.LookAndFeel.UserLookAndFeel.Default)).SvgPalettes(DevExpress.Skins.Skin.DefaultSkinPaletteName)
       Using f As New Form With {.Text = caption, .FormBorderStyle = FormBorderStyle.FixedDialog, .MinimizeBox = False, .MaximizeBox = False, .ShowInTaskbar = False,
-                                .StartPosition = If(owner Is Nothing, FormStartPosition.CenterScreen, FormStartPosition.CenterParent), .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
+                                .StartPosition = If(owner Is Nothing, FormStartPosition.CenterScreen, FormStartPosition.CenterParent)}
         Dim header As New Label With {.Text = caption, .Dock = DockStyle.Top, .Height = 28, .TextAlign = ContentAlignment.MiddleLeft, .Padding = New Padding(8, 0, 0, 0), .ForeColor = Color.White}
-        Dim body As New Label With {.Text = If(AllowHtmlText, text.Replace("<br>", vbLf).RemoveTags(), text), .AutoSize = True, .MaximumSize = New Size(480, 0), .Padding = New Padding(12), .Dock = DockStyle.Top}
+        Dim body As New Label With {.Text = If(AllowHtmlText, text.Replace("<br>", vbLf).RemoveTags(), text), .MaximumSize = New Size(480, 0), .Padding = New Padding(12), .Dock = DockStyle.Fill}
         If icon <> MessageBoxIcon.None Then body.Text = $"[{icon}] " & body.Text
         Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .FlowDirection = FlowDirection.RightToLeft, .AutoSize = True, .Padding = New Padding(6)}
         Dim results = ButtonResults(buttons)
@@ -40,6 +40,8 @@ Namespace Global.DevExpress.XtraEditors
         If results.Contains(DialogResult.Cancel) Then f.CancelButton = bar.Controls.OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.Cancel)
         header.BackColor = palette.GetColor("Key Paint") : f.BackColor = palette.GetColor("Paint")
         f.Controls.Add(body) : f.Controls.Add(header) : f.Controls.Add(bar)
+        Dim t = TextRenderer.MeasureText(body.Text, body.Font, New Size(body.MaximumSize.Width - body.Padding.Horizontal, 0), TextFormatFlags.WordBreak) + body.Padding.Size
+        f.ClientSize = New Size(Math.Max(t.Width, bar.PreferredSize.Width), header.Height + t.Height + bar.PreferredSize.Height)
         Dim res = f.ShowDialog(owner)
         Return If(res = DialogResult.None, If(results.Contains(DialogResult.Cancel), DialogResult.Cancel, results.Last()), res)
       End Using
@@ -140,8 +142,16 @@ Namespace Global.DevExpress.XtraSplashScreen
         Return form IsNot Nothing AndAlso Not form.IsDisposed AndAlso form.Visible
       End Get
     End Property
+    ' The thread (and its message loop) that built the manager: the owner's UI thread, also before the owner's window exists.
+    Private ReadOnly uiThread As Threading.Thread = Threading.Thread.CurrentThread, ui As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
     Private Sub OnUi(a As Action)
-      If owner IsNot Nothing AndAlso owner.IsHandleCreated AndAlso owner.InvokeRequired Then owner.Invoke(a) Else a()
+      If owner IsNot Nothing AndAlso owner.IsHandleCreated AndAlso owner.InvokeRequired Then
+        owner.Invoke(a)
+      ElseIf ui IsNot Nothing AndAlso Threading.Thread.CurrentThread IsNot uiThread Then
+        ui.Send(Sub() a(), Nothing)
+      Else
+        a()
+      End If
     End Sub
     Public Sub ShowWaitForm()
       OnUi(Sub()

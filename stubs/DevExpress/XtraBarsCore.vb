@@ -59,6 +59,7 @@ Namespace Global.DevExpress.XtraBars
       v.Text = _caption : v.Image = Picture() : v.Enabled = _enabled
       v.Available = _visibility = BarItemVisibility.Always OrElse _visibility = BarItemVisibility.OnlyInRuntime
       v.Alignment = If(Alignment = BarItemLinkAlignment.Right, ToolStripItemAlignment.Right, ToolStripItemAlignment.Left)
+      v.Owner?.PerformLayout() ' an item hidden at the strip's last layout has no place in it until the strip is laid out again
     End Sub
     Friend Shared Sub Fill(items As ToolStripItemCollection, links As IEnumerable(Of LinkPersistInfo))
       For Each old In items.OfType(Of ToolStripItem)().Where(Function(i) TypeOf i.Tag Is BarItem) : DirectCast(old.Tag, BarItem).Views.Remove(old) : Next

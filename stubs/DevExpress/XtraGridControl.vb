@@ -51,7 +51,7 @@ Namespace Global.DevExpress.XtraGrid
       d.FillWeight = Math.Min(60000, Math.Max(1, c.Width)) : d.MinimumWidth = Math.Max(2, c.MinWidth)
       If selector Then d.AutoSizeMode = DataGridViewAutoSizeColumnMode.None : d.Width = If(_view.OptionsSelection.CheckBoxSelectorColumnWidth > 0, _view.OptionsSelection.CheckBoxSelectorColumnWidth, c.Width)
       If Not String.IsNullOrEmpty(c.DisplayFormat.FormatString) Then d.DefaultCellStyle.Format = c.DisplayFormat.FormatString
-      If c.AppearanceCell.Font IsNot Nothing Then d.DefaultCellStyle.Font = c.AppearanceCell.Font
+      If c.AppearanceCell.Options.UseFont Then d.DefaultCellStyle.Font = c.AppearanceCell.Font
       Return d
     End Function
     Private Function ColumnOf(index As Integer) As GridColumn
@@ -113,7 +113,7 @@ Namespace Global.DevExpress.XtraGrid
       End If
     End Sub
     Private Sub Table_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles Table.CellBeginEdit
-      e.Cancel = Not _view.CanShowEditor(e.RowIndex, ColumnOf(e.ColumnIndex))
+      e.Cancel = Not _view.CanShowEditor(e.RowIndex, ColumnOf(e.ColumnIndex)) OrElse ColumnOf(e.ColumnIndex).OptionsColumn.ReadOnly
     End Sub
     Private Sub Table_CellValuePushed(sender As Object, e As DataGridViewCellValueEventArgs) Handles Table.CellValuePushed
       Dim c = ColumnOf(e.ColumnIndex)
@@ -139,6 +139,7 @@ Namespace Global.DevExpress.XtraGrid
       End If
       If TypeOf item Is RepositoryItemHyperLinkEdit Then DirectCast(item, RepositoryItemHyperLinkEdit).OpenLink(v.GetRowCellValue(h, c)) : Return
       If item Is Nothing OrElse Not v.CanShowEditor(h, c) Then Return
+      If c.OptionsColumn.ReadOnly AndAlso Not TypeOf item Is RepositoryItemButtonEdit Then Return ' read-only: its buttons still click
       If TypeOf item Is RepositoryItemCheckEdit Then
         Dim ck = DirectCast(item, RepositoryItemCheckEdit)
         v.EditCell(h, c, If(IsChecked(v.GetRowCellValue(h, c), ck), ck.ValueUnchecked, ck.ValueChecked))

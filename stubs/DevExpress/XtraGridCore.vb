@@ -165,7 +165,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
       Return If(TypeOf v Is DBNull, Nothing, v)
     End Function
     Private Shared Function Field(row As Object, fieldName As String) As Object
-      Return If(row Is Nothing OrElse fieldName Is Nothing, Nothing, TypeDescriptor.GetProperties(row)(fieldName)?.GetValue(row))
+      Return If(row Is Nothing OrElse fieldName Is Nothing, Nothing, TypeDescriptor.GetProperties(row).Find(fieldName, True)?.GetValue(row))
     End Function
     Private Shared Function CellText(row As Object, fieldName As String) As String
       Return If(Plain(Field(row, fieldName))?.ToString(), "")
@@ -219,7 +219,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     End Function
     ''' <summary>Writes a cell to the data source (converted to the field's type) and raises CellValueChanged.</summary>
     Public Sub SetRowCellValue(rowHandle As Integer, fieldName As String, value As Object)
-      Dim row = GetRow(rowHandle), p = If(row Is Nothing, Nothing, TypeDescriptor.GetProperties(row)(fieldName))
+      Dim row = GetRow(rowHandle), p = If(row Is Nothing, Nothing, TypeDescriptor.GetProperties(row).Find(fieldName, True))
       If p Is Nothing Then Return
       value = Coerce(p.PropertyType, value)
       p.SetValue(row, If(value Is Nothing AndAlso TypeOf row Is DataRowView, DBNull.Value, value))
@@ -305,17 +305,17 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     ' In-cell editing: the editor's value goes through the repository item's EditValueChanging/EditValueChanged
     ' and the view's CellValueChanging, and reaches the data source on PostEditor (or when the edit ends).
     Private pending As CellValueChangedEventArgs
-    ''' <summary>Focuses the cell and asks whether its editor may open (Editable, AllowEdit, ReadOnly, then ShowingEditor).</summary>
+    ''' <summary>Focuses the cell and asks whether its editor may open (Editable, AllowEdit, then ShowingEditor); a ReadOnly column's editor opens but takes no value.</summary>
     Public Function CanShowEditor(rowHandle As Integer, column As GridColumn) As Boolean
       FocusedRowHandle = rowHandle : FocusedColumn = column
-      If Not OptionsBehavior.Editable OrElse Not column.OptionsColumn.AllowEdit OrElse column.OptionsColumn.ReadOnly Then Return False
+      If Not OptionsBehavior.Editable OrElse Not column.OptionsColumn.AllowEdit Then Return False
       Dim e As New CancelEventArgs()
       RaiseEvent ShowingEditor(Me, e)
       Return Not e.Cancel
     End Function
     ''' <summary>The cell editor's value changed; False when a handler cancelled the change.</summary>
     Public Function EditCell(rowHandle As Integer, column As GridColumn, value As Object) As Boolean
-      Dim p = If(GetRow(rowHandle) Is Nothing, Nothing, TypeDescriptor.GetProperties(GetRow(rowHandle))(column.FieldName))
+      Dim p = If(GetRow(rowHandle) Is Nothing, Nothing, TypeDescriptor.GetProperties(GetRow(rowHandle)).Find(column.FieldName, True))
       If p IsNot Nothing Then value = Coerce(p.PropertyType, value)
       Dim item = TryCast(column.ColumnEdit, RepositoryItem)
       Dim ce As New DevExpress.XtraEditors.Controls.ChangingEventArgs With {.OldValue = GetRowCellValue(rowHandle, column), .NewValue = value}

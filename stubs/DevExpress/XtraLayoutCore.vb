@@ -170,7 +170,7 @@ Namespace Global.DevExpress.XtraLayout
       If TextVisible AndAlso Not String.IsNullOrEmpty(Text) Then
         If caption Is Nothing Then caption = New Label With {.AutoSize = False, .TextAlign = ContentAlignment.MiddleLeft}
         If caption.Parent IsNot host Then host.Controls.Add(caption)
-        caption.Text = Text : If AppearanceItemCaption.Font IsNot Nothing Then caption.Font = AppearanceItemCaption.Font
+        caption.Text = Text : If AppearanceItemCaption.Options.UseFont Then caption.Font = AppearanceItemCaption.Font
         textW = If(TextSize.Width > 0, TextSize.Width, TextRenderer.MeasureText(Text, caption.Font).Width) + 4
       End If
       Dim cw = If(_control?.Width, 0), ch = If(_control?.Height, 0)

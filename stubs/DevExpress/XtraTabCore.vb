@@ -50,8 +50,13 @@ Namespace Global.DevExpress.XtraTab
     End Property
     Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
       MyBase.OnSelectedIndexChanged(e)
-      RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs With {.PrevPage = previous, .Page = SelectedTabPage})
+      If SelectedTabPage IsNot previous Then RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs With {.PrevPage = previous, .Page = SelectedTabPage})
       previous = SelectedTabPage
+    End Sub
+    ''' <summary>Taking out or putting back pages can leave another page in the WinForms control's selected place, unshown and untold: shows it and tells of it.</summary>
+    Friend Sub ShowSelected()
+      If SelectedTabPage IsNot Nothing Then CType(SelectedTabPage, Control).Visible = True
+      If SelectedTabPage IsNot previous Then OnSelectedIndexChanged(EventArgs.Empty)
     End Sub
   End Class
 
@@ -92,10 +97,13 @@ Namespace Global.DevExpress.XtraTab
       Set(v As Boolean)
         Dim owner = TryCast(Parent, XtraTabControl)
         If Not v AndAlso HiddenIn Is Nothing AndAlso owner IsNot Nothing Then
-          HiddenIn = owner : owner.ShownPages.Remove(Me)
+          HiddenIn = owner : CType(Me, Control).Visible = False : owner.ShownPages.Remove(Me) : owner.ShowSelected() ' (a Mono tab page ignores its own Visible)
         ElseIf v AndAlso HiddenIn IsNot Nothing Then
           owner = HiddenIn : HiddenIn = Nothing
+          Dim selected = owner.SelectedTabPage
           owner.ShownPages.Insert(owner.TabPages.TakeWhile(Function(p) p IsNot Me).Count(Function(p) p.PageVisible), Me)
+          If selected IsNot Nothing Then owner.SelectedTabPage = selected ' a page put back before the selected one leaves that one selected
+          owner.ShowSelected()
         End If
       End Set
     End Property
