@@ -61,6 +61,25 @@ Public Class ClientApiTests
     End Sub
 
     <Fact>
+    Public Sub ClientEvent_HandledFromItsDialog_LeavesTheList()
+        Register()
+        Dim events As New ClientEventsService(Host, "", "")
+        Dim id = CInt(events.LoadClientEvents().Rows(0)("EventId"))
+        Using f As New frmFixCompanyEvent(Host, "", "", id)
+            f.Show()
+            Dim until = Date.Now.AddSeconds(30)
+            While f.DialogResult <> Windows.Forms.DialogResult.OK AndAlso Date.Now < until
+                If f.PA_EventDetails.Visible AndAlso Not f.BW.IsBusy Then ' "Ignore the event": no association for the other tests
+                    f.stpActionDetails.Controls.OfType(Of DevExpress.Utils.Layout.StackPanel)().SelectMany(Function(p) p.Controls.OfType(Of Windows.Forms.RadioButton)()).Last().Checked = True
+                    f.BBI_HandleEvent.PerformClick()
+                End If
+                Windows.Forms.Application.DoEvents() : Threading.Thread.Sleep(20)
+            End While
+        End Using
+        Assert.Null(events.GetEvent(id))
+    End Sub
+
+    <Fact>
     Public Sub ComputerEvent_HandledAutomatically_LeavesTheListAndAssociatesTheEndpoint()
         Register()
         Call New ComputerCommandService(Host).SendComputerCommandResult(New ComputerCommandResultDto With {.ComputerId = "3", .IsSuccessful = "True",

@@ -31,16 +31,22 @@ Public Class HandlersTests
 
     ''' <summary>Opens the dashboard on a page with the plug-in's own tables as the source (RMM unification off).</summary>
     Private Shared Sub OnDashboardPage(page As Func(Of frmDashboard, DevExpress.XtraTab.XtraTabPage), test As Action(Of frmDashboard))
+        WithoutRmmUnification(Sub()
+                                  Using d As New frmDashboard(H)
+                                      d.Show()
+                                      WaitUntil(Function() Not d.BW.IsBusy)
+                                      d.XTC.SelectedTabPage = page(d)
+                                      WaitUntil(Function() Not d.BW.IsBusy AndAlso d.GV_AutoDeployment.RowCount + d.GV_ClientMapping.RowCount + d.GV_ClientSubscriptions.RowCount > 0)
+                                      test(d)
+                                  End Using
+                              End Sub)
+    End Sub
+
+    Private Shared Sub WithoutRmmUnification(test As Action)
         Dim rmm = Value("SELECT value FROM plugin_ixrotix_gz_settings WHERE name = 'UseRmmIntegration'")
         Database.setSQLValue(H, "UPDATE plugin_ixrotix_gz_settings SET value = '0' WHERE name = 'UseRmmIntegration'", Nothing)
         Try
-            Using d As New frmDashboard(H)
-                d.Show()
-                WaitUntil(Function() Not d.BW.IsBusy)
-                d.XTC.SelectedTabPage = page(d)
-                WaitUntil(Function() Not d.BW.IsBusy AndAlso d.GV_AutoDeployment.RowCount + d.GV_ClientMapping.RowCount > 0)
-                test(d)
-            End Using
+            test()
         Finally
             Database.setSQLValue(H, "UPDATE plugin_ixrotix_gz_settings SET value = @v WHERE name = 'UseRmmIntegration'", New List(Of IQueryParameter) From {New QueryParameter("@v", rmm)})
         End Try
@@ -77,11 +83,52 @@ Public Class HandlersTests
     End Sub
 
     <Fact>
+    Public Sub UpdatePackageInTheReadOnlyPackageColumn_OpensThePackageDialog()
+        Dim opened = False, t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub() ' closes the dialog and the box its empty package list brings
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList() : opened = opened OrElse TypeOf f Is frmChangePackage : f.Close() : Next
+                           End Sub
+        t.Start()
+        OnDashboardPage(Function(d) d.XTP_AutoDeployment, Sub(d) UiGridTests.Click(d.GC_AutoDeployment, "GCO_PackageID", 0))
+        t.Stop()
+        Assert.True(opened)
+    End Sub
+
+    <Fact>
+    Public Sub ClientSubscriptions_ListTheMappedClientOfTheProductType()
+        Database.setSQLValue(H, "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '5f1a00000000000000000003', 0, NOW())", Nothing)
+        OnDashboardPage(Function(d) d.XTP_ClientAddons, Sub(d) Assert.Equal("Northwind Dental", d.GV_ClientSubscriptions.GetRowCellValue(0, "Name")))
+    End Sub
+
+    <Fact>
+    Public Sub DeploymentExclusions_ClientFilterListsTheClients()
+        Dim t As New Timer With {.Interval = 500, .Enabled = True} ' closes the box of a failed load
+        AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+        Using page As New ucDeploymentExclusions(H, False, 4)
+            page.loadClientList()
+            t.Stop()
+            Assert.Equal({"All Clients", "Fabrikam Legal", "Northwind Dental"}, page.NBG_Clients.ItemLinks.Select(Function(l) l.Caption).Take(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClientScreen_OpensOnDeploymentActionsWithItsComputers()
+        Database.setSQLValue(H, "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '5f1a00000000000000000003', 0, NOW())", Nothing)
+        Using f As New Form With {.Size = New Drawing.Size(1000, 700)}, screen As New ucClientLocation(H, 1, 1) With {.Dock = DockStyle.Fill}
+            f.Controls.Add(screen) : f.Show()
+            Dim computers = Function() If(screen.XTP_Deployment.Controls.OfType(Of ucManualDeployment)().FirstOrDefault()?.GV_ManualDeployment.RowCount, 0)
+            WaitUntil(Function() computers() > 0)
+            Assert.Equal(3, computers())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub QuarantineRefresh_ReloadsTheItems()
         Database.setSQLValue(H, "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '5f1a00000000000000000003', 0, NOW())", Nothing)
         EndpointReports("NW-FRONTDESK")
         Using f As New Form With {.Size = New Drawing.Size(1000, 700)}, screen As New ucClientLocation(H, 1, 1) With {.Dock = DockStyle.Fill}
             f.Controls.Add(screen) : f.Show() : screen.Focus()
+            WaitUntil(Function() Not screen.BW.IsBusy) ' the screen opens on Deployment Actions, which loads first
             screen.NBG.SelectedLink = screen.NBI_Quarantine.Links(0)
             Dim items = Function() If(screen.XTP_QuarantinedItems.Controls.OfType(Of ucQuarantinedItems)().FirstOrDefault()?.GV_QuarantinedItems.RowCount, 0)
             WaitUntil(Function() items() > 0 AndAlso Not screen.BW.IsBusy)

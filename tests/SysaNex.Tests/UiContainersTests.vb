@@ -15,7 +15,7 @@ Public Class UiContainersTests
     End Sub
 
     Private Shared Function Shown(item As DevExpress.XtraBars.BarItem, d As SysaNex.frmDashboard) As Boolean
-        Return d.SBDC_TOP.Controls.OfType(Of ToolStrip).Single().Items.Cast(Of ToolStripItem).Single(Function(i) i.Tag Is item).Available
+        Return d.SBDC_TOP.Controls.OfType(Of ToolStrip).Single().Items.Cast(Of ToolStripItem).Single(Function(i) i.Tag Is item).Visible
     End Function
 
     <Fact>
@@ -24,10 +24,26 @@ Public Class UiContainersTests
             d.Show() : Application.DoEvents()
             Click(d, "Plugin Status")
             Assert.Equal("XTP_PluginStatus", d.XTC.SelectedTabPage.Name)
+            Assert.True(Shown(d.BBI_Refresh, d))
             Click(d, "Plugin Settings")
             Assert.Equal("XTP_Configuration", d.XTC.SelectedTabPage.Name)
             Assert.True(Shown(d.BBI_SaveSettings, d))
             Assert.False(Shown(d.BBI_RuleAdd, d))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReconfigureWithNoCompanySelected_ShowsTheWholeMessage()
+        Using d As New SysaNex.frmDashboard(Host)
+            d.Show() : Application.DoEvents()
+            Dim width = 0, t As New Timer With {.Interval = 300}
+            AddHandler t.Tick, Sub()
+                                   Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
+                                   If box IsNot Nothing Then t.Stop() : width = box.ClientSize.Width : box.Close()
+                               End Sub
+            t.Start()
+            d.BBI_ChangeProduct.PerformClick()
+            Assert.True(width > TextRenderer.MeasureText("You have not selected a company to modify", d.Font).Width)
         End Using
     End Sub
 

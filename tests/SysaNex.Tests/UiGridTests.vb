@@ -18,7 +18,7 @@ Public Class UiGridTests
     End Function
 
     ''' <summary>A left click on a cell, as the table raises it.</summary>
-    Private Shared Sub Click(grid As DevExpress.XtraGrid.GridControl, columnName As String, row As Integer)
+    Friend Shared Sub Click(grid As DevExpress.XtraGrid.GridControl, columnName As String, row As Integer)
         Dim t = Table(grid)
         GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(t, {New DataGridViewCellMouseEventArgs(t.Columns(columnName).Index, row, 2, 2, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
