@@ -115,9 +115,15 @@ Module ClientApi
             Case "GET /api/tenant"
                 Dim reg = TryCast(t("tenant"), JObject)
                 If reg Is Nothing Then Return Text(404, "No tenant")
+                ' The settings as the plug-in reads them back: its level, and each event's handling (1 automatic, 0 manual) from the flags it sent
+                Dim sync = CType(If(reg("SynchronizeInventorySettings"), New JObject).DeepClone, JObject)
+                sync("SyncLevel") = CInt(If(sync("SynchronizeInventoryMode"), 0))
+                For Each n In {"PrefixBasedAssociationMissing=EligibleForUpgradeAuto", "AssociationMissing=MissingAssociationFoundAuto", "DestinationDeleted=DestinationDeletedAuto", "DestinationMoved=DestinationMovedAuto"}
+                    sync(n.Split("="c)(0)) = If(CBool(If(sync(n.Split("="c)(1)), False)), 1, 0)
+                Next
                 Return Json(200, New JObject From {{"IntegrationId", t("integrationId")}, {"RmmServerAddress", t("callbackUrl")}, {"RmmApiUri", "https://" & HostName},
                     {"RmmApiAuthType", "AuthServerToken"}, {"RmmTenantId", t("integrationId")}, {"GzRootCompanyId", t("partner")}, {"AdminId", "0"},
-                    {"SynchronizeInventorySettings", reg("SynchronizeInventorySettings")}})
+                    {"SynchronizeInventorySettings", sync}})
             Case "PUT /api/tenant", "PATCH /api/tenant"
                 Dim reg = TryCast(t("tenant"), JObject)
                 If reg Is Nothing Then Return Text(404, "No tenant")
@@ -145,6 +151,7 @@ Module ClientApi
                 t("alerts") = body
                 Dim cb = S(body("PushEvents"), "CallbackUrl")
                 If cb IsNot Nothing Then t("callbackUrl") = CallbackSite(cb)
+                SetPush(t, body("PushEvents"))
                 Return Json(200, Nothing)
             Case "GET /api/clientmappings"
                 Dim companies = ConsoleApi.S("companies").Where(Function(c) Not CBool(If(c("folder"), False)) AndAlso CStr(c("id")) <> CStr(t("partner")) AndAlso ConsoleApi.IsUnder(CStr(c("id")), CStr(t("partner"))))
@@ -271,9 +278,10 @@ Module ClientApi
                 Return Json(200, New JObject From {{"TaskIdentifier", Guid.NewGuid.ToString}})
             Case "POST /api/installparameter/adjustinstallerxmlurl"
                 Return Text(200, New Regex("-ecs\.").Replace(CStr(body), ".", 1)) ' the installer host redirects its ECS name
-            Case "GET /api/packagedefaults"
-                If t("packageDefaults") Is Nothing Then Return Text(404, "No package defaults")
-                Return Json(200, t("packageDefaults"))
+            Case "GET /api/packagedefaults" ' the partner's defaults until the plug-in saves its own
+                Dim defaults = If(t("packageDefaults"), ConsoleApi.Find("companies", CStr(t("partner")))?("packageDefaults"))
+                If defaults Is Nothing Then Return Text(404, "No package defaults")
+                Return Json(200, defaults)
             Case "PUT /api/packagedefaults"
                 t("packageDefaults") = body
                 Return Json(200, Nothing)
@@ -411,6 +419,28 @@ Module ClientApi
         If url Is Nothing Then Return Nothing
         Return Regex.Replace(url.Split("?"c)(0), "/Labtech/callback\.aspx$", "", RegexOptions.IgnoreCase).TrimEnd("/"c)
     End Function
+
+    ReadOnly PushModules As New Dictionary(Of String, String) From {{"EvtModules", "modules"}, {"EvtSVA", "sva"}, {"EvtRegistration", "registration"},
+        {"EvtSupaUpdateStatus", "supa-update-status"}, {"EvtAntivirus", "av"}, {"EvtAntiphishing", "aph"}, {"EvtFirewall", "fw"}, {"EvtAdvancedThreatControl", "avc"},
+        {"EvtUserControl", "uc"}, {"EvtDataProtection", "dp"}, {"EvtSvaLoad", "sva-load"}, {"EvtTaskStatus", "task-status"}, {"EvtExchangeMalware", "exchange-malware"},
+        {"EvtNetworkSandboxing", "network-sandboxing"}, {"EvtActiveDirectoryCloudIntegration", "adcloud"}, {"EvtExchangeUserCredentials", "exchange-user-credentials"},
+        {"EvtRansomwareMitigation", "ransomware-mitigation"}, {"EvtNetworkMonitor", "network-monitor"}, {"EvtAntiexploit", "antiexploit"}, {"EvtInstall", "install"},
+        {"EvtNewIncident", "new-incident"}, {"EvtHyperDetect", "hd"}}
+
+    ''' <summary>Sets the partner's push in the console API for the plug-in: its callback URL and token, and the modules it keeps alerts of (on
+    ''' while any is); a configuration without subscriptions (a new callback URL) changes only the URL and token.</summary>
+    Sub SetPush(t As JObject, pe As JToken)
+        If TryCast(pe, JObject) Is Nothing Then Return
+        Dim push = If(TryCast(ConsoleApi.S("push"), JObject), New JObject From {{"status", 0}, {"serviceType", "jsonRPC"}, {"subscribeToEventTypes", New JObject}})
+        push("serviceSettings") = New JObject From {{"url", pe("CallbackUrl")}, {"authorization", pe("AuthorizationHeader")}, {"requireValidSslCertificate", True}}
+        Dim subs = TryCast(pe("EventsSubscriptions"), JObject)
+        If subs IsNot Nothing Then
+            push("subscribeToEventTypes") = New JObject(PushModules.Select(Function(m) New JProperty(m.Value, CInt(If(subs(m.Key), 0)) <> 0)))
+            push("status") = If(push("subscribeToEventTypes").Values.Any(Function(v) CBool(v)), 1, 0)
+            push("subscribeToCompanies") = New JArray(t("partner"))
+        End If
+        ConsoleApi.S("push") = push
+    End Sub
 
     ''' <summary>A token of the auth service for calling the site: this service enrols there with the partner's console key.</summary>
     Function CallbackToken(t As JObject, site As String) As JObject

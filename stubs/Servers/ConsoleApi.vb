@@ -231,6 +231,7 @@ Module ConsoleApi
                 Dim ls = If(TryCast(p("licenseSubscription"), JObject), New JObject)
                 Dim lic As New JObject From {{"subscriptionType", If(ls("type"), 0)}, {"expiryDate", DateTime.UtcNow.AddYears(1).ToString("yyyy-MM-ddTHH:mm:ssZ")},
                     {"usedSlots", 0}, {"reservedSlots", 0}, {"totalSlots", Nothing}, {"assignedProductType", If(ls("assignedProductType"), 0)}}
+                lic("additionalProductTypes") = CompanyOf(parent)?("license")?("additionalProductTypes")?.DeepClone ' the product types the partner's licence offers
                 For Each f In ls.Properties.Where(Function(x) x.Name.StartsWith("manage"))
                     lic(f.Name) = f.Value
                 Next

@@ -32,12 +32,13 @@ Module PsaRelay
         Dim body = If(String.IsNullOrWhiteSpace(req.Body), New JObject, JToken.Parse(req.Body))
         SyncLock ConsoleApi.Gate
             If route = "POST /api/registration" Then Return Register(CType(body, JObject))
-            If reg Is Nothing Then Return Json(404, New JObject From {{"errors", New JArray("Unknown registration")}})
+            If reg Is Nothing AndAlso route.StartsWith("POST /api/companymappings") Then Return Json(404, New JObject From {{"errors", New JArray("Unknown registration")}})
             Dim credsOk = CredentialsOk(req.Header("ManageUrl"), req.Header("CompanyId"), req.Header("PublicKey"), req.Header("PrivateKey"))
             Select Case route
-                Case "GET /api/configuration"
-                    Dim billing = reg("DefaultBillingInfo")
-                    Dim ok = CBool(reg("AreCredentialsValid"))
+                Case "GET /api/configuration" ' before the panel registers: an empty, disabled configuration
+                    Dim billing = reg?("DefaultBillingInfo")
+                    Dim ok = reg IsNot Nothing AndAlso CBool(reg("AreCredentialsValid"))
+                    If reg Is Nothing Then reg = New JObject From {{"IsEnabled", False}, {"AgreementStatuses", 0}, {"NotifyMissingActiveAgreementViaTicket", False}}
                     Return Json(200, New JObject From {{"DefaultAgreementTypeId", billing?("DefaultAgreementTypeId")}, {"DefaultProductId", billing?("DefaultProductId")},
                         {"PublicKey", reg("PublicKey")}, {"IsEnabled", reg("IsEnabled")}, {"AreCredentialsValid", ok},
                         {"AvailableProducts", If(ok, Psa()("products"), New JArray)}, {"AvailableAgreementTypes", If(ok, Psa()("agreementTypes"), New JArray)},
@@ -66,10 +67,11 @@ Module PsaRelay
 
     ''' <summary>A new registration replaces the plug-in's earlier one (same callback URL and console).</summary>
     Function Register(dto As JObject) As HttpResponse
+        Dim old = Registrations.FirstOrDefault(Function(r) CStr(r("CallbackUrl")) = CStr(dto("CallbackUrl")) AndAlso CStr(r("GzServerAddress")) = CStr(dto("GzServerAddress")))
+        If String.IsNullOrEmpty(ConsoleApi.Str(dto, "PrivateKey")) Then dto("PrivateKey") = old?("PrivateKey") ' left blank: the stored one stays
         If {"Url", "ManageCompanyId", "PublicKey", "PrivateKey", "CallbackUrl"}.Any(Function(n) String.IsNullOrEmpty(ConsoleApi.Str(dto, n))) Then
             Return Json(400, New JObject From {{"errors", New JArray("Url, ManageCompanyId, PublicKey, PrivateKey and CallbackUrl are required")}})
         End If
-        Dim old = Registrations.FirstOrDefault(Function(r) CStr(r("CallbackUrl")) = CStr(dto("CallbackUrl")) AndAlso CStr(r("GzServerAddress")) = CStr(dto("GzServerAddress")))
         If old IsNot Nothing Then Registrations.Remove(old)
         dto("RegistrationId") = Guid.NewGuid.ToString
         dto("AreCredentialsValid") = CredentialsOk(CStr(dto("Url")), CStr(dto("ManageCompanyId")), CStr(dto("PublicKey")), CStr(dto("PrivateKey")))
