@@ -3,11 +3,13 @@ Imports SysaNex
 
 ' The client API stand-in (stubs/Servers, S2, started by test.sh) through the plug-in's own services: the tenant
 ' registration and its activation callback (77455) on the host stand-in's web host, the associations the plug-in
-' posts and looks up, and a computer event handled from the list the plug-in shows.
+' posts and looks up, a computer event handled from the list the plug-in shows, the dashboard's inventory options read
+' back, an alerts save setting the console's push, and the package defaults of a tenant that saved none.
 Public Class ClientApiTests
     Private Shared ReadOnly Host As ControlCenter.Host = ControlCenter.Host.FromConfig()
     Private Shared ReadOnly Web As ControlCenter.WebHost
     Const Northwind As String = "5f1a00000000000000000003", Fabrikam As String = "5f1a00000000000000000004", Contoso As String = "5f1a00000000000000000005"
+    Const Key As String = "ixr0stub4f9c2a7e5b1d8c3f6a0e9b2d7c4f1a85"
 
     Shared Sub New()
         Database.BuildDatabaseTables(Host)
@@ -17,7 +19,7 @@ Public Class ClientApiTests
             Web.Start(8443) ' config.RedirHostName's port
         Catch ex As Net.Sockets.SocketException ' taken by the console stand-in's web host: the same plug-in on the same database
         End Try
-        Setting("APIKEY", AesEncrypt(Host, "ixr0stub4f9c2a7e5b1d8c3f6a0e9b2d7c4f1a85"))
+        Setting("APIKEY", AesEncrypt(Host, Key))
         Setting("APIACCESSURL", AesEncrypt(Host, "https://bridatix-api.rmm.example/api"))
         Setting("CallbackUrl", "https://ltweb.rmm.example:8443/Labtech/callback.aspx")
         Database.setSQLValue(Host, "DELETE FROM plugin_ixrotix_gz_settings WHERE name IN ('AUTHAPIKEY1', 'AUTHAPIKEY2', 'AUTHGZAPIKEYHASH');" &
@@ -76,5 +78,39 @@ Public Class ClientApiTests
 
         Assert.Empty(events.LoadComputerEvents().Select($"EventId = {row("EventId")}"))
         Assert.Equal("5f1a00000000000000000303", New ComputerAssociationsService(Host).GetBridaTixComputerIdFromAssociation("3"))
+    End Sub
+
+    <Fact>
+    Public Sub InventorySyncOptions_SavedOnTheDashboard_ComeBackOnReload()
+        Register()
+        Using d As New frmDashboard(Host)
+            Dim run = Sub(name As String, args As Object()) GetType(frmDashboard).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d, args)
+            run("LoadSynchronizationSettings", Nothing)
+            d.RG_SyncInventoryLevel.SelectedIndex = 2 : d.RG_DestinationMoved.SelectedIndex = 0 : d.RG_AssociationMissing.SelectedIndex = 1
+            run("UpdateRMMITenant", {Key, "https://bridatix-api.rmm.example/api"})
+            d.RG_SyncInventoryLevel.SelectedIndex = 0 : d.RG_DestinationMoved.SelectedIndex = 1
+            run("LoadSynchronizationSettings", Nothing)
+            Assert.Equal({2, 0, 1}, {d.RG_SyncInventoryLevel.SelectedIndex, d.RG_DestinationMoved.SelectedIndex, d.RG_AssociationMissing.SelectedIndex})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AlertSettingsSave_SetsTheConsolePushTheAlertsPageLoads()
+        Register()
+        Dim repository As New PushSettingsRepository(Host)
+        Dim push = repository.GetPushEventsConfiguration(Key, "https://ltweb.rmm.example:8443/Labtech/callback.aspx?PluginID=76456&PluginData=PushEvent")
+        push.EventsSubscriptions = New PushEventsSubscriptionsDto With {.EvtAntivirus = PushEventSubscriptionType.Blocked}
+        Call New AlertsConfigurationService(Host, repository).ConfigureAlerts(New AlertsConfigurationDto With {.KeepHistoryDays = 7, .PushEvents = push})
+        Dim r = BridaTix_API.getPushEventSettings("https://bridatix-api.rmm.example/api", Key).result
+        Assert.Equal({1, push.CallbackUrl, push.AuthorizationHeader}, New Object() {r.status, r.serviceSettings.url, r.serviceSettings.authorization})
+        Assert.True(r.subscribeToEventTypes.av AndAlso Not r.subscribeToEventTypes.fw)
+    End Sub
+
+    <Fact>
+    Public Sub PackageDefaults_UntilThePluginSavesItsOwn_AreThePartners()
+        Register()
+        Dim package = CType(New PackageDefaultsService(Host).GetPackageDefaults(), PackageDetails.Create)
+        Assert.Equal({1, 1}, {package.modules.antimalware, package.modules.firewall})
+        Assert.Equal("en_US", package.language)
     End Sub
 End Class

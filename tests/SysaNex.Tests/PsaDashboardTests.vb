@@ -1,6 +1,7 @@
 Imports System.Reflection
 
-' PSA settings saved from the dashboard's PSA Settings panel reach the relay stand-in that test.sh starts.
+' PSA settings saved from the dashboard's PSA Settings panel reach the relay stand-in that test.sh starts; before that
+' the panel loads and validates credentials without a registration.
 <Collection("Server stand-ins")>
 Public Class PsaDashboardTests
     <Fact>
@@ -25,5 +26,15 @@ Public Class PsaDashboardTests
         Assert.Equal(New Integer?() {2, 11, 7}, {stored.DefaultAgreementTypeId, stored.DefaultProductId, stored.TicketPriorityId})
         Assert.Equal(AgreementStatusesDto.Active Or AgreementStatusesDto.Expired, stored.AgreementStatuses)
         Assert.True(stored.NotifyMissingActiveAgreementViaTicket)
+    End Sub
+
+    <Fact>
+    Public Sub PsaSettings_BeforeThePanelRegisters_LoadAndValidate()
+        Dim h = ConsoleApiTests.ConfiguredHost()
+        Database.setSQLValue(h, "DELETE FROM plugin_ixrotix_gz_settings WHERE name = 'MANAGE_REGISTRATIONID'", Nothing)
+        Dim psa As New CWManageService(h)
+        Dim config = psa.GetPluginConfiguration()
+        Assert.True(config.PluginStatus.IsInstalled AndAlso Not config.IsEnabled AndAlso Not config.AreCredentialsValid)
+        Assert.True(psa.CheckCredentials("psa.rmm.example", "ixrotix_partner", "Pub1icStandInKey", "Pr1vateStandInKey").IsSuccessful)
     End Sub
 End Class
