@@ -4,6 +4,8 @@
 ' alerts, events, logs. It calls back into the plug-in's callback page (the URL the plug-in sent with its tenant):
 ' 77455 tenant activation, 77458 endpoint-management tenant, 77457 execute commands; 77456 statistics and 78010 PSA
 ' mappings on request:   Servers.exe --callback statistics | --callback mappings <PSA company id> ...
+' The service admin sets the tenant's status (77455) or the endpoint-management tenant's (77458):
+'   Servers.exe --tenant-status | --em-status RdOnly|Active|Disabled|Uninstalled|NoIntegration
 Imports System.Text.RegularExpressions
 
 Module ClientApi
@@ -19,6 +21,10 @@ Module ClientApi
     Function Start(args As String()) As Func(Of HttpRequest, HttpResponse)
         Dim i = Array.IndexOf(args, "--callback")
         If i >= 0 Then Environment.Exit(AskPlugin(args.Skip(i + 1).TakeWhile(Function(a) Not a.StartsWith("--")).ToArray, Program.Arg(args, "--port", "443")))
+        For Each sw In {"--tenant-status", "--em-status"}.Where(Function(x) args.Contains(x))
+            Environment.Exit(PostSwitch($"https://{HostName}:{Program.Arg(args, "--port", "443")}/stub/callback", ConsoleApi.S("apiKeys")(0)("key").ToString,
+                New JObject From {{"kind", sw.Substring(2)}, {"ids", New JArray(Program.Arg(args, sw, ""))}}.ToString))
+        Next
         webPort = Program.Arg(args, "--web-port", webPort)
         Return AddressOf Handle
     End Function
@@ -241,10 +247,10 @@ Module ClientApi
                 If t("em") Is Nothing Then Return Text(404, "No endpoint-management tenant")
                 Return Json(200, t("em"))
             Case "POST /api/endpoints/tenant"
-                Dim status = StatusNames(CInt(body("IntegrationStatus")))
+                Dim status = If(S(t("em"), "IntegrationStatus"), StatusNames(CInt(body("IntegrationStatus")))) ' a status the service holds stays (--em-status)
                 t("em") = New JObject From {{"IntegrationId", If(t("em")?("IntegrationId"), CType(Guid.NewGuid.ToString, JToken))}, {"RmmApiUri", "https://" & HostName},
                     {"IntegrationStatus", status}, {"RmmApiAuthType", "AuthServerToken"}, {"SynchronizeEndpointSettings", body("SynchronizeEndpointSettings")}}
-                Activate(t, 77458, "emActivated", status)
+                Activate(t, 77458, "emActivated", status, True)
                 Return Json(200, Nothing)
             Case "PATCH /api/endpoints/tenant"
                 If t("em") Is Nothing Then Return Text(404, "No endpoint-management tenant")
@@ -292,6 +298,7 @@ Module ClientApi
                     Dim pkg = ConsoleApi.Find("packages", S(m, "PackageId"))
                     If pkg Is Nothing Then m.Remove() Else m("PackageName") = pkg("packageName")
                 Next
+                For Each a In Arr(t, "associations").ToList : ProvidePackages(t, CType(a, JObject), KeyOf(S(t("tenant"), "GzApiKey"))) : Next
                 Return Json(200, Nothing)
             Case "GET /api/packages"
                 Dim company = S(Association(t, Query(req, "clientid")), "BridaTixCompanyId")
@@ -380,15 +387,18 @@ Module ClientApi
         If b("PackageDefaults")?.Type = JTokenType.Object Then t("packageDefaults") = b("PackageDefaults")
         t("packageMappings") = If(TryCast(b("PackageMappings"), JArray), New JArray)
         t("alerts") = New JObject From {{"KeepHistoryDays", If(t("alerts")?("KeepHistoryDays"), CType(30, JToken))}, {"PushEvents", b("PushEvents")}}
-        Dim status = StatusNames(CInt(b("IntegrationStatus")))
+        Dim asked = StatusNames(CInt(b("IntegrationStatus")))
+        If t("tenantStatus") Is Nothing Then t("tenantStatus") = asked ' the first registration sets the status the service holds; then only its admin does (--tenant-status)
+        Dim status = CStr(t("tenantStatus"))
         t("status")("StopComputerSync") = status = "Disabled" OrElse status = "Uninstalled"
-        Activate(t, 77455, "activated", status)
+        Activate(t, 77455, "activated", status, asked = status) ' one asking for another status isn't answered (the plug-in would register again from the callback)
         Return Json(200, Nothing)
     End Function
 
-    ''' <summary>Confirms a registration through a callback (77455/77458), unless that status is on its way already (the plug-in registers again from it).</summary>
-    Sub Activate(t As JObject, pluginId As Integer, field As String, status As String)
-        If S(t, field & "Pending") = status Then Return
+    ''' <summary>Calls back (77455/77458) the status the service holds when it changed since the plug-in last confirmed one, or to confirm a
+    ''' registration; not while that status is on its way already (the plug-in registers again from it).</summary>
+    Sub Activate(t As JObject, pluginId As Integer, field As String, status As String, Optional confirm As Boolean = False)
+        If S(t, field & "Pending") = status OrElse (Not confirm AndAlso S(t, field) = status) Then Return
         t(field & "Pending") = status
         Later(Sub()
                   Dim r = CallPlugin(t, pluginId, status, "")
@@ -564,6 +574,7 @@ Module ClientApi
                     Arr(t, "associations").Add(New JObject From {{"Id", If(was?("Id"), CType(NextId(), JToken))}, {"RmmCompanyId", client}, {"BridaTixCompanyId", target},
                         {"CreatedDate", If(was?("CreatedDate"), CType(At(), JToken))}, {"LastModifiedDate", At()}, {"CreateGroups", m("CreateGroups")},
                         {"PackageConfiguration", If(config IsNot Nothing, CType(config, JToken), was?("PackageConfiguration"))}, {"FeaturesSyncMode", m("FeaturesSyncMode")}})
+                    ProvidePackages(t, Association(t, client), key)
                 End If
                 If before <> target Then Arr(t, "audit").Add(New JObject From {{"At", At()}, {"ClientId", client}, {"OriginalValue", before}, {"CurrentValue", target}})
             Catch ex As Exception
@@ -575,6 +586,51 @@ Module ClientApi
             {"AdminId", "0"}, {"StartTime", started}, {"EndTime", DateTime.UtcNow}, {"Result", If(errors.Count = 0, "Client mappings saved", String.Join("; ", errors))},
             {"Timestamp", DateTime.UtcNow}, {"GeneratedEvents", generated}, {"HandledEvents", 0}})
     End Function
+
+    ReadOnly PackageModules As New Dictionary(Of String, String) From {{"AdvancedThreatControl", "atc"}, {"AdvancedAntiExploit", "advancedAntiExploit"}, {"DeviceControl", "deviceControl"},
+        {"EdrSensor", "edrSensor"}, {"Encryption", "encryption"}, {"Firewall", "firewall"}, {"ContentControl", "contentControl"}, {"NetworkAttackDefense", "networkAttackDefense"},
+        {"PowerUser", "powerUser"}, {"PatchManagement", "patchManagement"}}
+
+    ''' <summary>A console package for a mapped client: modules, roles and settings from the client's product configuration, else from the package defaults.</summary>
+    Function NewPackage(t As JObject, a As JObject, company As String, name As String, groupId As String) As JObject
+        Dim conf = If(S(a, "PackageConfiguration") Is Nothing, Nothing, TryCast(JObject.Parse(S(a, "PackageConfiguration"))("ProductPackage"), JObject))
+        Dim defaults = TryCast(t("packageDefaults"), JObject)
+        Dim part = Function(n As String) If(TryCast(conf?(n), JObject), defaults)
+        Dim flag = Function(o As JObject, n As String) If(o?(n)?.Type = JTokenType.Boolean AndAlso CBool(o(n)), 1, 0)
+        Dim modules As New JObject From {{"antimalware", 1}}
+        For Each kv In PackageModules : modules(kv.Value) = flag(part("Modules"), kv.Key) : Next
+        Return New JObject From {{"companyId", company}, {"packageName", name}, {"description", name & " [made by the client API]"}, {"language", If(S(part("Settings"), "Language"), "en_US")},
+            {"modules", modules}, {"roles", New JObject From {{"exchange", flag(part("Roles"), "Exchange")}}}, {"settings", New JObject From {
+            {"removeCompetitors", flag(part("Settings"), "RemoveCompetitors")}, {"uninstallPassword", If(S(part("Settings"), "UninstallPassword"), "")}, {"customGroupId", groupId}}}}
+    End Function
+
+    ''' <summary>The service's side of a mapped client (client mappings saved, package mappings refreshed): with "Create Location based Groups"
+    ''' a console group and package for each of the client's locations, else one package for the client, each mapped; the company's existing
+    ''' packages are used where they fit, mappings to packages gone from the company are dropped.</summary>
+    Sub ProvidePackages(t As JObject, a As JObject, key As JObject)
+        Dim client = S(a, "RmmCompanyId"), company = S(a, "BridaTixCompanyId"), maps = Arr(t, "packageMappings")
+        Dim owned = ConsoleApi.S("packages").Where(Function(p) CStr(p("companyId")) = company).ToList
+        maps.Where(Function(m) S(m, "RmmCompanyId") = client AndAlso Not owned.Any(Function(p) CStr(p("id")) = S(m, "PackageId"))).ToList.ForEach(Sub(m) m.Remove())
+        If ConsoleApi.Find("companies", company) Is Nothing Then Return
+        Dim inv = If(TryCast(t("inventory"), JObject), New JObject)
+        Dim clientName = If(S(If(inv("Companies"), New JArray).FirstOrDefault(Function(c) S(c, "Id") = client), "Name"), client)
+        Dim targets = New List(Of JToken) From {New JObject From {{"Id", "0"}}}
+        If CBool(If(a("CreateGroups"), False)) Then targets = If(TryCast(inv("Groups"), JArray), Arr(t, "groups")).Where(Function(g) S(g, "CompanyId") = client).ToList
+        For Each target In targets
+            Dim location = S(target, "Id"), m = maps.FirstOrDefault(Function(x) S(x, "RmmCompanyId") = client AndAlso S(x, "RmmGroupId") = location)
+            If m IsNot Nothing Then m("PackageName") = owned.First(Function(p) CStr(p("id")) = S(m, "PackageId"))("packageName") : Continue For
+            Dim group = "", name = "Deployment Package - " & clientName & If(location = "0", "", "\" & S(target, "Name"))
+            If location <> "0" Then
+                Dim root = ConsoleApi.Children("groups", company).FirstOrDefault(Function(g) CStr(g("name")) = "Computers and Groups")
+                group = S(ConsoleApi.Children("groups", S(root, "id")).FirstOrDefault(Function(g) Same(S(g, "name"), S(target, "Name"))), "id")
+                If group Is Nothing Then group = CStr(ConsoleApi.Invoke("createCustomGroup", New JObject From {{"parentId", company}, {"groupName", target("Name")}}, key))
+            End If
+            Dim pkg = owned.FirstOrDefault(Function(p) If(S(p("settings"), "customGroupId"), "") = group OrElse CStr(p("packageName")) = name)
+            If pkg Is Nothing Then pkg = ConsoleApi.Find("packages", CStr(ConsoleApi.Invoke("createPackage", NewPackage(t, a, company, name, group), key)("records")(0)))
+            maps.Add(New JObject From {{"PackageId", pkg("id")}, {"PackageName", pkg("packageName")}, {"RmmCompanyId", client}, {"RmmGroupId", location},
+                {"Workstations", False}, {"Servers", False}, {"MacOS", False}, {"Linux", False}})
+        Next
+    End Sub
 
     ''' <summary>An agent's outcome: "state|company|group|hardware id" sets the install state and the computer's association.</summary>
     Function CommandResult(t As JObject, b As JObject) As HttpResponse
@@ -746,10 +802,27 @@ Module ClientApi
         Dim t As JObject = Nothing
         SyncLock Gate
             If Not Tenants.TryGetValue(CStr(key("companyId")), t) OrElse t("tenant") Is Nothing Then Return Text(404, "The plug-in has registered no tenant")
+            If S(body, "kind").EndsWith("-status") Then Return SetStatus(t, S(body, "kind"), CStr(body("ids")(0)))
         End SyncLock
         Dim r = If(S(body, "kind") = "statistics", CallPlugin(t, 77456, "statistics", ""),
                    CallPlugin(t, 78010, New JArray(body("ids").Select(Function(i) CInt(i))).ToString(Newtonsoft.Json.Formatting.None), ""))
         Return Text(If(r.Item1 = 0, 502, r.Item1), r.Item2)
+    End Function
+
+    ''' <summary>The service admin's action (--tenant-status / --em-status): the status the service holds for the tenant; a change is called back.</summary>
+    Function SetStatus(t As JObject, kind As String, name As String) As HttpResponse
+        Dim status = StatusNames.Values.FirstOrDefault(Function(n) Same(n, name))
+        If status Is Nothing Then Return Text(400, "Status: " & String.Join(" | ", StatusNames.Values))
+        If kind = "em-status" Then
+            If t("em") Is Nothing Then Return Text(404, "No endpoint-management tenant")
+            t("em")("IntegrationStatus") = status
+            Activate(t, 77458, "emActivated", status)
+        Else
+            t("tenantStatus") = status
+            t("status")("StopComputerSync") = status = "Disabled" OrElse status = "Uninstalled"
+            Activate(t, 77455, "activated", status)
+        End If
+        Return Text(200, $"{kind} {status}")
     End Function
 
     ''' <summary>Client side of --callback: statistics | mappings id...</summary>

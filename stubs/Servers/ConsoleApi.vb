@@ -378,6 +378,7 @@ Module ConsoleApi
     Function InventoryItem(e As JObject) As JObject
         Dim d = Pick(e, "label", "fqdn", "groupId", "isManaged", "machineType", "operatingSystemVersion", "ip", "macs", "ssid", "managedWithBest", "managedExchangeServer", "managedRelay")
         d("policy") = PolicyRef(e)
+        d("macs") = String.Join(",", e("macs").Values(Of String)) ' one string here (getNetworkInventoryItems_Details.macs), a list in getEndpointsList
         Return New JObject From {{"id", e("id")}, {"name", e("name")}, {"type", If(CStr(e("kind")) = "virtualMachines", 6, 5)},
             {"parentId", e("groupId")}, {"companyId", CompanyOf(CStr(e("id")))("id")}, {"details", d}}
     End Function
@@ -451,8 +452,13 @@ Module ConsoleApi
             ev("file_path") = "C:\Users\Public\Downloads\eicar.com" : ev("final_status") = "quarantined"
             ev("hash") = "275a021bbfb6489e54d471899f7db9d1663fc695ec2fe2a2c4538aabf651fd0f"
         End If
+        Dim found As String = Nothing ' what the endpoint's module detected (the push fields iCallback reads of it)
+        If Detections.TryGetValue([module], found) Then ev.Merge(JObject.Parse(found.Replace("{id}", NewId()).Replace("{user}", CStr(e("name")).ToLowerInvariant)))
         For Each f In If(TryCast(body("fields"), JObject), New JObject).Properties
             ev(f.Name) = f.Value
+        Next
+        For Each n In {"attack_types", "att_ck_id", "filePaths", "fileSizes", "remediationActions"}.Where(Function(x) ev(x)?.Type = JTokenType.String)
+            ev(n) = New JArray(CStr(ev(n)).Split(","c)) ' field=a,b
         Next
         If [module] = "av" Then
             e("malwareStatus") = New JObject From {{"detection", True}, {"infected", Not {"quarantined", "deleted", "disinfected"}.Contains(CStr(ev("final_status")))}}
@@ -464,6 +470,17 @@ Module ConsoleApi
         Push(ev)
         Return ev
     End Function
+
+    ReadOnly Detections As New Dictionary(Of String, String) From {
+        {"hd", "{malware_name:'Gen:Heur.Script.Dropper',malware_type:'file',attack_type:'targeted attack',is_fileless_attack:0,file_path:'C:\\Users\\{user}\\Downloads\\invoice.js'," &
+            "hash:'9f86d081884c7d659a2feaa0c55ad015a3bf4f1b2b0b822cd15d6c15b0f00a08',command_line_parameters:'invoice.js',process_info_path:'C:\\Windows\\System32\\wscript.exe'," &
+            "process_info_command_line:'wscript.exe invoice.js',final_status:'quarantined',detection_level:'normal',user:{id:'1001',sid:'S-1-5-21-1004336348-1177238915-1001',name:'{user}'}}"},
+        {"new-incident", "{incident_id:'{id}',attack_entry:'powershell.exe',detection_name:'Suspicious PowerShell download',attack_types:['Execution','Command and Control']," &
+            "severity:'high',severity_score:80,main_action:'reported',file_name:'stage.ps1',file_path:'C:\\Users\\{user}\\AppData\\Local\\Temp\\stage.ps1',file_hash_md5:'0cc175b9c0f1b6a831c399e269772661'," &
+            "file_hash_sha256:'ca978112ca1bbdcafac231b39a23dc4da786eff8147c4e72b9807785afee48bb',url:'http://downloads.example.net/stage.ps1',port:80,protocol:'TCP',source_ip:'10.10.1.50'," &
+            "process_path:'C:\\Windows\\System32\\WindowsPowerShell\\v1.0\\powershell.exe',process_command_line:'powershell.exe -nop -w hidden -f stage.ps1',parent_process_path:'C:\\Windows\\explorer.exe'," &
+            "parent_process_pid:4312,att_ck_id:['T1059.001','T1105'],username:'{user}',user_sid:'S-1-5-21-1004336348-1177238915-1001'}"},
+        {"network-sandboxing", "{threatType:'Ransomware',filePaths:['C:\\Users\\{user}\\Downloads\\report.docm'],fileSizes:['48128'],remediationActions:['quarantine']}"}}
 
     ''' <summary>A newly installed agent (hardware id; fields name, groupId or companyId, macs, ip, os) joins the inventory, managed with its company's policy.</summary>
     Function Enrol(hardwareId As String, f As JObject, key As JObject) As JObject

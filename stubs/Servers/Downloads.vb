@@ -44,12 +44,23 @@ Module Downloads
         End If
         If xml Is Nothing Then Return New HttpResponse(404, "Not found", "text/plain")
         Dim name = m.Groups(2).Value
+        If req.Method = "POST" AndAlso name = "endpoints" Then Return Enrolled(m.Groups(1).Value, JObject.Parse(req.Body))
         Select Case True
             Case name = "installer.xml", name.EndsWith(".dmg") : Return Served("installer.xml", Encoding.UTF8.GetBytes(xml))
             Case name = "setup_downloader.tar" : Return Served(name, Tar("installer", Encoding.UTF8.GetBytes(xml)))
             Case name.StartsWith("setupdownloader_") : Return Served(name, Placeholder(name))
         End Select
         Return New HttpResponse(404, "Not found", "text/plain")
+    End Function
+
+    ''' <summary>An agent installed from the package (its registration URL) joins the console's inventory as "--event <hardware id> install" does: hardwareId, name, groupId, os.</summary>
+    Function Enrolled(packageId As String, b As JObject) As HttpResponse
+        SyncLock ConsoleApi.Gate
+            Dim company = CStr(ConsoleApi.Find("packages", packageId)("companyId"))
+            Dim key = CType(ConsoleApi.S("apiKeys").First(Function(k) ConsoleApi.IsUnder(company, CStr(k("companyId")))), JObject)
+            Dim ev = ConsoleApi.Report(New JObject From {{"endpoint", b("hardwareId")}, {"module", "install"}, {"fields", ConsoleApi.Pick(b, "name", "groupId", "os")}}, key)
+            Return New HttpResponse(200, ev.ToString(Newtonsoft.Json.Formatting.None))
+        End SyncLock
     End Function
 
     ''' <summary>The package's company and group, its modules as features, and the options the agent edits.</summary>
@@ -62,6 +73,7 @@ Module Downloads
         Dim opt = Function(n As String, var As String, v As Integer) New XElement(n, New XAttribute("var", var), v)
         Return New XElement("config",
             New XElement("packageName", CStr(pkg("packageName"))), New XElement("companyId", companyId), New XElement("groupId", groupId),
+            New XElement("registrationUrl", $"https://install.cloud.vendor.example/Packages/{pkg("id")}/endpoints"),
             opt("forceResumeAfterReboot", "ForceResumeAfterReboot", 0), opt("rebootIfNeeded", "RebootIfNeeded", 0),
             opt("skipRemOtherProducts", "SkipCompetitors", If(removeCompetitors, 0, 1)), opt("keepsettings", "KeepSettings", 1),
             New XElement("competitorRemoval", New XElement("execute", New XAttribute("mode", If(removeCompetitors, "always", "never")))),

@@ -3,7 +3,8 @@
 ' hardware id, reboot needed, competitor products, pending challenge) and answers the switches the plug-ins use, with the
 ' output formats and exit codes they parse. "-runInstaller"/"-runSetupDownloader" take company and
 ' group from the installer XML (elements companyId, groupId) and the features from its <feature>
-' elements (text or @name), unless -coreInstall is given.
+' elements (text or @name), unless -coreInstall is given; the installed agent then joins the console's inventory at the
+' XML's registrationUrl.
 Imports System.Web.Script.Serialization
 
 Public Module Tool
@@ -116,10 +117,23 @@ Public Module Tool
                                    Select(Function(e) If(e.Attribute("name")?.Value, e.Value).Trim()).Where(Function(f) f <> "")))
             If S("hardware") = "" Then State("hardware") = Guid.NewGuid().ToString("N").Substring(0, 24)
             State("installed") = "1"
+            If text("registrationUrl") <> "" Then Register(text("registrationUrl"))
         End If
         Console.Write(DetectLine())
         Return code
     End Function
+
+    ''' <summary>The installed agent joins its company's inventory in the console (hardware id, group, name: state "name" or the machine's).</summary>
+    Private Sub Register(url As String)
+        Try
+            Using wc As New Net.WebClient()
+                wc.Headers("Content-Type") = "application/json"
+                wc.UploadString(url, New JavaScriptSerializer().Serialize(New Dictionary(Of String, String) From {{"hardwareId", S("hardware")}, {"groupId", S("group")},
+                    {"name", If(S("name") <> "", S("name"), Environment.MachineName)}, {"os", Environment.OSVersion.VersionString}}))
+            End Using
+        Catch ex As Net.WebException ' the product is installed; it joins the console when it next reaches it (not here)
+        End Try
+    End Sub
 
     ''' <summary>-authToken t -certificate c -executionTime time, after -getchallenge t: 0 when allowed, else the exit code.</summary>
     Private Function Authorize(o As Dictionary(Of String, List(Of String))) As Integer
