@@ -579,6 +579,7 @@ Module ClientApi
                 If before <> target Then Arr(t, "audit").Add(New JObject From {{"At", At()}, {"ClientId", client}, {"OriginalValue", before}, {"CurrentValue", target}})
             Catch ex As Exception
                 errors.Add($"{client}: {ex.Message.Split("|"c).Last}")
+                Console.WriteLine($"client mapping {client}: {ex}")
             End Try
         Next
         Dim generated = Refresh(t)
@@ -596,7 +597,7 @@ Module ClientApi
         Dim conf = If(S(a, "PackageConfiguration") Is Nothing, Nothing, TryCast(JObject.Parse(S(a, "PackageConfiguration"))("ProductPackage"), JObject))
         Dim defaults = TryCast(t("packageDefaults"), JObject)
         Dim part = Function(n As String) If(TryCast(conf?(n), JObject), defaults)
-        Dim flag = Function(o As JObject, n As String) If(o?(n)?.Type = JTokenType.Boolean AndAlso CBool(o(n)), 1, 0)
+        Dim flag = Function(o As JObject, n As String) If(CStr(o?(n)) = "True", 1, 0)
         Dim modules As New JObject From {{"antimalware", 1}}
         For Each kv In PackageModules : modules(kv.Value) = flag(part("Modules"), kv.Key) : Next
         Return New JObject From {{"companyId", company}, {"packageName", name}, {"description", name & " [made by the client API]"}, {"language", If(S(part("Settings"), "Language"), "en_US")},
