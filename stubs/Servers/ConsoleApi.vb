@@ -457,7 +457,7 @@ Module ConsoleApi
         For Each f In If(TryCast(body("fields"), JObject), New JObject).Properties
             ev(f.Name) = f.Value
         Next
-        For Each n In {"attack_types", "att_ck_id", "filePaths", "fileSizes", "remediationActions"}.Where(Function(x) ev(x)?.Type = JTokenType.String)
+        For Each n In {"attack_types", "att_ck_id", "filePaths", "fileSizes", "remediationActions"}.Where(Function(x) ev(x) IsNot Nothing AndAlso ev(x).Type = JTokenType.String)
             ev(n) = New JArray(CStr(ev(n)).Split(","c)) ' field=a,b
         Next
         If [module] = "av" Then

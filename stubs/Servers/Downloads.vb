@@ -57,7 +57,7 @@ Module Downloads
     Function Enrolled(packageId As String, b As JObject) As HttpResponse
         SyncLock ConsoleApi.Gate
             Dim company = CStr(ConsoleApi.Find("packages", packageId)("companyId"))
-            Dim key = CType(ConsoleApi.S("apiKeys").First(Function(k) ConsoleApi.IsUnder(company, CStr(k("companyId")))), JObject)
+            Dim key = CType(ConsoleApi.S("apiKeys").FirstOrDefault(Function(k) ConsoleApi.IsUnder(company, CStr(k("companyId")))), JObject)
             Dim ev = ConsoleApi.Report(New JObject From {{"endpoint", b("hardwareId")}, {"module", "install"}, {"fields", ConsoleApi.Pick(b, "name", "groupId", "os")}}, key)
             Return New HttpResponse(200, ev.ToString(Newtonsoft.Json.Formatting.None))
         End SyncLock
