@@ -3,7 +3,7 @@ Imports SysaNex
 
 ' The client API stand-in (stubs/Servers, S2, started by test.sh) through the plug-in's own services: the tenant
 ' registration and its activation callback (77455) on the host stand-in's web host, the associations the plug-in
-' posts and looks up, and a computer event handled from the list the plug-in shows.
+' posts and looks up, a computer event handled from the list the plug-in shows, and the package mappings refreshed.
 Public Class ClientApiTests
     Private Shared ReadOnly Host As ControlCenter.Host = ControlCenter.Host.FromConfig()
     Private Shared ReadOnly Web As ControlCenter.WebHost
@@ -58,6 +58,15 @@ Public Class ClientApiTests
         Dim computers As New ComputerAssociationsService(Host)
         Assert.Equal("5f1a00000000000000000304", computers.GetBridaTixComputerIdFromAssociation("4"))
         Assert.Equal("4", computers.GetRmmComputerIdFromAssociation("5f1a00000000000000000304"))
+    End Sub
+
+    ''' <summary>The deployment settings dialog's package: after "Refresh Package Cache" the mapped client has its company's console package.</summary>
+    <Fact>
+    Public Sub PackageMappingsRefresh_GivesAMappedClientItsCompanysPackage()
+        Register()
+        Dim packages As New PackagesService(Host, "", "")
+        packages.RefreshPackageMappings(New DevExpress.XtraSplashScreen.SplashScreenManager(Nothing, Nothing, False, False))
+        Assert.Equal("5f1a00000000000000000401", packages.GetCurrentPackageId("1", "1"))
     End Sub
 
     <Fact>
