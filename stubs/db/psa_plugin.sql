@@ -10,6 +10,10 @@ CREATE TABLE IF NOT EXISTS `plugin_cw_clientmapping` (
   `CWCompanyRecID` INT NOT NULL,
   `ClientID`       INT NOT NULL
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb3;
+CREATE TABLE IF NOT EXISTS `plugin_cw_ignoredentities` (
+  `CWTargetRecID` INT NOT NULL,
+  `TargetType`    INT NOT NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb3;
 INSERT INTO `plugin_cw_config` (`configName`, `configValue`) VALUES
   ('plugin_cw_sychronizationclients', 'True'), ('plugin_cw_url', 'psa.rmm.example'),
   ('plugin_cw_integratorcompanyid', 'ixrotix_partner');

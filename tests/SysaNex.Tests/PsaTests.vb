@@ -33,7 +33,6 @@ Public Class PsaTests
     <Fact>
     Public Sub ManageToAutomateMapping_AnswersOnlyTheAskedCompanies()
         Dim h = ControlCenter.Host.FromConfig()
-        Database.setSQLValue(h, "CREATE TABLE IF NOT EXISTS plugin_cw_ignoredentities (CWTargetRecID INT NOT NULL, TargetType INT NOT NULL)")
         Assert.Equal({New KeyValuePair(Of Integer, Integer)(250, 1)}, New CWManageService(h).GetManageToAutomateMapping({250}))
     End Sub
 End Class

@@ -79,7 +79,9 @@ Public Class AgentHost
         Return ids
     End Function
 
+    ''' <summary>Checks in (the computer's LastContact, as the host's agent reports it) and runs its pending commands.</summary>
     Public Sub PollOnce()
+        Exec("UPDATE computers SET LastContact = NOW() WHERE ComputerID = @p0", ComputerID)
         For Each id In PendingCommands()
             RunQueued(id)
         Next
