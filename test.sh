@@ -7,6 +7,6 @@ export MONO_IOMAP=all
 export windir=${windir:-/tmp/ltwindows}; mkdir -p "$windir/Temp"
 dotnet build Enterprise.sln -nologo -v q
 # The tests start from fresh server stand-ins and a freshly built `labtech` database.
-bash stubs/Servers/start.sh --restart
+bash stubs/Servers/start.sh --reset
 bash stubs/db/start.sh --reset
 xvfb-run -a dotnet test Enterprise.sln --no-build -nologo

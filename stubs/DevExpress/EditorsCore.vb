@@ -105,12 +105,13 @@ Namespace Global.DevExpress.XtraEditors
     Protected Overrides Sub OnGotFocus(e As EventArgs)
       MyBase.OnGotFocus(e) : Inner?.Focus()
     End Sub
-    ''' <summary>Values are equal when Equals says so or, across number types, when their text is equal.</summary>
+    ''' <summary>Values are equal when Equals says so or, across number types (an enum as its number), when their text is equal.</summary>
     Friend Shared Function Same(a As Object, b As Object) As Boolean
       If a Is Nothing OrElse b Is Nothing OrElse TypeOf a Is DBNull OrElse TypeOf b Is DBNull Then Return (a Is Nothing OrElse TypeOf a Is DBNull) AndAlso (b Is Nothing OrElse TypeOf b Is DBNull)
       If a.Equals(b) Then Return True
       If Not TypeOf a Is IConvertible OrElse Not TypeOf b Is IConvertible OrElse TypeOf a Is Boolean OrElse TypeOf b Is Boolean Then Return False
-      Return a.ToString() = b.ToString()
+      Dim text = Function(x As Object) If(TypeOf x Is [Enum], Convert.ToInt64(x).ToString(), x.ToString())
+      Return text(a) = text(b)
     End Function
   End Class
 

@@ -82,7 +82,13 @@ Namespace Global.DevExpress.XtraNavBar
         Return _expanded
       End Get
       Set(v As Boolean)
-        _expanded = v : Owner?.PerformLayout()
+        _expanded = v
+        ' A navigation pane (with no explorer-bar view set over it) shows the links of one group: the last expanded.
+        If v AndAlso Owner?.PaintStyleKind = NavBarViewKind.NavigationPane AndAlso Owner.View Is Nothing Then
+          Owner.ActiveGroup = Me
+          For Each g In Owner.Groups.Where(Function(x) x IsNot Me) : g._expanded = False : Next
+        End If
+        Owner?.PerformLayout()
       End Set
     End Property
     Public Property Visible As Boolean

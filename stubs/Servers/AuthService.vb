@@ -5,7 +5,7 @@ Imports System.Security.Cryptography
 
 Module AuthService
     Public Signer As RSA
-    ReadOnly Tenants As New List(Of JObject)
+    Friend ReadOnly Tenants As New List(Of JObject)
     ReadOnly Gate As Object = ConsoleApi.Gate
     ReadOnly Rng As New RNGCryptoServiceProvider
 

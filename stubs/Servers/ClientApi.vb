@@ -1,5 +1,5 @@
 ' Stand-in of S2, the client API the plug-in reaches at its CWStubUrl (https://cwautomate-api.rmm.example): one state
-' per partner (the console company named by the auth-service token), kept in memory: tenant, inventory, computers,
+' per partner (the console company named by the auth-service token), kept in the servers' state: tenant, inventory, computers,
 ' company and computer associations, exclusions, install states, package defaults and mappings, deployment infos,
 ' alerts, events, logs. It calls back into the plug-in's callback page (the URL the plug-in sent with its tenant):
 ' 77455 tenant activation, 77458 endpoint-management tenant, 77457 execute commands; 77456 statistics and 78010 PSA
@@ -10,9 +10,9 @@ Imports System.Text.RegularExpressions
 
 Module ClientApi
     Public Const HostName As String = "cwautomate-api.rmm.example"
-    ReadOnly Tenants As New Dictionary(Of String, JObject)
+    Friend ReadOnly Tenants As New Dictionary(Of String, JObject)
     ReadOnly Gate As Object = ConsoleApi.Gate
-    Dim lastId As Integer
+    Friend lastId As Integer
     Dim webPort As String = "8443"
     ReadOnly StatusNames As New Dictionary(Of Integer, String) From {{0, "RdOnly"}, {1, "Active"}, {2, "Disabled"}, {3, "Uninstalled"}, {-1, "NoIntegration"}}
     Const ActAuto = 1, ActManual = 2, ActIgnore = 3
@@ -590,8 +590,13 @@ Module ClientApi
             Try
                 If target = "-2" Then
                     Dim lic = ConsoleApi.Find("companies", CStr(key("companyId")))("license")
-                    target = CStr(ConsoleApi.Invoke("createCompany", New JObject From {{"type", 1}, {"name", S(m, "Name")},
+                    Dim create = Function(name As String) CStr(ConsoleApi.Invoke("createCompany", New JObject From {{"type", 1}, {"name", name},
                         {"licenseSubscription", New JObject From {{"type", lic("subscriptionType")}, {"assignedProductType", lic("assignedProductType")}}}}, key))
+                    Try
+                        target = create(S(m, "Name"))
+                    Catch ex As RpcError When ex.Message.Contains("Name already exists") ' retried as the plug-in's own creation does
+                        target = create(S(m, "Name") & "_" & AuthService.Secret(3))
+                    End Try
                 End If
                 If target <> "-1" AndAlso target <> "-3" AndAlso (ConsoleApi.Find("companies", target) Is Nothing OrElse Not ConsoleApi.IsUnder(target, CStr(key("companyId")))) Then
                     Throw New Exception($"Company {target} not found")

@@ -1,7 +1,9 @@
 ' Stand-in of the outside HTTPS servers the plug-ins call, one listener on 127.0.0.1:443 (TcpListener + SslStream)
 ' telling them apart by the Host header: the console JSON-RPC API (ConsoleApi), the authorization service
 ' (AuthService), the PSA relay (PsaRelay), the download server and the cloud installer host (Downloads). Run with mono:
-'   Servers.exe [--data seed.json] [--cert server.pfx] [--port 443] [--tool-dir <RMM tool stand-in build>]
+'   Servers.exe [--data seed.json] [--state <file>] [--cert server.pfx] [--port 443] [--tool-dir <RMM tool stand-in build>]
+' Their state outlives a restart, as a real service's does: written to the state file (default state.json beside
+' Servers.exe) after each request and read back on start; without that file they start from seed.json.
 '   Servers.exe --event <endpoint id|name|hardware id> <module> [field=value ...]   (an endpoint reports an event)
 Imports System.Net.Security
 Imports System.Net.Sockets
@@ -31,6 +33,7 @@ End Class
 Module Program
     ReadOnly Routes As New Dictionary(Of String, Func(Of HttpRequest, HttpResponse))(StringComparer.OrdinalIgnoreCase)
     Const ApiHost As String = "bridatix-api.rmm.example"
+    Dim stateFile As String
 
     Function Arg(args As String(), name As String, def As String) As String
         Dim i = Array.IndexOf(args, name)
@@ -45,6 +48,8 @@ Module Program
         ConsoleApi.Load(Arg(args, "--data", Path.Combine(baseDir, "seed.json")))
         Routes(ApiHost) = AddressOf ConsoleApi.Handle
         Routes(ClientApi.HostName) = ClientApi.Start(args)
+        stateFile = Arg(args, "--state", Path.Combine(baseDir, "state.json"))
+        If File.Exists(stateFile) Then LoadState(JObject.Parse(File.ReadAllText(stateFile)))
         Dim cert As New X509Certificate2(Arg(args, "--cert", "/etc/ixrotix-stubs/server.pfx"), "")
         AuthService.Signer = CType(cert.PrivateKey, Security.Cryptography.RSA)
         For Each h In {"authorization-service.rmm.example", "authorization-service.vendor.example", "authorization-service.rmm.ixrotix.com"}
@@ -79,6 +84,7 @@ Module Program
                     resp = New HttpResponse(500, ex.ToString, "text/plain")
                 End Try
                 Console.WriteLine($"{req.Method} https://{req.Host}{req.Path} -> {resp.Status}")
+                SaveState()
                 Dim body = resp.Data
                 Dim head = $"HTTP/1.1 {resp.Status} {If(resp.Status < 400, "OK", "Error")}{vbCrLf}Content-Type: {resp.ContentType}{vbCrLf}" &
                            $"Content-Length: {body.Length}{vbCrLf}Connection: close{vbCrLf}{vbCrLf}"
@@ -91,6 +97,26 @@ Module Program
         Finally
             client.Close()
         End Try
+    End Sub
+
+    Sub SaveState()
+        SyncLock ConsoleApi.Gate
+            Dim o As New JObject From {{"console", ConsoleApi.S.DeepClone()}, {"client", JObject.FromObject(ClientApi.Tenants)}, {"lastId", ClientApi.lastId},
+                {"auth", New JArray(AuthService.Tenants.Select(Function(t) t.DeepClone()))}, {"psa", New JArray(PsaRelay.Registrations.Select(Function(r) r.DeepClone()))}}
+            File.WriteAllText(stateFile & ".part", o.ToString(Newtonsoft.Json.Formatting.None))
+            If File.Exists(stateFile) Then File.Delete(stateFile)
+            File.Move(stateFile & ".part", stateFile)
+        End SyncLock
+    End Sub
+
+    Sub LoadState(o As JObject)
+        ConsoleApi.S = CType(o("console"), JObject)
+        For Each p In CType(o("client"), JObject).Properties
+            ClientApi.Tenants(p.Name) = CType(p.Value.DeepClone(), JObject)
+        Next
+        ClientApi.lastId = CInt(o("lastId"))
+        AuthService.Tenants.AddRange(o("auth").Select(Function(t) CType(t.DeepClone(), JObject)))
+        PsaRelay.Registrations.AddRange(o("psa").Select(Function(r) CType(r.DeepClone(), JObject)))
     End Sub
 
     Function ReadLine(s As Stream) As String

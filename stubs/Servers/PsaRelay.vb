@@ -4,7 +4,7 @@
 ' presence callback 77454.
 Module PsaRelay
     Const Address As String = "https://cwpsa.rmm.example"
-    ReadOnly Registrations As New List(Of JObject)
+    Friend ReadOnly Registrations As New List(Of JObject)
 
     Function Psa() As JObject
         Return CType(ConsoleApi.S("psa"), JObject)

@@ -97,7 +97,10 @@ Public Class HandlersTests
     <Fact>
     Public Sub ClientSubscriptions_ListTheMappedClientOfTheProductType()
         Database.setSQLValue(H, "REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '5f1a00000000000000000003', 0, NOW())", Nothing)
-        OnDashboardPage(Function(d) d.XTP_ClientAddons, Sub(d) Assert.Equal("Northwind Dental", d.GV_ClientSubscriptions.GetRowCellValue(0, "Name")))
+        OnDashboardPage(Function(d) d.XTP_ClientAddons, Sub(d)
+                                                             Assert.Equal("Endpoint Security", d.lueProductType.Text) ' the product type the page filters by
+                                                             Assert.Equal("Northwind Dental", d.GV_ClientSubscriptions.GetRowCellValue(0, "Name"))
+                                                         End Sub)
     End Sub
 
     <Fact>
