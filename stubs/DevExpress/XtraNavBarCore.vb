@@ -84,7 +84,7 @@ Namespace Global.DevExpress.XtraNavBar
       Set(v As Boolean)
         _expanded = v
         ' A navigation pane (with no explorer-bar view set over it) shows the links of one group: the last expanded.
-        If v AndAlso Owner?.PaintStyleKind = NavBarViewKind.NavigationPane AndAlso Owner.View Is Nothing Then
+        If v AndAlso Owner IsNot Nothing AndAlso Owner.PaintStyleKind = NavBarViewKind.NavigationPane AndAlso Owner.View Is Nothing Then
           Owner.ActiveGroup = Me
           For Each g In Owner.Groups.Where(Function(x) x IsNot Me) : g._expanded = False : Next
         End If
