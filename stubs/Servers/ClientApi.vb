@@ -614,7 +614,6 @@ Module ClientApi
                 If before <> target Then Arr(t, "audit").Add(New JObject From {{"At", At()}, {"ClientId", client}, {"OriginalValue", before}, {"CurrentValue", target}})
             Catch ex As Exception
                 errors.Add($"{client}: {ex.Message.Split("|"c).Last}")
-                Console.WriteLine($"client mapping {client}: {ex}")
             End Try
         Next
         Dim generated = Refresh(t)

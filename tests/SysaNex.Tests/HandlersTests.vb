@@ -31,22 +31,16 @@ Public Class HandlersTests
 
     ''' <summary>Opens the dashboard on a page with the plug-in's own tables as the source (RMM unification off).</summary>
     Private Shared Sub OnDashboardPage(page As Func(Of frmDashboard, DevExpress.XtraTab.XtraTabPage), test As Action(Of frmDashboard))
-        WithoutRmmUnification(Sub()
-                                  Using d As New frmDashboard(H)
-                                      d.Show()
-                                      WaitUntil(Function() Not d.BW.IsBusy)
-                                      d.XTC.SelectedTabPage = page(d)
-                                      WaitUntil(Function() Not d.BW.IsBusy AndAlso d.GV_AutoDeployment.RowCount + d.GV_ClientMapping.RowCount + d.GV_ClientSubscriptions.RowCount > 0)
-                                      test(d)
-                                  End Using
-                              End Sub)
-    End Sub
-
-    Private Shared Sub WithoutRmmUnification(test As Action)
         Dim rmm = Value("SELECT value FROM plugin_ixrotix_gz_settings WHERE name = 'UseRmmIntegration'")
         Database.setSQLValue(H, "UPDATE plugin_ixrotix_gz_settings SET value = '0' WHERE name = 'UseRmmIntegration'", Nothing)
         Try
-            test()
+            Using d As New frmDashboard(H)
+                d.Show()
+                WaitUntil(Function() Not d.BW.IsBusy)
+                d.XTC.SelectedTabPage = page(d)
+                WaitUntil(Function() Not d.BW.IsBusy AndAlso d.GV_AutoDeployment.RowCount + d.GV_ClientMapping.RowCount + d.GV_ClientSubscriptions.RowCount > 0)
+                test(d)
+            End Using
         Finally
             Database.setSQLValue(H, "UPDATE plugin_ixrotix_gz_settings SET value = @v WHERE name = 'UseRmmIntegration'", New List(Of IQueryParameter) From {New QueryParameter("@v", rmm)})
         End Try
