@@ -9,4 +9,6 @@ dotnet build Enterprise.sln -nologo -v q
 # The tests start from fresh server stand-ins and a freshly built `labtech` database.
 bash stubs/Servers/start.sh --reset
 bash stubs/db/start.sh --reset
+# When they end, the servers' state and the database are left as seeded, so start.sh starts from the seed.
+trap 'bash stubs/Servers/start.sh --reset; bash stubs/db/start.sh --reset' EXIT
 xvfb-run -a dotnet test Enterprise.sln --no-build -nologo

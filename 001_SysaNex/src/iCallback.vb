@@ -369,7 +369,7 @@ Public Class iCallback
                                         New QueryParameter("@port", CStr(item.port)),
                                         New QueryParameter("@protocol", item.protocol),
                                         New QueryParameter("@sourceIp", item.source_ip),
-                                        New QueryParameter("@processPID", item.process_path),
+                                        New QueryParameter("@processPID", item.process_pid),
                                         New QueryParameter("@processPath", item.process_path),
                                         New QueryParameter("@processCommandLine", item.process_command_line),
                                         New QueryParameter("@parentProcessPath", item.parent_process_path),

@@ -53,7 +53,7 @@ Public Class iFunction_getInstallParams
         Dim Computer As ComputerInfo = objHost.GetComputer(CInt(parameter1))
 
         ' Encoded so the parameters survive being placed on a script command line.
-        Dim installParams As String = HttpUtility.UrlEncode(getGZInstallParams(objHost, _ACCESSURL, _APIKEY, Computer, False, Nothing))
+        Dim installParams As String = HttpUtility.UrlEncode(getGZInstallParams(objHost, _ACCESSURL, _APIKEY, Computer, False, New List(Of String)))
 
         Try
             addUserVar("@IxrotixInstallParams@", installParams, userVariables, 0)

@@ -59,7 +59,10 @@ Public Class Host
     End Function
 
     Public Function ParameterizedScalarQuery(query As IParameterizedQuery) As Object Implements IDatabaseAccess.ParameterizedScalarQuery
-        Return Run(query, Function(cmd) cmd.ExecuteScalar())
+        Return Run(query, Function(cmd)
+                              Dim value = cmd.ExecuteScalar()
+                              Return If(value Is DBNull.Value, Nothing, value) ' a NULL column reads as Nothing, as the plug-ins test it
+                          End Function)
     End Function
 
     Public Function ParameterizedNonQuery(query As IParameterizedQuery) As Integer Implements IDatabaseAccess.ParameterizedNonQuery

@@ -225,6 +225,8 @@ Namespace Global.DevExpress.XtraEditors
     End Property
     Public Overrides Property EditValue As Object
       Get
+        Dim d As Decimal
+        If TypeOf MyBase.EditValue Is String Then Return If(Decimal.TryParse(CStr(MyBase.EditValue), d), CObj(d), Nothing) ' typed text: its number; none when cleared
         Return MyBase.EditValue
       End Get
       Set(v As Object)

@@ -185,6 +185,11 @@ Namespace Global.DevExpress.XtraBars
     Protected Overrides Sub OnDockChanged(e As EventArgs)
       MyBase.OnDockChanged(e) : _manager?.PlaceBars()
     End Sub
+    Protected Overrides ReadOnly Property DefaultSize As Size
+      Get
+        Return Size.Empty ' an empty dock side takes no room; a bar placed in it sizes it
+      End Get
+    End Property
   End Class
 
   Partial Public Class StandaloneBarDockControl

@@ -176,7 +176,7 @@ Module ClientApi
             Case "PUT /api/clientsubscriptions"
                 For Each sub1 In CType(body, JArray)
                     Dim lic = License(t, S(sub1, "ClientId"))
-                    For Each kv In SubscriptionFields
+                    For Each kv In SubscriptionFields.Where(Function(f) f.Value.StartsWith("manage")) ' the add-on flags; subscription and product stay
                         If sub1(kv.Key) IsNot Nothing AndAlso sub1(kv.Key).Type <> JTokenType.Null Then lic(kv.Value) = sub1(kv.Key)
                     Next
                 Next
@@ -184,6 +184,9 @@ Module ClientApi
             Case "GET /api/clientassociations" : Return Json(200, New JArray(Arr(t, "associations").Select(Function(a) Association(a))))
             Case "POST /api/inventory"
                 t("inventory") = body
+                For Each a In Arr(t, "associations").Where(Function(x) CBool(If(x("CreateGroups"), False))).ToList ' a new location gets its group and package
+                    ProvidePackages(t, CType(a, JObject), KeyOf(S(t("tenant"), "GzApiKey")))
+                Next
                 Return Json(200, Nothing)
             Case "GET /api/inventory/events", "GET /api/computers/events"
                 Refresh(t)
@@ -340,8 +343,17 @@ Module ClientApi
             Case "GET computers/associations/getbyrmmendpointid" : found = Arr(t, "computerAssociations").FirstOrDefault(Function(a) S(a, "RmmEndpointId") = id)
             Case "GET computers/associations/getbybridatixendpointid" : found = Arr(t, "computerAssociations").FirstOrDefault(Function(a) S(a, "BridaTixEndpointId") = id)
             Case "PUT clientsubscriptions"
-                If Association(t, id) IsNot Nothing Then
+                Dim a = Association(t, id), model = TryCast(body("ProductTypeModel"), JObject)
+                If a IsNot Nothing Then
                     License(t, id)("assignedProductType") = If(body("ProductTypeModel")?("ProductType"), CType(0, JToken))
+                    If model IsNot Nothing Then ' the product's package: the association's configuration, and the client's packages rebuilt from it
+                        ApplyProduct(License(t, id), model)
+                        a("PackageConfiguration") = model.ToString(Newtonsoft.Json.Formatting.None) : a("LastModifiedDate") = At()
+                        For Each pkg In Arr(t, "packageMappings").Where(Function(x) S(x, "RmmCompanyId") = id).Select(Function(x) ConsoleApi.Find("packages", S(x, "PackageId"))).Where(Function(p) p IsNot Nothing)
+                            Dim made = NewPackage(t, a, CStr(pkg("companyId")), CStr(pkg("packageName")), S(pkg("settings"), "customGroupId"))
+                            For Each n In {"language", "modules", "roles", "settings", "deploymentOptions"} : pkg(n) = made(n) : Next
+                        Next
+                    End If
                     found = JValue.CreateNull
                 End If
             Case "GET computers/{id}/installstate"
@@ -375,6 +387,7 @@ Module ClientApi
         t("tenant") = b
         Dim cb = S(b("PushEvents"), "CallbackUrl")
         If cb IsNot Nothing Then t("callbackUrl") = CallbackSite(cb)
+        SetPush(t, b("PushEvents"))
         Dim assoc As New JArray
         For Each a In If(TryCast(b("CompanyAssociations"), JArray), New JArray)
             Dim was = Association(t, S(a, "RmmCompanyId"))
@@ -564,6 +577,15 @@ Module ClientApi
         {"EmailSecurity", "manageEmailSecurity"}, {"PatchManagement", "managePatchManagement"}, {"Edr", "manageEventCorrelator"}, {"SecurityForExchange", "manageExchange"},
         {"SandboxAnalyzer", "manageSandboxAnalyzer"}, {"FullDiskEncryption", "manageEncryption"}, {"HyperDetect", "manageHyperDetect"}, {"SecurityForVirtualizedEnvironments", "manageRemoteEnginesScanning"}}
 
+    ''' <summary>A product choice (ProductTypeModel) on a licence: its product type and the add-ons it sets.</summary>
+    Sub ApplyProduct(lic As JObject, model As JToken)
+        If TryCast(model, JObject) Is Nothing Then Return
+        If model("ProductType") IsNot Nothing Then lic("assignedProductType") = model("ProductType")
+        For Each f In If(TryCast(model("ProductAddons"), JObject), New JObject).Properties.Where(Function(x) x.Value.Type <> JTokenType.Null)
+            lic("manage" & f.Name) = f.Value
+        Next
+    End Sub
+
     ''' <summary>The console licence of the company a client is associated with.</summary>
     Function License(t As JObject, clientId As String) As JObject
         Dim c = ConsoleApi.Find("companies", S(Association(t, clientId), "BridaTixCompanyId"))
@@ -590,8 +612,9 @@ Module ClientApi
             Try
                 If target = "-2" Then
                     Dim lic = ConsoleApi.Find("companies", CStr(key("companyId")))("license")
-                    Dim create = Function(name As String) CStr(ConsoleApi.Invoke("createCompany", New JObject From {{"type", 1}, {"name", name},
-                        {"licenseSubscription", New JObject From {{"type", lic("subscriptionType")}, {"assignedProductType", lic("assignedProductType")}}}}, key))
+                    Dim ls As New JObject From {{"type", lic("subscriptionType")}, {"assignedProductType", lic("assignedProductType")}}
+                    ApplyProduct(ls, b("ProductType"))
+                    Dim create = Function(name As String) CStr(ConsoleApi.Invoke("createCompany", New JObject From {{"type", 1}, {"name", name}, {"licenseSubscription", ls}}, key))
                     Try
                         target = create(S(m, "Name"))
                     Catch ex As RpcError When ex.Message.Contains("Name already exists") ' retried as the plug-in's own creation does
@@ -634,9 +657,12 @@ Module ClientApi
         Dim flag = Function(o As JObject, n As String) If(CStr(o?(n)) = "True", 1, 0)
         Dim modules As New JObject From {{"antimalware", 1}}
         For Each kv In PackageModules : modules(kv.Value) = flag(part("Modules"), kv.Key) : Next
+        Dim dep = TryCast(conf?("DeploymentOptions"), JObject), proxy = TryCast(dep?("ProxySettings"), JObject)
         Return New JObject From {{"companyId", company}, {"packageName", name}, {"description", name & " [made by the client API]"}, {"language", If(S(part("Settings"), "Language"), "en_US")},
             {"modules", modules}, {"roles", New JObject From {{"exchange", flag(part("Roles"), "Exchange")}}}, {"settings", New JObject From {
-            {"removeCompetitors", flag(part("Settings"), "RemoveCompetitors")}, {"uninstallPassword", If(S(part("Settings"), "UninstallPassword"), "")}, {"customGroupId", groupId}}}}
+            {"removeCompetitors", flag(part("Settings"), "RemoveCompetitors")}, {"uninstallPassword", If(S(part("Settings"), "UninstallPassword"), "")}, {"customGroupId", groupId}}},
+            {"deploymentOptions", New JObject From {{"type", If(dep?("Type"), 1)}, {"relayId", dep?("RelayId")}, {"useCommunicationProxy", If(dep?("UseCommunicationProxy"), False)},
+            {"proxyServer", proxy?("ProxyServer")}, {"proxyPort", proxy?("ProxyPort")}, {"proxyUsername", proxy?("ProxyUsername")}, {"proxyPassword", proxy?("ProxyPassword")}}}}
     End Function
 
     ''' <summary>The service's side of a mapped client (client mappings saved, package mappings refreshed): with "Create Location based Groups"

@@ -479,8 +479,9 @@ Module ConsoleApi
         {"new-incident", "{incident_id:'{id}',attack_entry:'powershell.exe',detection_name:'Suspicious PowerShell download',attack_types:['Execution','Command and Control']," &
             "severity:'high',severity_score:80,main_action:'reported',file_name:'stage.ps1',file_path:'C:\\Users\\{user}\\AppData\\Local\\Temp\\stage.ps1',file_hash_md5:'0cc175b9c0f1b6a831c399e269772661'," &
             "file_hash_sha256:'ca978112ca1bbdcafac231b39a23dc4da786eff8147c4e72b9807785afee48bb',url:'http://downloads.example.net/stage.ps1',port:80,protocol:'TCP',source_ip:'10.10.1.50'," &
-            "process_path:'C:\\Windows\\System32\\WindowsPowerShell\\v1.0\\powershell.exe',process_command_line:'powershell.exe -nop -w hidden -f stage.ps1',parent_process_path:'C:\\Windows\\explorer.exe'," &
+            "process_path:'C:\\Windows\\System32\\WindowsPowerShell\\v1.0\\powershell.exe',process_pid:'7824',process_command_line:'powershell.exe -nop -w hidden -f stage.ps1',parent_process_path:'C:\\Windows\\explorer.exe'," &
             "parent_process_pid:4312,att_ck_id:['T1059.001','T1105'],username:'{user}',user_sid:'S-1-5-21-1004336348-1177238915-1001'}"},
+        {"fw", "{status:'blocked',application_path:'C:\\Users\\{user}\\AppData\\Local\\Temp\\updater.exe',source_ip:'10.10.1.77',local_port:'445',protocol_id:'6'}"},
         {"network-sandboxing", "{threatType:'Ransomware',filePaths:['C:\\Users\\{user}\\Downloads\\report.docm'],fileSizes:['48128'],remediationActions:['quarantine']}"}}
 
     ''' <summary>A newly installed agent (hardware id; fields name, groupId or companyId, macs, ip, os) joins the inventory, managed with its company's policy.</summary>

@@ -1,6 +1,6 @@
 ' Stand-in of S5, the vendor download server (version files, the RMM tool stand-in built by stubs/Agent, placeholder
 ' installer kits), and of the cloud installer host that the console API's installation links point to (the
-' package's installer XML, and kits that carry it).
+' package's installer XML, kits that carry it, and the registration of the agents installed from them).
 Imports System.Text.RegularExpressions
 Imports System.Xml.Linq
 
@@ -35,6 +35,13 @@ Module Downloads
     ''' <summary>/Packages/{package id}/…: installer.xml, the setup downloader, and the macOS/Linux kits (which carry the installer XML).</summary>
     Function Installer(req As HttpRequest) As HttpResponse
         Dim m = Regex.Match(req.Path, "^/Packages/([0-9a-f]+)/(.+)$")
+        If req.Method = "GET" AndAlso m.Success AndAlso m.Groups(2).Value.StartsWith("endpoints/") Then ' an installed agent asks whether the console still holds it
+            SyncLock ConsoleApi.Gate
+                Dim hw = m.Groups(2).Value.Substring(10)
+                Dim known = ConsoleApi.S("endpoints").Any(Function(e) String.Equals(CStr(e("hardwareId")), hw, StringComparison.OrdinalIgnoreCase))
+                Return New HttpResponse(If(known, 200, 404), If(known, "Enrolled", "Not found"), "text/plain")
+            End SyncLock
+        End If
         Dim xml As String = Nothing
         If m.Success Then
             SyncLock ConsoleApi.Gate

@@ -86,12 +86,14 @@ Module PsaRelay
         Dim statuses = If(CInt(If(reg("AgreementStatuses"), 0)) = 0, 1, CInt(reg("AgreementStatuses")))
         Dim agreementType = reg("DefaultBillingInfo")?("DefaultAgreementTypeId")
         Dim ids = psaCompanies.Select(Function(c) CInt(c("id"))).Union(automateByManage.Properties.Select(Function(p) CInt(p.Name)))
-        Dim items As New JArray
+        Dim items As New JArray, tenant As JObject = Nothing ' the RMM clients' console companies: the client API's associations of the registration's partner
+        Dim key = ClientApi.KeyOf(ConsoleApi.Str(reg, "GzApiKey"))
+        If key Is Nothing OrElse Not ClientApi.Tenants.TryGetValue(CStr(key("companyId")), tenant) Then tenant = New JObject
         For Each manageId In ids
             Dim c = psaCompanies.FirstOrDefault(Function(x) CInt(x("id")) = manageId)
             Dim automateId = CInt(If(automateByManage(manageId.ToString), 0))
             Dim saved = reg("Mappings").FirstOrDefault(Function(x) CInt(x("ManageId")) = manageId)
-            Dim btId = ConsoleApi.Str(saved, "BridaTixId")
+            Dim btId = If(ConsoleApi.Str(ClientApi.Association(tenant, automateId.ToString), "BridaTixCompanyId"), ConsoleApi.Str(saved, "BridaTixId"))
             Dim bt = If(btId Is Nothing, Nothing, ConsoleApi.Find("companies", btId))
             Dim issues = If(c Is Nothing, 2, 0) Or If(btId IsNot Nothing AndAlso bt Is Nothing, 1, 0) Or If(automateId = 0, 8, 0) Or
                 If(automateId <> 0 AndAlso saved IsNot Nothing AndAlso CInt(saved("AutomateId")) <> automateId, 4, 0) Or
@@ -101,7 +103,7 @@ Module PsaRelay
                 (agreementType Is Nothing OrElse agreementType.Type = JTokenType.Null OrElse CInt(a("typeId")) = CInt(agreementType)))
             items.Add(New JObject From {{"AutomateId", automateId}, {"ManageId", manageId}, {"ManageCompanyName", c?("name")},
                 {"BridaTixId", btId}, {"BridaTixCompanyName", bt?("name")},
-                {"BridaTixCompanyOldName", If(bt IsNot Nothing AndAlso CStr(saved("BridaTixName")) <> CStr(bt("name")), saved("BridaTixName"), Nothing)},
+                {"BridaTixCompanyOldName", If(bt IsNot Nothing AndAlso saved IsNot Nothing AndAlso CStr(saved("BridaTixName")) <> CStr(bt("name")), saved("BridaTixName"), Nothing)},
                 {"UsedForBilling", billing}, {"MappingIssues", issues}, {"BillingIssues", If(billing AndAlso Not hasAgreement, 1, 0)}})
         Next
         Dim product = reg("DefaultBillingInfo")?("DefaultProductId")

@@ -6,7 +6,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 pidf=/tmp/ixrotix-servers.pid
 if [ -f $pidf ] && kill -0 "$(cat $pidf)" 2>/dev/null; then
-  [ "${1:-}" = "--restart" ] || [ "${1:-}" = "--reset" ] || find bin/Debug/net48 -newer $pidf -not -name "state.json*" | grep -q . || exit 0
+  [ "${1:-}" = "--restart" ] || [ "${1:-}" = "--reset" ] || find bin/Debug/net48 -type f -newer $pidf -not -name "state.json*" | grep -q . || exit 0
   kill "$(cat $pidf)"; sleep 1
 fi
 [ "${1:-}" != "--reset" ] || rm -f bin/Debug/net48/state.json

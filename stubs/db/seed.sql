@@ -1,6 +1,6 @@
--- Stand-in seed of the RMM host's database: one admin user, two clients with locations, a few
+-- Stand-in seed of the RMM host's database: the admin user and the host's own "root" (the database agent's), two clients with locations, a few
 -- Windows/macOS/Linux computers, the config row, the plug-in registry rows and the script-folder root.
-INSERT INTO `users` (`UserID`, `Name`) VALUES (1, 'admin');
+INSERT INTO `users` (`UserID`, `Name`) VALUES (1, 'admin'), (2, 'root');
 INSERT INTO `clients` (`ClientID`, `Name`) VALUES (1, 'Northwind Dental'), (2, 'Fabrikam Legal');
 INSERT INTO `locations` (`LocationID`, `ClientID`, `Name`) VALUES
   (1, 1, 'Main Office'), (2, 1, 'Branch Clinic'), (3, 2, 'Head Office');
@@ -13,7 +13,7 @@ INSERT INTO `computers` (`ComputerID`, `ClientID`, `LocationID`, `Name`, `OS`, `
 INSERT INTO `inv_operatingsystem` (`ComputerID`, `Name`, `64bit`)
   SELECT `ComputerID`, `OS`, IF(`OS` LIKE '%x64%' OR `OS` NOT LIKE '%Windows%', 1, 0) FROM `computers`;
 INSERT INTO `usersec` (`UserID`, `ClientID`, `ComputerID`)
-  SELECT 1, `ClientID`, 0 FROM `clients` UNION ALL SELECT 1, `ClientID`, `ComputerID` FROM `computers`;
+  SELECT `UserID`, `ClientID`, 0 FROM `users`, `clients` UNION ALL SELECT `UserID`, `ClientID`, `ComputerID` FROM `users`, `computers`;
 INSERT INTO `remotecommands` (`ID`, `Name`) VALUES (123, 'Script Command'), (1070, 'Plugin: install endpoint'),
   (1071, 'Plugin: uninstall endpoint'), (1072, 'Plugin: endpoint task'), (1073, 'Plugin: remove features'),
   (1074, 'Plugin: set features'), (1075, 'Plugin: endpoint details');

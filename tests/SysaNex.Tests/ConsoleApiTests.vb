@@ -12,10 +12,10 @@ Public Class ConsoleApiTests
     Const Key As String = "ixr0stub4f9c2a7e5b1d8c3f6a0e9b2d7c4f1a85"
     Const Northwind As String = "5f1a00000000000000000003"
 
-    ''' <summary>The stand-in's --event switch: the endpoint reports a malware event, which quarantines a file.</summary>
-    Private Shared Sub EndpointReports(endpoint As String, <CallerFilePath> Optional here As String = "")
+    ''' <summary>The stand-in's --event switch: the endpoint reports an event (by default malware, which quarantines a file).</summary>
+    Private Shared Sub EndpointReports(endpoint As String, Optional [module] As String = "av", <CallerFilePath> Optional here As String = "")
         Dim dir = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(here), "..", ".."))
-        Using p = Process.Start(New ProcessStartInfo("mono", $"stubs/Servers/bin/Debug/net48/Servers.exe --event {endpoint} av") With {
+        Using p = Process.Start(New ProcessStartInfo("mono", $"stubs/Servers/bin/Debug/net48/Servers.exe --event {endpoint} {[module]}") With {
                                 .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True})
             p.StandardOutput.ReadToEnd() : p.WaitForExit()
             Assert.Equal(0, p.ExitCode)
@@ -60,23 +60,49 @@ Public Class ConsoleApiTests
     End Function
 
     <Fact>
-    Public Sub PushedMalwareEvent_ReachesTheWebHost_AndLandsInTheHistory()
+    Public Sub PushedMalwareAndEdrEvents_ReachTheWebHost_AndLandInTheirHistories()
         Dim h = ConfiguredHost()
         Dim web As New WebHost(h, GetType(iPermissions).Assembly, ControlCenter.Host.Settings().AppSettings.Settings("Certificate").Value)
         BridaTix_API.setPushEventSettings(Url, Key, New setPushEventSettings_Params With {
             .serviceSettings = New PushEventSettings_ServiceSettings With {.requireValidSslCertificate = True,
                 .url = $"https://ltweb.rmm.example:{web.Start(0)}/Labtech/callback.aspx?PluginID=76456&PluginData=PushEvent"},
-            .subscribeToEventTypes = New PushEventSettings_SubscribeToEventTypes With {.av = True}})
+            .subscribeToEventTypes = New PushEventSettings_SubscribeToEventTypes With {.av = True, .newIncident = True}})
         Call New iPermissions().Initialize(h) ' the database agent's start gives the push service the token the callback checks
-        Dim count = Function() CInt(h.ParameterizedScalarQuery(New ParameterizedQuery With {
-            .Query = "SELECT COUNT(*) FROM plugin_ixrotix_gz_history_malware WHERE endpointId = '5f1a00000000000000000304'"}))
-        Dim before = count()
-        EndpointReports("FL-LAPTOP07")
-        For i = 1 To 50
-            If count() > before Then Exit For
-            Threading.Thread.Sleep(200)
-        Next
-        Assert.Equal(before + 1, count())
+        Dim latest = Function(history As String, column As String) h.ParameterizedScalarQuery(New ParameterizedQuery With {
+            .Query = $"SELECT {column} FROM plugin_ixrotix_gz_history_{history} WHERE endpointId = '5f1a00000000000000000304' ORDER BY id DESC LIMIT 1"})
+        Dim reported = Function(history As String, [module] As String)
+                           Dim before = latest(history, "id")
+                           EndpointReports("FL-LAPTOP07", [module])
+                           For i = 1 To 50
+                               If Not Equals(latest(history, "id"), before) Then Exit For
+                               Threading.Thread.Sleep(200)
+                           Next
+                           Return Not Equals(latest(history, "id"), before)
+                       End Function
+        Assert.True(reported("malware", "av"))
+        Assert.True(reported("edr", "new-incident"))
+        Assert.Equal("7824", latest("edr", "processPID")) ' the incident's process id, not its path
+    End Sub
+
+    <Fact>
+    Public Sub InstallParamsScriptFunction_SetsTheParametersOfAMappedComputer_AndFailsForTheDummyId()
+        Dim h = ConfiguredHost(), plugin = GetType(iPermissions).Assembly, name = "Ixrotix BridaTix - get Install Params"
+        Dim sql = Sub(q As String) h.ParameterizedNonQuery(New ParameterizedQuery With {.Query = q})
+        Dim rmm = h.ParameterizedScalarQuery(New ParameterizedQuery With {.Query = "SELECT value FROM plugin_ixrotix_gz_settings WHERE name = 'UseRmmIntegration'"})
+        sql("REPLACE INTO plugin_ixrotix_gz_settings (name, value) VALUES ('UseRmmIntegration', '0');" & ' the plug-in's own mapping tables
+            $"REPLACE INTO plugin_ixrotix_gz_clientmapping (ClientID, GZCustomerID, createGroups, LastUpdated) VALUES (1, '{Northwind}', 0, NOW());" &
+            "REPLACE INTO plugin_ixrotix_gz_deployment (ClientID, LocationID, Workstations, Servers, MacOS, Linux, PackageID) VALUES (1, 1, 0, 0, 0, 0, '5f1a00000000000000000401')")
+        Try
+            Dim result = ScriptFunctions.Run(h, plugin, name, {"1"})
+            Assert.StartsWith("Success" & vbLf & "@ixrotixinstallparams@ = ", result)
+            Dim params = Text.Encoding.UTF8.GetString(Convert.FromBase64String(Web.HttpUtility.UrlDecode(result.Split({" = "}, 2, StringSplitOptions.None)(1))))
+            Assert.Contains("/Packages/5f1a00000000000000000401/", params) ' the package mapped to the computer's location
+            Assert.Equal("Failed", ScriptFunctions.Run(h, plugin, name, {"-999"}))
+        Finally
+            sql("DELETE FROM plugin_ixrotix_gz_deployment WHERE ClientID = 1 AND LocationID = 1")
+            If rmm IsNot Nothing Then h.ParameterizedNonQuery(New ParameterizedQuery With {.Query = "UPDATE plugin_ixrotix_gz_settings SET value = @v WHERE name = 'UseRmmIntegration'",
+                .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@v", CStr(rmm))}})
+        End Try
     End Sub
 
     <Fact>

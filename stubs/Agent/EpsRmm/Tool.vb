@@ -4,7 +4,7 @@
 ' output formats and exit codes they parse. "-runInstaller"/"-runSetupDownloader" take company and
 ' group from the installer XML (elements companyId, groupId) and the features from its <feature>
 ' elements (text or @name), unless -coreInstall is given; the installed agent then joins the console's inventory at the
-' XML's registrationUrl.
+' XML's registrationUrl, where each later run asks whether the console still holds it (one it deleted is uninstalled).
 Imports System.Web.Script.Serialization
 
 Public Module Tool
@@ -19,6 +19,7 @@ Public Module Tool
                 State(l.Substring(0, l.IndexOf("="c))) = l.Substring(l.IndexOf("="c) + 1)
             Next
         End If
+        CheckRegistration()
         Dim o = Parse(args)
         Dim op = If(args.Length = 0, "", args(0).TrimStart("-"c).ToLowerInvariant())
         Dim code As Integer = Success
@@ -117,6 +118,7 @@ Public Module Tool
                                    Select(Function(e) If(e.Attribute("name")?.Value, e.Value).Trim()).Where(Function(f) f <> "")))
             If S("hardware") = "" Then State("hardware") = Guid.NewGuid().ToString("N").Substring(0, 24)
             State("installed") = "1"
+            State("registration") = text("registrationUrl")
             If text("registrationUrl") <> "" Then Register(text("registrationUrl"))
         End If
         Console.Write(DetectLine())
@@ -132,6 +134,21 @@ Public Module Tool
                     {"name", If(S("name") <> "", S("name"), Environment.MachineName)}, {"os", Environment.OSVersion.VersionString}}))
             End Using
         Catch ex As Net.WebException ' the product is installed; it joins the console when it next reaches it (not here)
+        End Try
+    End Sub
+
+    ''' <summary>An endpoint whose console entry was deleted is uninstalled by the console: its registration URL answers 404 for the hardware id.</summary>
+    Private Sub CheckRegistration()
+        If S("installed") <> "1" OrElse S("registration") = "" Then Return
+        Try
+            Using wc As New Net.WebClient()
+                wc.DownloadString(S("registration") & "/" & S("hardware"))
+            End Using
+        Catch ex As Net.WebException When TryCast(ex.Response, Net.HttpWebResponse)?.StatusCode = Net.HttpStatusCode.NotFound
+            For Each k In {"installed", "features", "company", "group", "registration"}
+                State.Remove(k)
+            Next
+        Catch ex As Net.WebException ' the console is not reached: the product stays as it is
         End Try
     End Sub
 
@@ -157,7 +174,7 @@ Public Module Tool
     Private Function Uninstall(o As Dictionary(Of String, List(Of String))) As Integer
         Dim code = Authorize(o)
         If code = Success Then
-            For Each k In {"installed", "features", "company", "group"}
+            For Each k In {"installed", "features", "company", "group", "registration"}
                 State.Remove(k)
             Next
         End If
