@@ -455,7 +455,9 @@ Module ClientApi
     Sub SetPush(t As JObject, pe As JToken)
         If TryCast(pe, JObject) Is Nothing Then Return
         Dim push = If(TryCast(ConsoleApi.S("push"), JObject), New JObject From {{"status", 0}, {"serviceType", "jsonRPC"}, {"subscribeToEventTypes", New JObject}})
-        push("serviceSettings") = New JObject From {{"url", pe("CallbackUrl")}, {"authorization", pe("AuthorizationHeader")}, {"requireValidSslCertificate", True}}
+        Dim url = S(pe, "CallbackUrl") ' a registration names the callback page; events go to its push handler
+        If url IsNot Nothing AndAlso Not url.Contains("?") Then url &= "?PluginID=76456&PluginData=PushEvent"
+        push("serviceSettings") = New JObject From {{"url", url}, {"authorization", pe("AuthorizationHeader")}, {"requireValidSslCertificate", True}}
         Dim subs = TryCast(pe("EventsSubscriptions"), JObject)
         If subs IsNot Nothing Then
             push("subscribeToEventTypes") = New JObject(PushModules.Select(Function(m) New JProperty(m.Value, CInt(If(subs(m.Key), 0)) <> 0)))
