@@ -401,7 +401,7 @@ Partial Module Functions
                 Dim params As New List(Of LabTech.Interfaces.IQueryParameter) From {
                     New LabTech.Interfaces.QueryParameter("@ComputerID", CStr(computerId))
                 }
-                gzComputerId = CStr(Database.getSQLValue(DBHost, "SELECT `endpointId` FROM  `plugin_ixrotix_gz_computers` WHERE `computerId` = @ComputerID", params))
+                gzComputerId = If(CStr(Database.getSQLValue(DBHost, "SELECT `endpointId` FROM  `plugin_ixrotix_gz_computers` WHERE `computerId` = @ComputerID", params)), gzComputerId) ' none stored: "-1", as the callers test
                 Return gzComputerId
             End If
 

@@ -92,6 +92,16 @@ Public Class OwnServicesTests
                                          service.SendErrorMessage("failed", 1)
                                      End Sub))
     End Sub
+
+    <Fact>
+    Public Sub EndpointIdOfAComputer_NoneStored_ReadsAsMinusOne_AsItsCallersTest()
+        SysaNex.Database.setSQLValue(Host, "REPLACE INTO plugin_ixrotix_gz_computers (computerId, installState, endpointId) VALUES (3, 1, NULL)")
+        Try
+            Assert.Equal("-1", SysaNex.Functions._getGZComputerIDByCWAComputerID(Host, 3)) ' the detection then asks the console for it
+        Finally
+            SysaNex.Database.setSQLValue(Host, "DELETE FROM plugin_ixrotix_gz_computers WHERE computerId = 3")
+        End Try
+    End Sub
 End Class
 
 ' One-request JSON-RPC endpoint on loopback in place of the console API: keeps the request body and
