@@ -29,6 +29,9 @@ Public Class AgentHost
         Using cmd = Sql("SELECT OS FROM computers WHERE ComputerID = @p0", computerId), cn = cmd.Connection
             os = $"{cmd.ExecuteScalar()}"
         End Using
+        Using cmd = Sql("SELECT Name FROM computers WHERE ComputerID = @p0", computerId), cn = cmd.Connection
+            Environment.SetEnvironmentVariable("COMPUTERNAME", $"{cmd.ExecuteScalar()}") ' the machine name the tool registers its endpoint with
+        End Using
         Try
             If os.Contains("Windows") Then types = Assembly.LoadFrom(pluginPath).GetTypes()
         Catch ex As ReflectionTypeLoadException

@@ -125,13 +125,13 @@ Public Module Tool
         Return code
     End Function
 
-    ''' <summary>The installed agent joins its company's inventory in the console (hardware id, group, name: state "name" or the machine's).</summary>
+    ''' <summary>The installed agent joins its company's inventory in the console (hardware id, group, name: state "name" or the machine's, COMPUTERNAME).</summary>
     Private Sub Register(url As String)
         Try
             Using wc As New Net.WebClient()
                 wc.Headers("Content-Type") = "application/json"
                 wc.UploadString(url, New JavaScriptSerializer().Serialize(New Dictionary(Of String, String) From {{"hardwareId", S("hardware")}, {"groupId", S("group")},
-                    {"name", If(S("name") <> "", S("name"), Environment.MachineName)}, {"os", Environment.OSVersion.VersionString}}))
+                    {"name", If(S("name") <> "", S("name"), If(Environment.GetEnvironmentVariable("COMPUTERNAME"), Environment.MachineName))}, {"os", Environment.OSVersion.VersionString}}))
             End Using
         Catch ex As Net.WebException ' the product is installed; it joins the console when it next reaches it (not here)
         End Try
