@@ -433,8 +433,10 @@ Namespace Global.DevExpress.XtraEditors
       t.RowCount = CInt(Math.Ceiling(items.Count / t.ColumnCount))
       t.ColumnStyles.Clear()
       For c = 1 To t.ColumnCount : t.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100.0F / t.ColumnCount)) : Next
+      t.RowStyles.Clear() ' the rows share the group's height, as the items do
+      For r = 1 To t.RowCount : t.RowStyles.Add(New RowStyle(SizeType.Percent, 100.0F / t.RowCount)) : Next
       For i = 0 To items.Count - 1
-        Dim idx = i, rb As New RadioButton With {.Text = items(i).Description, .Enabled = items(i).Enabled, .AutoSize = True}
+        Dim idx = i, rb As New RadioButton With {.Text = items(i).Description, .Enabled = items(i).Enabled, .AutoSize = True, .Margin = Padding.Empty, .Anchor = AnchorStyles.Left}
         AddHandler rb.CheckedChanged, Sub() If rb.Checked AndAlso Not IsShowing Then SelectedIndex = idx
         t.Controls.Add(rb)
       Next

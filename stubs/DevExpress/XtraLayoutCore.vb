@@ -34,7 +34,8 @@ Namespace Global.DevExpress.XtraLayout
       If depth > 0 OrElse arranging OrElse _root Is Nothing Then Return
       arranging = True
       Try
-        _root.Arrange(New Point(2, 2), Me)
+        Dim used = _root.Arrange(New Point(2, 2), Me)
+        If AutoSize Then Size = used + New Size(4, 4) ' an auto-sized layout fits the items it shows
       Finally
         arranging = False
       End Try
