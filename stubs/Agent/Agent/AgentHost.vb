@@ -26,11 +26,10 @@ Public Class AgentHost
         Environment.SetEnvironmentVariable("EPSRMM_STATE", Path.Combine(BasePath, "epsrmm.state"))
         ' The host's agent loads .NET plug-ins only on Windows; macOS/Linux get shell commands from the server side.
         Dim os As String, types As Type() = {}
-        Using cmd = Sql("SELECT OS FROM computers WHERE ComputerID = @p0", computerId), cn = cmd.Connection
-            os = $"{cmd.ExecuteScalar()}"
-        End Using
-        Using cmd = Sql("SELECT Name FROM computers WHERE ComputerID = @p0", computerId), cn = cmd.Connection
-            Environment.SetEnvironmentVariable("COMPUTERNAME", $"{cmd.ExecuteScalar()}") ' the machine name the tool registers its endpoint with
+        Using cmd = Sql("SELECT OS, Name FROM computers WHERE ComputerID = @p0", computerId), cn = cmd.Connection, r = cmd.ExecuteReader()
+            Dim found = r.Read()
+            os = If(found, $"{r(0)}", "")
+            Environment.SetEnvironmentVariable("COMPUTERNAME", If(found, $"{r(1)}", Nothing)) ' the machine name the tool registers its endpoint with
         End Using
         Try
             If os.Contains("Windows") Then types = Assembly.LoadFrom(pluginPath).GetTypes()

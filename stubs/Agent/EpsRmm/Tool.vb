@@ -137,6 +137,13 @@ Public Module Tool
         End Try
     End Sub
 
+    ''' <summary>The product leaves the endpoint; its hardware id stays.</summary>
+    Private Sub RemoveProduct()
+        For Each k In {"installed", "features", "company", "group", "registration"}
+            State.Remove(k)
+        Next
+    End Sub
+
     ''' <summary>An endpoint whose console entry was deleted is uninstalled by the console: its registration URL answers 404 for the hardware id.</summary>
     Private Sub CheckRegistration()
         If S("installed") <> "1" OrElse S("registration") = "" Then Return
@@ -145,9 +152,7 @@ Public Module Tool
                 wc.DownloadString(S("registration") & "/" & S("hardware"))
             End Using
         Catch ex As Net.WebException When TryCast(ex.Response, Net.HttpWebResponse)?.StatusCode = Net.HttpStatusCode.NotFound
-            For Each k In {"installed", "features", "company", "group", "registration"}
-                State.Remove(k)
-            Next
+            RemoveProduct()
         Catch ex As Net.WebException ' the console is not reached: the product stays as it is
         End Try
     End Sub
@@ -174,9 +179,7 @@ Public Module Tool
     Private Function Uninstall(o As Dictionary(Of String, List(Of String))) As Integer
         Dim code = Authorize(o)
         If code = Success Then
-            For Each k In {"installed", "features", "company", "group", "registration"}
-                State.Remove(k)
-            Next
+            RemoveProduct()
         End If
         Return code
     End Function
