@@ -83,6 +83,7 @@ Public Module AlertTemplates
                 ' The window from 00:00:00 to 23:59:00 covers the whole day.
                 myQuery = New ParameterizedQuery With {.Query = "INSERT INTO `alerttemplates` (`AlertActionID`, `DayOfWeek`, `TimeStart`, `TimeEnd`, `AlertAction`, `ContactID`, `UserID`, `ScriptID`, `Message`, `Trump`, `WarningAction`, `Guid`) VALUES(@AlertActionID,'127','00:00:00','23:59:00',@AlertAction,'1','0',@ScriptID,'','0','0','')", .Parameters = queryParams}
                 DBHost.ParameterizedNonQuery(myQuery)
+                Return alertTemplate
             End If
         Catch ex As Exception
             ' Only the message is logged; the stack trace and exception type are dropped.
