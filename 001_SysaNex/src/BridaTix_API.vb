@@ -502,7 +502,7 @@ Module BridaTix_API
 
     ''' <summary>
     ''' This walks the properties of o and sets String and Integer values whose text is "" to
-    ''' Nothing. It recurses into every other non-null value. The object is changed in place and
+    ''' Nothing. It recurses into every other non-null value that is not an array or value type. The object is changed in place and
     ''' also returned, and Nothing in gives Nothing out.
     ''' </summary>
     Public Function sanitizeParams(o As Object)
@@ -530,7 +530,7 @@ Module BridaTix_API
                         ' value is not needed.
                         Case Else
                             'Enumerate further
-                            sanitizeParams(v)
+                            If Not t.IsValueType AndAlso Not t.IsArray Then sanitizeParams(v)
                     End Select
                 End If
             Next
