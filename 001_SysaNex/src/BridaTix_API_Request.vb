@@ -35,10 +35,11 @@ Class BridaTix_API_Request
             ' URI_BASE yields "//".
             Dim URL As New Uri(URI_BASE & path)
 
-            ' This changes the caller's postParams. A Nothing dictionary, or one that already
-            ' holds "id", throws here, and the outer Catch returns Nothing.
-            postParams.Add("id", Guid.NewGuid.ToString)
-            postParams.Add("jsonrpc", "2.0")
+            ' This changes the caller's postParams. A Nothing dictionary is replaced by an empty
+            ' one, and existing "id" and "jsonrpc" entries are overwritten.
+            If postParams Is Nothing Then postParams = New System.Collections.Specialized.ListDictionary()
+            postParams("id") = Guid.NewGuid.ToString
+            postParams("jsonrpc") = "2.0"
 
             Using client As New WebClient()
 
@@ -61,6 +62,7 @@ Class BridaTix_API_Request
 
                     client.Headers.Add("Authorization", "Basic " & base64KeyString)
                     client.Headers.Add("Content-Type", "application/json")
+                    client.Encoding = Text.Encoding.UTF8
                     client.Proxy = WebRequest.GetSystemWebProxy
                     Dim postString As String = JsonConvert.SerializeObject(postParams, _jsonSettings)
 
