@@ -21,7 +21,6 @@ Public Class CallbackService
     ''' </summary>
     Public Function ValidateCallbackUrl(Optional callbackUrl As String = Nothing) As ValidationCallbackUrlResult
         Dim url = If(callbackUrl, GetCallbackUrl())
-        Dim callbackUrlAsUri = New Uri(url)
 
         Dim urlIsValid = IsCallbackUrlValid(url)
         If Not urlIsValid Then
@@ -30,6 +29,7 @@ Public Class CallbackService
             }
         End If
 
+        Dim callbackUrlAsUri = New Uri(url)
         Dim callbackUrlHost = $"https://{callbackUrlAsUri.Host}"
 
         ' Returns -1 when nothing is stored, 1 when the stored host differs and 0 when it matches.
