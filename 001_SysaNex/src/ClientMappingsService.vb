@@ -162,8 +162,8 @@ Public Class ClientMappingsService
         Dim response As TaskResultDto
         response = Nothing
 
-        ' If the form is gone, or building the package throws below, ProductType is left Nothing
-        ' and the mappings are still posted.
+        ' If the form is gone, ProductType is left Nothing and the mappings are still posted. If
+        ' building the package throws below, nothing is posted and Nothing is returned.
         If IsNothing(F_CA) OrElse F_CA.IsDisposed Then
             data.ProductType = Nothing
         Else
@@ -182,6 +182,7 @@ Public Class ClientMappingsService
             Catch ex As Exception
                 LogEvent("DEBUG: " & ex.Message, False, Nothing)
                 data.ProductType = Nothing
+                Return response
             End Try
         End If
 
