@@ -90,7 +90,7 @@ Public Class ComputerInfoService
                 ' Without a client filter, each row needs an association for its own client, and
                 ' neither its client nor its location may be removed in inventory. With a filter,
                 ' only the selected client's association and a client removal are checked.
-                If clntID = 0 Then
+                If clntID <= 0 Then
                     Dim associationToClient = clientAssociations.SingleOrDefault(Function(ca) ca.RmmCompanyId = r.Item("ClientID"))
                     If clientAssociationsRmmIds.Contains(CStr(r.Item("ClientID"))) AndAlso Not companyInventoryItemsRemovals.Contains(CStr(r.Item("ClientID"))) AndAlso Not groupInventoryItemsRemovals.Contains(CStr(r.Item("LocationID"))) AndAlso associationToClient IsNot Nothing Then
                         r.Item("SyncType") = If(associationToClient.FeaturesSyncMode = FeaturesSyncMode.Policy, "Policy", "Package")
