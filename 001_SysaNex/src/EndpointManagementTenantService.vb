@@ -20,7 +20,7 @@ Friend Class EndpointManagementTenantService
         End Try
 
         Dim tenantStatusQp = New List(Of IQueryParameter) From {
-            New QueryParameter("@integrationStatus", Convert.ToInt32(Globals.IntegrationStatus.NoIntegration))
+            New QueryParameter("@integrationStatus", Convert.ToInt32(integrationStatus))
         }
 
         ' Upsert keyed on the setting name, so repeated registration keeps a single
