@@ -298,8 +298,11 @@ Public Class FrmRuleEDR
                 Dim overlayOptions = New DevExpress.XtraSplashScreen.OverlayWindowOptions(True, True, Color.White, Nothing, 0.39215686274509803, Nothing, Nothing, "Basic", Nothing, Nothing, Nothing, DevExpress.XtraSplashScreen.WaitAnimationType.Line, Nothing, Nothing, Nothing, Nothing)
                 ' The overlay covers only the companies panel while the client list loads.
                 Dim overlayForm = DevExpress.XtraSplashScreen.SplashScreenManager.ShowOverlayForm(ucStep2.pcCompanies, overlayOptions)
-                ucStep2.LoadCWAClientList(_ACCESSURL, _APIKEY)
-                overlayForm.Close()
+                Try
+                    ucStep2.LoadCWAClientList(_ACCESSURL, _APIKEY)
+                Finally
+                    overlayForm.Close()
+                End Try
             End If
         Catch ex As Exception
             If SSM.IsSplashFormVisible Then
