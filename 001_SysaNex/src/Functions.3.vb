@@ -21,6 +21,7 @@ Partial Module Functions
                     ' on the joined column drops unmapped clients.
                     Dim _query As String = "SELECT cm.GZCustomerID FROM `Clients` c LEFT JOIN `plugin_ixrotix_gz_clientmapping` cm ON (c.clientID = cm.ClientID) WHERE cm.`GZCustomerID` > 0"
                     Dim parmQuery As New ParameterizedQuery With {.Query = _query}
+                    Dim failedCompanyIds As New List(Of String)
 
                     For Each i As DataRow In db.ParameterizedQuery(parmQuery).Tables(0).Rows()
                         ' Each company starts at page 1 with 30 packages per page.
@@ -41,6 +42,7 @@ Partial Module Functions
                                 setSQLValue(objHost, "DELETE FROM `plugin_ixrotix_gz_clientmapping` WHERE `ClientID` = @ClientID", parameters)
                             Else
                                 LogEvent("DEBUG: Failed to get Package List - " & _APIResult.error.data.details)
+                                failedCompanyIds.Add(CStr(i("GZCustomerID")))
                             End If
                         Else
                             Dim i2 As Integer = 0
@@ -72,7 +74,7 @@ Partial Module Functions
                     ' Check for any deployment packages mapped to packages that no longer exist
                     parmQuery.Query = "SELECT d.`ClientID`, cm.GZCustomerID, d.`PackageID` FROM `plugin_ixrotix_gz_deployment` d LEFT JOIN `plugin_ixrotix_gz_clientmapping` cm ON (cm.clientid = d.clientid) WHERE `packageid` NOT IN (SELECT `packageid` FROM `plugin_ixrotix_gz_packages`) AND NOT cm.GZCustomerId <= 0"
                     For Each i As DataRow In db.ParameterizedQuery(parmQuery).Tables(0).Rows()
-                        createMissingDeploymentPackage(objHost, _ACCESSURL, _APIKEY, CInt(i("ClientID")), CStr(i("GZCustomerID")))
+                        If Not failedCompanyIds.Contains(CStr(i("GZCustomerID"))) Then createMissingDeploymentPackage(objHost, _ACCESSURL, _APIKEY, CInt(i("ClientID")), CStr(i("GZCustomerID")))
                     Next
                 Else
                     LogEvent("DEBUG-ALL: Unable to process as API details have not been validated")
