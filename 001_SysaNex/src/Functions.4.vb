@@ -324,7 +324,7 @@ Partial Module Functions
             LogEvent("DEBUG-ALL: START LogPropertyNames")
             Dim ClassProperties() As System.Reflection.PropertyInfo = o.GetType().GetProperties()
             For Each propertyInfo As System.Reflection.PropertyInfo In ClassProperties
-                LogEvent("DEBUG: Found Property -> " & propertyInfo.Name & " -> " & propertyInfo.GetType().ToString())
+                LogEvent("DEBUG: Found Property -> " & propertyInfo.Name & " -> " & propertyInfo.PropertyType.ToString())
             Next
         Catch ex As Exception
             LogEvent("DEBUG: " & ex.Message)
@@ -479,17 +479,18 @@ Partial Module Functions
                         Dim result = removeCompetitorsService.GetPackageDetailsByComputerInfo(DBHost, _APIACCESSURL, _APIKEY, computer.ClientID, computer.LocationID)
                         If (checkPropertyExists(result, "error")) Then
                             LogEvent("DEBUG: Failed to get Package Details error - " & result.error.data.details)
-                        End If
-                        Dim manageFeaturesService = New ManageFeaturesService()
-                        Dim packageModules As List(Of String) = manageFeaturesService.GetPackageAvailableModules(DBHost, computer.ComputerID, result.result.modules, result.result.productType)
-                        Dim parameters As String = manageFeaturesService.GetSetFeaturesParamsWithPackage(DBHost, packageModules, getDownloadURLEPSRMM(DBHost, computer.ComputerID), True)
-
-                        ' The package's removeCompetitors setting decides which of the two
-                        ' commands is sent. Both carry the same parameters.
-                        If (result.result.settings.removeCompetitors) Then
-                            DBHost.SendCommand(CInt(computer.ComputerID), 1076, parameters)
                         Else
-                            DBHost.SendCommand(CInt(computer.ComputerID), 1074, parameters)
+                            Dim manageFeaturesService = New ManageFeaturesService()
+                            Dim packageModules As List(Of String) = manageFeaturesService.GetPackageAvailableModules(DBHost, computer.ComputerID, result.result.modules, result.result.productType)
+                            Dim parameters As String = manageFeaturesService.GetSetFeaturesParamsWithPackage(DBHost, packageModules, getDownloadURLEPSRMM(DBHost, computer.ComputerID), True)
+
+                            ' The package's removeCompetitors setting decides which of the two
+                            ' commands is sent. Both carry the same parameters.
+                            If (result.result.settings.removeCompetitors) Then
+                                DBHost.SendCommand(CInt(computer.ComputerID), 1076, parameters)
+                            Else
+                                DBHost.SendCommand(CInt(computer.ComputerID), 1074, parameters)
+                            End If
                         End If
                     End If
                 End If
@@ -517,6 +518,7 @@ Partial Module Functions
             End If
 
             If Detect.InstallState = 0 Then
+                paramsList.Add(New QueryParameter("@endpointId", _getGZComputerIDByCWAComputerID(DBHost, computer.ComputerID)))
                 If Not IntegrationStatusService.IsEndpointManagementRegistrationActive(DBHost)
                     ' With all new values Nothing, this is True only if the stored row still has a
                     ' hardware or endpoint ID. If neither is set, the call returns Nothing, which
