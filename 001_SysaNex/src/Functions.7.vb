@@ -184,6 +184,14 @@ Partial Module Functions
                             ' and the list stays empty.
                             Dim responseDetectionRulesList = Bridatix_API.getCustomRulesList(_ACCESSURL, _APIKEY, getCustomDetectionRulesList_params)
 
+                            If responseDetectionRulesList.result Is Nothing Then
+                                LogEvent("DEBUG: Error while fetching Custom Detection Rules for " & cwaClientName & " from BridaTix")
+                                If cwaClientId = _clientId Then
+                                    Exit For
+                                End If
+                                Continue For
+                            End If
+
                             'Fetch all pages if more the 1
                             While getCustomDetectionRulesList_params.page <= responseDetectionRulesList.result.pagesCount
 
@@ -217,6 +225,14 @@ Partial Module Functions
 
                             ' Same paging as for detection rules, using the exclusion type.
                             Dim responseExclusionRulesList = Bridatix_API.getCustomRulesList(_ACCESSURL, _APIKEY, getCustomExclusionRulesList_params)
+
+                            If responseExclusionRulesList.result Is Nothing Then
+                                LogEvent("DEBUG: Error while fetching Custom Exclusion Rules for " & cwaClientName & " from BridaTix")
+                                If cwaClientId = _clientId Then
+                                    Exit For
+                                End If
+                                Continue For
+                            End If
 
                             'Fetch all pages if more the 1
                             While getCustomExclusionRulesList_params.page <= responseExclusionRulesList.result.pagesCount
