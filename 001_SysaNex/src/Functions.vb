@@ -118,6 +118,8 @@ Partial Module Functions
                             Control.BackColor = Color.LavenderBlush
                             If minLength = maxLength Then
                                 errorMessage.Append(str1 & " Should be " & maxLength & " characters")
+                            Else
+                                errorMessage.Append(str1 & " Should be between " & minLength & " and " & maxLength & " characters")
                             End If
 
                             errorCnt += 1
@@ -186,7 +188,8 @@ Partial Module Functions
                 End If
             End If
         Catch ex As Exception
-
+            errorMessage.Append("Invalid value: " & str1 & vbCrLf)
+            errorCnt += 1
         End Try
     End Sub
 
@@ -200,6 +203,7 @@ Partial Module Functions
             Select Case obj.GetType
                 Case GetType(TextEdit)
                     Dim Control As TextEdit = CType(obj, TextEdit)
+                    Dim startErrorCnt As Integer = errorCnt
                     If Control.EditValue.Length = 0 Then
                         Control.BackColor = Color.LavenderBlush
                         errorMessage.Append("Required value missing: " & str1 & vbCrLf)
@@ -226,7 +230,7 @@ Partial Module Functions
                         End Select
 
                     End If
-                    If errorCnt > 0 Then
+                    If errorCnt > startErrorCnt Then
                         Control.BackColor = Color.LavenderBlush
                     Else
                         Control.ResetBackColor()
@@ -357,7 +361,7 @@ Partial Module Functions
         Catch ex As Exception
             LogEvent($"DEBUG: Error occurred while detecting plugin issues: {ex}")
             Return New DetectPluginIssuesResult() With {
-                    .HasIssues = False
+                    .HasIssues = True
                 }
         End Try
     End Function
