@@ -81,7 +81,7 @@ Public Class PackagesService
                 packageMapping = packageMappings.FirstOrDefault(Function(p) p.RmmCompanyId = clientId)
             End If
 
-            Return packageMapping.PackageId
+            Return packageMapping?.PackageId
         Else
             Return GetCurrentPackageIdLegacy(clientId, "")
         End If
@@ -93,15 +93,15 @@ Public Class PackagesService
             Dim packageMappings = ClientApiHttpClient.GetRequest(Of List(Of PackageMappingDto))(_controlCenter, url, Nothing)
 
             ' An exact location match wins. Otherwise it falls back to the company-wide
-            ' mapping, and First throws if the API returned none.
+            ' mapping, and Nothing comes back if the API returned none.
             Dim packageMapping = packageMappings.FirstOrDefault(Function(p) p.RmmGroupId = locationId)
             If packageMapping Is Nothing Then
                 packageMapping = packageMappings.
                     Where(Function(pm) String.IsNullOrWhiteSpace(pm.RmmGroupId) OrElse pm.RmmGroupId = "0").
-                    First()
+                    FirstOrDefault()
             End If
 
-            Return packageMapping.PackageId
+            Return packageMapping?.PackageId
         Else
             Return GetCurrentPackageIdLegacy(clientId, locationId)
         End If
@@ -128,14 +128,14 @@ Public Class PackagesService
 
     ''' <summary>
     ''' An entry is written only when a previous package is known and differs from the new one,
-    ''' so first-time mappings and unchanged saves are not audited. RmmGroupId must be numeric
-    ''' for the location lookup.
+    ''' so first-time mappings and unchanged saves are not audited. An empty RmmGroupId is a
+    ''' company-wide mapping and is audited under location 0 of its client.
     ''' </summary>
     Private Sub AuditPackageMappingUpdate(packageMapping As PackageMappingDto)
         Dim previousPackageMapping = GetPackageInfoByLocation(packageMapping.RmmCompanyId, packageMapping.RmmGroupId)
 
         If previousPackageMapping IsNot Nothing AndAlso previousPackageMapping.Id <> packageMapping.PackageId Then
-            Dim location = _controlCenter.GetLocation(CInt(packageMapping.RmmGroupId))
+            Dim location = If(String.IsNullOrWhiteSpace(packageMapping.RmmGroupId), New LocationInfo With {.ClientID = CInt(packageMapping.RmmCompanyId)}, _controlCenter.GetLocation(CInt(packageMapping.RmmGroupId)))
             auditFunctions.AuditUpdateDeploymentPackage(_controlCenter, location, previousPackageMapping.Name, packageMapping.PackageName)
         End If
     End Sub
@@ -230,7 +230,7 @@ Public Class PackagesService
         ' A location row takes precedence over the client-level row (LocationID 0). Only
         ' clients where the user from GetUser(0) holds client-wide rights (computerid 0) can
         ' match.
-        Dim val As String = "SELECT ifnull(d.packageId, (SELECT sd.packageid FROM `plugin_ixrotix_gz_deployment` sd LEFT JOIN `plugin_ixrotix_gz_packages` sp ON (sd.PackageID = sp.packageid) WHERE sd.`ClientID` = c.`ClientID` and sd.`LocationID` = 0 )) as packageId FROM `Clients` c LEFT JOIN `locations` l ON (l.clientid = c.clientid) LEFT JOIN `plugin_ixrotix_gz_deployment` d ON (d.`locationid` = l.`locationid`) LEFT JOIN `plugin_ixrotix_gz_clientmapping` cm ON (c.clientID = cm.ClientID) LEFT JOIN `plugin_ixrotix_gz_packages` pkg ON (d.PackageID = pkg.packageid) JOIN `usersec` on (usersec.`clientid` = c.`clientid` and usersec.computerid = 0) JOIN `users` ON (users.`userid` = usersec.`UserID`) WHERE `users`.name = @UserName AND c.ClientID = @ClientID AND l.LocationID = @LocationID ORDER BY c.`name`, l.`name`"
+        Dim val As String = "SELECT ifnull(IF(@LocationID = '', NULL, d.packageId), (SELECT sd.packageid FROM `plugin_ixrotix_gz_deployment` sd LEFT JOIN `plugin_ixrotix_gz_packages` sp ON (sd.PackageID = sp.packageid) WHERE sd.`ClientID` = c.`ClientID` and sd.`LocationID` = 0 )) as packageId FROM `Clients` c LEFT JOIN `locations` l ON (l.clientid = c.clientid) LEFT JOIN `plugin_ixrotix_gz_deployment` d ON (d.`locationid` = l.`locationid`) LEFT JOIN `plugin_ixrotix_gz_clientmapping` cm ON (c.clientID = cm.ClientID) LEFT JOIN `plugin_ixrotix_gz_packages` pkg ON (d.PackageID = pkg.packageid) JOIN `usersec` on (usersec.`clientid` = c.`clientid` and usersec.computerid = 0) JOIN `users` ON (users.`userid` = usersec.`UserID`) WHERE `users`.name = @UserName AND c.ClientID = @ClientID AND (@LocationID = '' OR l.LocationID = @LocationID) ORDER BY c.`name`, l.`name`"
         Return CStr(getSQLValue(_controlCenter, val, parameters))
     End Function
 
