@@ -175,10 +175,12 @@ Public Class ProductTypeService
                     .Main = packageScanMode.computers.main
                 }),
                 .EC2 = If(packageScanMode.ec2 Is Nothing, Nothing, New PackageScanEngineConfiguration With {
-                    .Main = packageScanMode.ec2.main
+                    .Main = packageScanMode.ec2.main,
+                    .Fallback = packageScanMode.ec2.fallback
                 }),
                 .VirtualMachines = If(packageScanMode.vms Is Nothing, Nothing, New PackageScanEngineConfiguration With {
-                    .Main = packageScanMode.vms.main
+                    .Main = packageScanMode.vms.main,
+                    .Fallback = packageScanMode.vms.fallback
                 })
             }
             Return scanMode
