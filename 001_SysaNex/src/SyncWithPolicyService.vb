@@ -526,9 +526,9 @@ Public Class SyncWithPolicyService
                         ' If two computers share an endpoint id, only the first one in the list
                         ' gets the details.
                         Dim computerId As Integer? = endpointInfoList.FirstOrDefault(Function(ei) ei.EndpointId = endpointDetail.id)?.ComputerId
-                        If computerId IsNot Nothing Then
-                            ' Add throws if the same computer id is seen twice, for example from
-                            ' two companies, and nothing in this function catches it.
+                        If computerId IsNot Nothing AndAlso Not availableEndpointDetailsDictionary.ContainsKey(computerId.Value) Then
+                            ' If the same computer id is seen twice, for example from two
+                            ' companies, only the first details are kept.
                             availableEndpointDetailsDictionary.Add(computerId.Value, endpointDetail)
                             availablePolicyIds.Add(endpointDetail.details.policy.id)
                         End If
