@@ -27,7 +27,8 @@ Module TicketCategories
                                                                                           }
 
     ''' <summary>
-    ''' Returns the mapped infocategory ID, or 0 when there is no mapping or the lookup fails.
+    ''' Returns the mapped infocategory ID, or 0 when there is no mapping. A failed lookup is
+    ''' logged and rethrown.
     ''' </summary>
     Public Function getTicketCategoryIdByGUID(ByRef DBHost As Interfaces.IDatabaseAccess, ByVal Guid As Guid) As Int32
         Try
@@ -51,12 +52,12 @@ Module TicketCategories
             Return result
         Catch ex As Exception
             LogEvent("DEBUG: " & ex.Message, False, Nothing)
+            Throw
         Finally
             LogEvent("DEBUG-ALL: FINISH getTicketCategoryIdByGUID", False, Nothing)
         End Try
 
-        ' Nothing converts to 0 for Int32, so a caller sees a failure the same way it sees a
-        ' missing mapping.
+        ' Nothing converts to 0 for Int32. A failure is rethrown above, so it never reaches here.
         Return Nothing
     End Function
 
