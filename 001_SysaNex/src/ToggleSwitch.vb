@@ -45,4 +45,16 @@ Public Class ToggleSwitch : Inherits CheckBox
         End Using
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            brOnEnabled.Dispose()
+            brOnDisabled.Dispose()
+            brOnBackgroundEnabled.Dispose()
+            brOnBackgroundDisabled.Dispose()
+            brOffDisabled.Dispose()
+            brOffBackgroundDisabled.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
 End Class
