@@ -36,7 +36,9 @@ Public Class frmChangeComputerMapping
 
         For Each response_Result As getCustomGroupsList_Result In getCustomGroupsListResponse.result
             _computerIDs.Add(response_Result.id)
-            _computerIDs.AddRange(_getCustomGroupListRecursive(response_Result.id))
+            Dim _childIDs As ArrayList = _getCustomGroupListRecursive(response_Result.id)
+            If _childIDs Is Nothing Then Return Nothing
+            _computerIDs.AddRange(_childIDs)
         Next
 
         Return _computerIDs
