@@ -19,8 +19,9 @@ Partial Class frmCreateScanTask
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.BDC = New DevExpress.XtraBars.BarAndDockingController()
-        Me.BM = New DevExpress.XtraBars.BarManager()
+        Me.components = New System.ComponentModel.Container()
+        Me.BDC = New DevExpress.XtraBars.BarAndDockingController(Me.components)
+        Me.BM = New DevExpress.XtraBars.BarManager(Me.components)
         Me.BAR_OPTIONS = New DevExpress.XtraBars.Bar()
         Me.BarStaticItem1 = New DevExpress.XtraBars.BarStaticItem()
         Me.BBI_Scan = New DevExpress.XtraBars.BarButtonItem()
