@@ -58,9 +58,11 @@ Partial Public Class frmDashboard
 
                     ' LoadRules runs directly on the worker thread, unlike the queued loads of the
                     ' other tabs.
-                    UC_RULES_EDR.LoadRules()
-
-                    overlayHandle.Close()
+                    Try
+                        UC_RULES_EDR.LoadRules()
+                    Finally
+                        overlayHandle.Close()
+                    End Try
 
                     System.Threading.Thread.Sleep(250)
                 Case "XTP_ClientEvents"
