@@ -67,7 +67,7 @@ Partial Public Class frmDashboard
         ' selected, only the row that triggered the change stays selected.
         If e.Action = CollectionChangeAction.Add AndAlso gridView.GetSelectedRows().Length > 1 Then
             gridView.ClearSelection()
-            gridView.SelectRow(gridView.GetRowHandle(e.ControllerRow))
+            gridView.SelectRow(e.ControllerRow)
         End If
     End Sub
 
@@ -116,7 +116,8 @@ Partial Public Class frmDashboard
                                 If row("BDCustomerID") = "-2" Then newCompanies.Add(row("Name"))
                             Next
                         End If
-                        If IsNothing(F_CA) OrElse F_CA.IsDisposed Then F_CA = New FrmCompanySync(objHost, _ACCESSURL, _APIKEY, FrmCompanySync.SyncTypes.CreateCompany) With {.CompaniesToCreate = newCompanies}
+                        If F_CA IsNot Nothing AndAlso Not F_CA.IsDisposed Then F_CA.Dispose()
+                        F_CA = New FrmCompanySync(objHost, _ACCESSURL, _APIKEY, FrmCompanySync.SyncTypes.CreateCompany) With {.CompaniesToCreate = newCompanies}
                         F_CA.ShowDialog()
                         ' Cancelling aborts the whole save, including mappings that need no new
                         ' company. Disposing the dialog forces a fresh one, built with the current
@@ -299,6 +300,7 @@ Partial Public Class frmDashboard
             F_FCE.ShowDialog()
             If F_FCE.DialogResult = DialogResult.OK Then
                 If Not BW.IsBusy Then BW.RunWorkerAsync("loadClientEvents")
+                F_FCE.Dispose()
             ElseIf F_FCE.DialogResult = DialogResult.Cancel Then
                 Using New CenteredMessageBoxForm(Me)
                     MsgBox("Action canceled", vbInformation, "Ixrotix BridaTix")
@@ -331,6 +333,7 @@ Partial Public Class frmDashboard
                 F_FEE.ShowDialog()
                 If F_FEE.DialogResult = DialogResult.OK Then
                     If Not BW.IsBusy Then BW.RunWorkerAsync("LoadComputerEvents")
+                    F_FEE.Dispose()
                 ElseIf F_FEE.DialogResult = DialogResult.Cancel Then
                     Using New CenteredMessageBoxForm(Me)
                         MsgBox("Action canceled", vbInformation, "Ixrotix BridaTix")
@@ -363,19 +366,18 @@ Partial Public Class frmDashboard
             XtraMessageBox.Show(LF, "Invalid license type. You can change the product only for companies with Monthly Subscription", "Ixrotix BridaTix", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        ' An open dialog is reused, and clientId is set only when the dialog is created. The
-        ' product type below is refreshed on every click.
-        If IsNothing(F_CA) OrElse F_CA.IsDisposed Then
-            Dim syncType As FrmCompanySync.SyncTypes = FrmCompanySync.SyncTypes.Undefined
-            ' With at most one additional product type the company is reconfigured; otherwise it
-            ' is updated.
-            If mspLicenseInfo.result.additionalProductTypes.Count <= 1 Then
-                syncType = FrmCompanySync.SyncTypes.ReconfigureCompany
-            Else
-                syncType = FrmCompanySync.SyncTypes.UpdateCompany
-            End If
-            F_CA = New FrmCompanySync(objHost, _ACCESSURL, _APIKEY, syncType) With {.clientId = GV_ClientSubscriptions.GetRowCellValue(GV_ClientSubscriptions.GetSelectedRows()(0), "ClientID")}
+        ' A new dialog is made on every click, for the selected company. The product type below
+        ' is refreshed on every click.
+        If F_CA IsNot Nothing AndAlso Not F_CA.IsDisposed Then F_CA.Dispose()
+        Dim syncType As FrmCompanySync.SyncTypes = FrmCompanySync.SyncTypes.Undefined
+        ' With at most one additional product type the company is reconfigured; otherwise it
+        ' is updated.
+        If mspLicenseInfo.result.additionalProductTypes.Count <= 1 Then
+            syncType = FrmCompanySync.SyncTypes.ReconfigureCompany
+        Else
+            syncType = FrmCompanySync.SyncTypes.UpdateCompany
         End If
+        F_CA = New FrmCompanySync(objHost, _ACCESSURL, _APIKEY, syncType) With {.clientId = GV_ClientSubscriptions.GetRowCellValue(GV_ClientSubscriptions.GetSelectedRows()(0), "ClientID")}
         ' Gives the dialog the product type currently selected on this tab.
         F_CA.ExistingProductType = CInt(lueProductType.EditValue)
         F_CA.ShowDialog()
