@@ -325,7 +325,7 @@ Partial Public Class frmDashboard
         End If
 
         Dim failover = availableServicePriorities.FirstOrDefault(Function(sp) sp.DefaultFlag)
-        Dim failoverName = IIf(failover IsNot Nothing, failover.Name, "Unknown")
+        Dim failoverName = If(failover IsNot Nothing, failover.Name, "Unknown")
         lblTicketPriorityFailover.Text = $"Fallback: {failoverName}"
 
         lueTicketPriority.EditValue = Nothing
