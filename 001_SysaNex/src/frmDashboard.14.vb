@@ -103,14 +103,14 @@ Partial Public Class frmDashboard
     ''' "Undefined" and no API key has been entered.
     ''' </summary>
     Private Sub lbl_API_Validation_Click(sender As Object, e As EventArgs) Handles lbl_API_Validation.TextChanged
-        If lbl_API_Validation.Text.Equals("Undefined") AndAlso TE_API_KEY.EditValue.length = 0 Then Exit Sub
+        If lbl_API_Validation.Text.Equals("Undefined") AndAlso Len(CStr(TE_API_KEY.EditValue)) = 0 Then Exit Sub
         lbl_API_Validation.Visible = True
 
     End Sub
 
 
     Private Sub lbl_URL_Validation_Click(sender As Object, e As EventArgs) Handles lbl_URL_Validation.TextChanged
-        If lbl_URL_Validation.Text.Equals("Undefined") AndAlso TE_Callback_Url.EditValue.length = 0 Then Exit Sub
+        If lbl_URL_Validation.Text.Equals("Undefined") AndAlso Len(CStr(TE_Callback_Url.EditValue)) = 0 Then Exit Sub
         lbl_URL_Validation.Visible = True
     End Sub
 
@@ -214,6 +214,9 @@ Partial Public Class frmDashboard
                 End If
             End If
         Catch ex As Exception
+            Using New CenteredMessageBoxForm(Me)
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
+            End Using
         End Try
 
     End Sub
