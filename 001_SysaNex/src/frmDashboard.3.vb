@@ -304,7 +304,7 @@ Partial Public Class frmDashboard
 						' A fresh 32-character token is generated on every registration, and this
 						' method does not keep it.
 						.authorization = $"Bearer {GenerateRandomString(32)}"
-						.requireValidSslCertificate = False
+						.requireValidSslCertificate = True
 						.url = apiUrl
 					End With
 					With pushEventSettings
