@@ -222,9 +222,10 @@ Partial Public Class frmDashboard
             Dim xParams = New getPackagesList_Params With {.companyId = gzcompanyId, .perPage = 30, .page = 1}
             xresults = BridaTix_API.getPackagesList(_ACCESSURL, _APIKEY, xParams)
             Dim pageCount As Integer = 0
-            ' The bound is re-read from the latest response on each pass. For example, 65 packages
-            ' give pagesCount 3 and three passes.
-            While pageCount < xresults.result.pagesCount
+            Dim pagesToDelete As Integer = xresults.result.pagesCount
+            ' The bound is taken from the first response, and page 1 is read on each pass. For
+            ' example, 65 packages give pagesCount 3 and three passes.
+            While pageCount < pagesToDelete
                 xresults = BridaTix_API.getPackagesList(_ACCESSURL, _APIKEY, xParams)
                 For Each item In xresults.result.items
                     Dim xPackageDeletionParameter = New deletePackageParams With {.packageId = item.id}
@@ -232,7 +233,7 @@ Partial Public Class frmDashboard
                 Next
 
                 pageCount += 1
-                xParams.page = xresults.result.page + 1
+                xParams.page = 1
             End While
             'Deleting related data from database
             Dim delparas As New List(Of IQueryParameter) From {
