@@ -71,7 +71,10 @@ Partial Public Class frmDashboard
             setSQLValue(objHost, "DELETE FROM `plugin_ixrotix_gz_rules_edr` WHERE ruleId = @ruleId", parameter)
             AuditDeleteCustomRuleEDR(objHost, ruleName)
         Catch ex As Exception
-
+            LogEvent("DEBUG: " & ex.Message, False, Nothing)
+            Using New CenteredMessageBoxForm(Me)
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
+            End Using
         End Try
     End Sub
 
