@@ -57,10 +57,10 @@ Partial Public Class frmDashboard
                         Case "-3"
                             MappingDT.Rows.Add(Convert.ToInt32(linkedClient("ClientID")), linkedClient("Name"), linkedClient("BDCustomerID"), linkedClient("createGroups"))
                         Case Else
-                            If rep_lue_BDCustomers.GetDataSourceRowIndex("BDCustomerID", linkedClient("BDCustomerID")) > 0 Then
+                            If rep_lue_BDCustomers.GetDataSourceRowIndex("BDCustomerID", linkedClient("BDCustomerID")) >= 0 Then
                                 MappingDT.Rows.Add(Convert.ToInt32(linkedClient("ClientID")), linkedClient("Name"), linkedClient("BDCustomerID"), linkedClient("createGroups"))
                             Else
-                                ' An ID the lookup does not return above 0 is stored as -1. That
+                                ' An ID the lookup does not find is stored as -1. That
                                 ' is the same value an unmapped client gets, so the editor never
                                 ' points at an unknown company.
                                 MappingDT.Rows.Add(Convert.ToInt32(linkedClient("ClientID")), linkedClient("Name"), "-1", linkedClient("createGroups"))
@@ -73,11 +73,12 @@ Partial Public Class frmDashboard
             End If
 
         Catch ex As Exception
+            Functions.LogEvent(String.Format("Error while loading client mappings, ex: {0}", ex.Message), False, Nothing)
         End Try
     End Sub
 
     Private Sub loadCWADeploymentClientList()
-        ' Exceptions are swallowed silently. On failure the grid keeps whatever data source it had
+        ' Exceptions are logged. On failure the grid keeps whatever data source it had
         ' before.
         Try
             Dim DeploymentDt As DataTable = New DataTable
@@ -105,6 +106,7 @@ Partial Public Class frmDashboard
             ' Best fit runs after binding, so widths reflect the loaded rows.
             GV_AutoDeployment.BestFitColumns()
         Catch ex As Exception
+            Functions.LogEvent(String.Format("Error while loading auto deployment list, ex: {0}", ex.Message), False, Nothing)
         End Try
     End Sub
 
@@ -177,7 +179,7 @@ Partial Public Class frmDashboard
 
             ' Add-on columns follow the MSP's own license in mspLicenseInfo, not the per-client
             ' rows. This runs before the DataSource is set, so a missing mspLicenseInfo throws
-            ' into the empty Catch and leaves the grid unbound.
+            ' into the Catch, which logs it and leaves the grid unbound.
             Select Case lueProductType.EditValue
                 Case ProductTypes.BEST
                     If mspLicenseInfo.result.manageExchange = True Then
@@ -259,6 +261,7 @@ Partial Public Class frmDashboard
             ' visible.
             GV_ClientSubscriptions.BestFitColumns()
         Catch ex As Exception
+            Functions.LogEvent(String.Format("Error while loading client subscriptions, ex: {0}", ex.Message), False, Nothing)
         End Try
     End Sub
 
