@@ -232,6 +232,19 @@ Public Class frmDeploymentSettings
             Dim dep_macos As Integer = getSQLValue(objHost, "SELECT IFNULL(MAX(MacOS),0) AS MacOS FROM plugin_ixrotix_gz_deployment WHERE LocationID = @locationId", parameterList)
             Dim dep_linux As Integer = getSQLValue(objHost, "SELECT IFNULL(MAX(Linux),0) AS Linux FROM plugin_ixrotix_gz_deployment WHERE LocationID = @locationId", parameterList)
 
+            Dim mapping As New PackageMappingDto() With {
+                .PackageId = luePackage.EditValue,
+                .PackageName = luePackage.Properties.GetDisplayText(luePackage.EditValue),
+                .RmmCompanyId = ClientID,
+                .RmmGroupId = LocationID,
+                .Workstations = dep_ws_new,
+                .Servers = dep_s_new,
+                .MacOS = dep_macos_new,
+                .Linux = dep_linux_new
+            }
+
+            _packagesService.SavePackageMapping(mapping, True)
+
             ' An audit entry is written only for a platform whose stored value differs from the
             ' new one.
             If dep_workstation <> dep_ws_new Then
@@ -249,18 +262,6 @@ Public Class frmDeploymentSettings
             If dep_linux <> dep_linux_new Then
                 AuditUpdateAutoDeployment(objHost, Globals.OSType.LINUX, Location, dep_linux, dep_linux_new)
             End If
-            Dim mapping As New PackageMappingDto() With {
-                .PackageId = luePackage.EditValue,
-                .PackageName = luePackage.Properties.GetDisplayText(luePackage.EditValue),
-                .RmmCompanyId = ClientID,
-                .RmmGroupId = LocationID,
-                .Workstations = dep_ws_new,
-                .Servers = dep_s_new,
-                .MacOS = dep_macos_new,
-                .Linux = dep_linux_new
-            }
-
-            _packagesService.SavePackageMapping(mapping, True)
             ' Setting DialogResult closes the modal dialog. It is reached only when the save does
             ' not throw, so an error keeps the dialog open.
             Me.DialogResult = DialogResult.OK
