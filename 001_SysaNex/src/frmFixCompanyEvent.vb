@@ -194,14 +194,14 @@ Public Class frmFixCompanyEvent
 
         Try
             _clientEventsService.HandleEvent(_eventId, selectedActioonType, teActionDetails.Text)
+
+            'Close the Form with success
+            Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             Using frmMsg As New CenteredMessageBoxForm(Me)
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
             End Using
         End Try
-
-        'Close the Form with success
-        Me.DialogResult = DialogResult.OK
     End Sub
 
     'When Worker Completed its tast 
@@ -209,7 +209,9 @@ Public Class frmFixCompanyEvent
                                  e As RunWorkerCompletedEventArgs) Handles BW.RunWorkerCompleted
         Try
             Dim function_name As String = e.Result
-            Me.SSM.CloseWaitForm()
+            If Me.SSM.IsSplashFormVisible Then
+                Me.SSM.CloseWaitForm()
+            End If
         Catch ex As Exception
             Using frmMsg As New CenteredMessageBoxForm(Me)
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
