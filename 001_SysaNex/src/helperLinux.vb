@@ -97,7 +97,7 @@ Public Class helperLinux
             ' A local service is built here because the exception may have come before the field
             ' was assigned above.
             Dim _computerCommandService = New ComputerCommandService(_ObjHost)
-            _computerCommandService.SendErrorMessage(ex.Message.ToString, computerInfo.ComputerID)
+            _computerCommandService.SendErrorMessage(ex.Message.ToString, _computerInfo.ComputerID)
         Finally
             Functions.LogEvent("DEBUG-ALL: END helperLinux.New", False, LogEventSource)
         End Try
@@ -118,10 +118,11 @@ Public Class helperLinux
         Catch ex As Exception
             Functions.LogEvent("DEBUG: " & ex.Message, False, LogEventSource)
             _computerCommandService.SendErrorMessage(ex.Message.ToString, computerInfo.ComputerID)
+            If cmdId > 0 Then cmdStatus = commandStatus.Unknown
         Finally
             Functions.LogEvent("DEBUG-ALL: END commandCheck", False, LogEventSource)
         End Try
-        ' NoCommand is also what comes back if the query throws.
+        ' If the query throws for a sent command, Unknown comes back so the step is polled again.
         Return cmdStatus
     End Function
     Public Sub installBridaTix()
