@@ -86,10 +86,10 @@ Public Class helperMacOS
             APIKEY = _APIKEY
             ACCESSURL = _ACCESSURLURL
 
-            cmdDownloadRMMTool = String.Format("if test -e ""{0}""; then zflag=""-z"" zflagPath=""{0}""; else zflag= zflagPath=; fi && curl -s -o '{0}' $zflag $zflagPath '{1}' && chmod 755 '{0}' && if test -e ""{0}""; then echo 'Download successful'; else echo 'Download failed'; fi", "/tmp/eps.rmm", installParams.DownloadURLRMMTool)
+            cmdDownloadRMMTool = String.Format("if test -e ""{0}""; then zflag=""-z"" zflagPath=""{0}""; else zflag= zflagPath=; fi && curl -s -f -o '{0}' $zflag $zflagPath '{1}' && chmod 755 '{0}' && if test -e ""{0}""; then echo 'Download successful'; else echo 'Download failed'; fi", "/tmp/eps.rmm", installParams.DownloadURLRMMTool)
             cmdDetermineCPUType = String.Format("sysctl -n machdep.cpu.brand_string")
-            cmdDownloadBridaTix = String.Format("if test -e ""{0}""; then zflag=""-z"" zflagPath=""{0}""; else zflag= zflagPath=; fi && curl -s -o '{0}' $zflag $zflagPath '{1}' && if test -e ""{0}""; then echo 'Download successful'; else echo 'Download failed'; fi", "/tmp/Ixrotix_for_MAC.dmg", installParams.downloadURLMAC)
-            cmdDownloadBridaTixARM = String.Format("if test -e ""{0}""; then zflag=""-z"" zflagPath=""{0}""; else zflag= zflagPath=; fi && curl -s -o '{0}' $zflag $zflagPath '{1}' && if test -e ""{0}""; then echo 'Download successful'; else echo 'Download failed'; fi", "/tmp/Ixrotix_for_MAC_ARM.dmg", installParams.downloadURLMACARM)
+            cmdDownloadBridaTix = String.Format("if test -e ""{0}""; then zflag=""-z"" zflagPath=""{0}""; else zflag= zflagPath=; fi && curl -s -f -o '{0}' $zflag $zflagPath '{1}' && if test -e ""{0}""; then echo 'Download successful'; else echo 'Download failed'; fi", "/tmp/Ixrotix_for_MAC.dmg", installParams.downloadURLMAC)
+            cmdDownloadBridaTixARM = String.Format("if test -e ""{0}""; then zflag=""-z"" zflagPath=""{0}""; else zflag= zflagPath=; fi && curl -s -f -o '{0}' $zflag $zflagPath '{1}' && if test -e ""{0}""; then echo 'Download successful'; else echo 'Download failed'; fi", "/tmp/Ixrotix_for_MAC_ARM.dmg", installParams.downloadURLMACARM)
             cmdInstallCheck = String.Format("if test -e ""{0}""; then '{0}' -detect; else echo 'Ixrotix RMM Tool (eps.rmm) Not Present'; fi", "/tmp/eps.rmm")
             cmdIssueCheck = String.Format("if test -e ""{0}""; then '{0}' -hasCriticalIssues; else echo 'Ixrotix RMM Tool (eps.rmm) Not Present'; fi", "/tmp/eps.rmm")
             cmdInstallBridaTix = String.Format("if test -e ""{0}""; then '{0}' -runInstaller '{1}'; else echo 'Ixrotix RMM Tool (eps.rmm) Not Present'; fi", "/tmp/eps.rmm", "/tmp/Ixrotix_for_MAC.dmg")
@@ -255,6 +255,13 @@ Public Class helperMacOS
                 resultInstallCheck = objHost.GetCommandOutput(cmdId_InstallCheck)
                 ' Split output into array - Variable: report
                 Dim report As String() = resultInstallCheck.Split("|")
+                If report.Length < 4 Then
+                    timer.Enabled = False
+                    timer.Stop()
+                    timer.Dispose()
+                    _computerCommandService.SendErrorMessage("[Install] " & resultInstallCheck, computerInfo.ComputerID)
+                    Exit Sub
+                End If
                 EPSRMMDetect = New EPSRMM.Detect With {
                     .InstallState = report(0),
                     .CompanyId = report(1),
@@ -374,6 +381,9 @@ Public Class helperMacOS
                 ElseIf resultDetermineCPUType.Contains("Apple M2") Then
                     Functions.LogEvent("DEBUG: Apple M2 (ARM Architecture) Detected", False, LogEventSource)
                     ArmProcessor = True
+                ElseIf resultDetermineCPUType.Contains("Apple M") Then
+                    Functions.LogEvent("DEBUG: Apple Silicon (ARM Architecture) Detected", False, LogEventSource)
+                    ArmProcessor = True
                 Else
                     'If unable to determine CPU type / architecture log error and exit process
                     Functions.LogEvent("DEBUG: Unable to Determine CPU Architecture", False, LogEventSource)
@@ -392,7 +402,7 @@ Public Class helperMacOS
                     cmdId_DownloadBridaTix = objHost.SendCommand(computerInfo.ComputerID, 2, cmdDownloadBridaTix)
                 End If
                 Exit Sub
-            ElseIf cmdStatus_InstallCheck = commandStatus.Complete AndAlso EPSRMMDetect.InstallState = 1 Then
+            ElseIf cmdStatus_InstallCheck = commandStatus.Complete AndAlso (EPSRMMDetect.InstallState = 1 OrElse EPSRMMDetect.InstallState = 2) Then
                 Functions.LogEvent("DEBUG: Ixrotix agent is already installed.", False, LogEventSource)
                 ' Stop the timer, so it won't restart the processing
                 ' if the processing takes longer than the timer interval.
