@@ -42,7 +42,7 @@ Public Class iFunction_getUninstallParams
 
     Public Function Execute(parameter1 As String, parameter2 As String, parameter3 As String, parameter4 As String, ByRef userVariables As Hashtable, ByRef internalVariables As Hashtable) As String Implements IFunction.Execute
 
-        LogEvent("DEBUG: Getting Ixrotix BridaTix Uninstall Params for Location ID: " & parameter1, False, Nothing)
+        LogEvent("DEBUG: Getting Ixrotix BridaTix Uninstall Params", False, Nothing)
         ' "-999" is rejected before any registration lookup or parameter building takes place.
         If parameter1 = "-999" Then
             Return "Failed"
