@@ -347,7 +347,8 @@ Public Class iSync2
                 For Each item As getEndpointsList_Item In getEndpointsList_Response.result.items
                     ' Only the first MAC reported by an endpoint is matched. An empty macs list
                     ' throws and ends mapping for this client.
-                    Dim matchingComputerID As String = computers.Get(item.macs(0))
+                    Dim matchingComputerIDs As String() = computers.GetValues(item.macs(0))
+                    Dim matchingComputerID As String = If(matchingComputerIDs IsNot Nothing AndAlso matchingComputerIDs.Length = 1, matchingComputerIDs(0), Nothing)
                     If matchingComputerID IsNot Nothing Then
                         Dim params2 As New List(Of IQueryParameter)
                         params2.Add(New QueryParameter("@endpointId", item.id))
