@@ -96,7 +96,7 @@ Partial Public Class ucClientLocation
 
                     ' This inner Try shows failures to the user. Cases without one (endpoint
                     ' tasks, exclusions, deployment history) fall through to the outer Catch,
-                    ' which shows nothing.
+                    ' which shows them as well.
                     Try
                         If IsNothing(UC_EDR) OrElse UC_EDR.IsDisposed Then
                             ' The initializer sets docking and the IDs before the control is added
@@ -285,7 +285,9 @@ Partial Public Class ucClientLocation
             End Select
 
         Catch ex As Exception
-
+            ' Hiding the shown page before the next one is shown leaves no page selected for a
+            ' moment, and that change (e.Page Nothing) is not an error to show.
+            If e.Page IsNot Nothing Then MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
         End Try
     End Sub
 
