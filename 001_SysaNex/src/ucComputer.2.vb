@@ -155,10 +155,12 @@ Partial Public Class ucComputer
                         End With
                         Dim tblError As DataSet = objHost.ParameterizedQuery(cmd)
                         GC_Errors.DataSource = tblError.Tables(0)
-                        ' The errors panel is only ever hidden in this method. With state 2 and at
-                        ' least one issue row, it keeps whatever visibility it already had.
+                        ' With state 2 the errors panel is shown when there is at least one issue
+                        ' row and hidden otherwise.
                         If tblError.Tables(0).Rows.Count = 0 Then
                             PNL_Errors.Visible = False
+                        Else
+                            PNL_Errors.Visible = True
                         End If
                     End If
                     lbl_LoadMessage.Visible = True
