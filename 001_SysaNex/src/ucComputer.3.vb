@@ -465,10 +465,9 @@ Partial Public Class ucComputer
         Try
 
             Dim tmpGZCustomerId As String = Functions._getGZCompanyIDByCWAClientID(Me.objHost, ClientID)
-            ' This requires more than 5 characters, while the load methods only reject fewer than
-            ' 5. An ID of exactly 5 characters loads details but gets the "not mapped" message
-            ' here.
-            If tmpGZCustomerId.Length > 5 Then
+            ' This requires at least 5 characters, matching the load methods, which only reject
+            ' fewer than 5.
+            If tmpGZCustomerId.Length >= 5 Then
 
                 If IsNothing(F_CCM) OrElse F_CCM.IsDisposed Then
                     F_CCM = New frmChangeComputerMapping(Me.objHost, _ACCESSURL, _APIKEY)
@@ -490,6 +489,7 @@ Partial Public Class ucComputer
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
         End Try
     End Sub
 
