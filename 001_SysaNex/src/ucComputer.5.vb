@@ -329,7 +329,7 @@ Partial Public Class ucComputer
         ' Values longer than five characters show the fixed caption instead of the raw value. For
         ' example, "abc" is shown as is, while "abcdef" (six characters) is shown as "Additional
         ' Details".
-        If e.Value.ToString.Length > 5 Then
+        If e.Value IsNot Nothing AndAlso e.Value.ToString.Length > 5 Then
             e.DisplayText = "Additional Details"
         End If
 
