@@ -122,11 +122,12 @@ Public Class ucHistoryAE
     Private Sub GV_History_Antiexploit_CustomDrawEmptyForeground(sender As Object, e As CustomDrawEventArgs) Handles GV_History_Antiexploit.CustomDrawEmptyForeground
         If TryCast(sender, GridView).RowCount = 0 Then
             Dim Text As String = "Advanced Anti-Exploit history unavailable, this may be because there are no events or Push Events for Advanced Anti-Exploit has not been configured."
-            Dim format As StringFormat = New StringFormat()
-            format.LineAlignment = StringAlignment.Center
-            ' Copying LineAlignment centers the note horizontally as well as vertically.
-            format.Alignment = format.LineAlignment
-            e.Graphics.DrawString(Text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), format)
+            Using format As StringFormat = New StringFormat()
+                format.LineAlignment = StringAlignment.Center
+                ' Copying LineAlignment centers the note horizontally as well as vertically.
+                format.Alignment = format.LineAlignment
+                e.Graphics.DrawString(Text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), format)
+            End Using
         End If
     End Sub
 
