@@ -128,11 +128,12 @@ Public Class ucHistoryATC
 
             Dim _msg As String = "Advanced Threat Control history unavailable, this may be because there are no events or Push Events for Advanced Threat Control has not been configured."
 
-            Dim fmt As StringFormat = New StringFormat()
+            Using fmt As StringFormat = New StringFormat()
             fmt.LineAlignment = StringAlignment.Center
             ' Copying the line alignment centres the note both vertically and horizontally.
             fmt.Alignment = fmt.LineAlignment
             e.Graphics.DrawString(_msg, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, CType(e.Bounds.Height, Single)), fmt)
+            End Using
         End If
 
     End Sub
