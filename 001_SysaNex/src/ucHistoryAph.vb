@@ -107,11 +107,12 @@ Public Class ucHistoryAph
     Private Sub GV_History_ThreatControl_CustomDrawEmptyForeground(sender As Object, e As DevExpress.XtraGrid.Views.Base.CustomDrawEventArgs) Handles GV_History_Antiphishing.CustomDrawEmptyForeground
         If (TryCast(sender, GridView)).RowCount = 0 Then
             Dim emptyText As String = "Antiphishing history unavailable, this may be because there are no events or Push Events for Antiphishing has not been configured."
-            Dim format As New StringFormat()
+            Using format As New StringFormat()
             format.LineAlignment = StringAlignment.Center
             ' Alignment copies LineAlignment, which centres the message both ways.
             format.Alignment = format.LineAlignment
             e.Graphics.DrawString(emptyText, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), format)
+            End Using
         End If
     End Sub
 End Class
