@@ -114,10 +114,11 @@ Public Class ucHistorySA
         ' LineAlignment.
         If view.RowCount = 0 Then
             Dim text As String = "Sandbox Analyzer history unavailable, this may be because there are no events or Push Events for SandboxAnalyzer has not been configured."
-            Dim f As New StringFormat()
-            f.LineAlignment = StringAlignment.Center
-            f.Alignment = f.LineAlignment
-            e.Graphics.DrawString(text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), f)
+            Using f As New StringFormat()
+                f.LineAlignment = StringAlignment.Center
+                f.Alignment = f.LineAlignment
+                e.Graphics.DrawString(text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), f)
+            End Using
         End If
     End Sub
 End Class
