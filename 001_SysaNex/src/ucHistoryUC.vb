@@ -134,6 +134,7 @@ Public Class ucHistoryUC
             ' Copying the vertical alignment centres the message both ways.
             stringFormat.Alignment = stringFormat.LineAlignment
             e.Graphics.DrawString(message, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), stringFormat)
+            stringFormat.Dispose()
         End If
     End Sub
 
