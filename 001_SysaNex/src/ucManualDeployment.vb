@@ -61,6 +61,7 @@ Public Class ucManualDeployment
         If (clientCount > 350) Then
             hideFilter = True
         End If
+        Me.hideFilter = hideFilter
         If hideFilter Then
             NBC_Filter.Visible = False
             BAR_FILTER.Visible = False
