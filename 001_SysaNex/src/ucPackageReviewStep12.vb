@@ -326,8 +326,6 @@ Public Class ucPackageReviewStep12
     Private Sub ucPackageReview_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
-            loadDefaultPackageSettings()
-
             'if settings cant be changed disable textboxes 
             Select Case _productType
                 Case ProductTypes.BEST
@@ -400,6 +398,8 @@ Public Class ucPackageReviewStep12
                         lcPackageStep.Text = "Part 4 of 6"
                     End If
             End Select
+
+            loadDefaultPackageSettings()
         Catch ex As Exception
             LogEvent("DEBUG: Exception in ucPackageReviewStep12.loadDefaultPackageSettings")
             LogEvent("DEBUG: " & ex.Message)
