@@ -357,7 +357,7 @@ Partial Class ucPackageReviewStep2
         Me.teProxyPort.Properties.HideSelection = False
         Me.teProxyPort.Properties.LookAndFeel.SkinName = "Office 2013"
         Me.teProxyPort.Properties.LookAndFeel.UseDefaultLookAndFeel = False
-        Me.teProxyPort.Properties.Mask.EditMask = "([1-9]|[1-5]?[0-9]{2,4}|6[1-4][0-9]{3}|65[1-4][0-9]{2}|655[1-2][0-9]|6553[1-5])"
+        Me.teProxyPort.Properties.Mask.EditMask = "([1-9]|[1-5]?[0-9]{2,4}|6[0-4][0-9]{3}|65[0-4][0-9]{2}|655[0-2][0-9]|6553[0-5])"
         Me.teProxyPort.Properties.Mask.IgnoreMaskBlank = False
         Me.teProxyPort.Properties.Mask.MaskType = DevExpress.XtraEditors.Mask.MaskType.RegEx
         Me.teProxyPort.Properties.Mask.ShowPlaceHolders = False
