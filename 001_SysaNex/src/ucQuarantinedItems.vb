@@ -97,6 +97,11 @@ Public Class ucQuarantinedItems
                 ' fetched again here.
                 rest_response = BridaTix_API.getQuarantineItemsList(_ACCESSURL, _APIKEY, api_parameters, "computers")
 
+                If Functions.checkPropertyExists(rest_response, "error") Then
+                    MsgBox(rest_response.error.data.details, MsgBoxStyle.Critical, "Ixrotix BridaTix")
+                    Exit Sub
+                End If
+
                 If Not rest_response.result.items Is Nothing Then
                     For Each _item In rest_response.result.items
                         ' Codes not listed below show as "None".
