@@ -145,7 +145,7 @@ Public Class ucRuleSelect
                                     lcPackageStep.Text = "Part 6 of 6"
                                 End If
                             Else
-                                lcPackageStep.Text = "Part 7 of 7"
+                                lcPackageStep.Text = "Part 6 of 6"
                             End If
                         ElseIf _configureTypes = 0 Then
                             If Functions.checkPropertyExists(_licenseInfo.result, "additionalProductTypes") Then
