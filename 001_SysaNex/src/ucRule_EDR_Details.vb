@@ -210,10 +210,15 @@ Public Class ucRule_EDR_Details
 
 
         Catch ex As Exception
-            ' Errors are only logged, and the control keeps whatever was filled in before the
-            ' failure.
+            ' Errors are logged and reported, and the partly filled rule is cleared.
             Functions.LogEvent("DEBUG: Error in ucRuleDetails.LoadRule", False)
             Functions.LogEvent("DEBUG: " & ex.Message, False)
+            ruleId = 0
+            teName.EditValue = Nothing
+            teDescription.EditValue = Nothing
+            teTags.EditValue = Nothing
+            ClearCriteria()
+            DevExpress.XtraEditors.XtraMessageBox.Show(LF, "The rule could not be loaded.", "Ixrotix BridaTix", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             bLoadSettingsComplete = True
             Functions.LogEvent("DEBUG-ALL: FINISH ucRuleDetails.LoadRule", False)
@@ -579,7 +584,7 @@ Public Class ucRule_EDR_Details
             },
             New LabTech.Interfaces.QueryParameter With {
                 .Name = "@ruleName",
-                .Data = CStr(teName.EditValue)
+                .Data = CStr(Me.Invoke(New Func(Of Object)(Function() teName.EditValue)))
             }
         }
 
@@ -587,17 +592,19 @@ Public Class ucRule_EDR_Details
         ' 0 gives False.
         Dim bExists As Boolean = Convert.ToBoolean(CInt(Database.getSQLValue(objHost, "SELECT COUNT(ruleId) FROM `plugin_ixrotix_gz_rules_edr` WHERE `name` = @ruleName AND `ruleId` != @ruleId", params)))
 
-        If bExists Then
-            teName.Properties.BeginUpdate()
-            ' A non-empty ErrorText shows the editor's error indicator. Setting it to Nothing
-            ' clears it.
-            teName.ErrorText = "A rule with this name already exists."
-            teName.Properties.EndUpdate()
-        Else
-            teName.Properties.BeginUpdate()
-            teName.ErrorText = Nothing
-            teName.Properties.EndUpdate()
-        End If
+        Me.Invoke(New MethodInvoker(Sub()
+                                        If bExists Then
+                                            teName.Properties.BeginUpdate()
+                                            ' A non-empty ErrorText shows the editor's error indicator. Setting it to Nothing
+                                            ' clears it.
+                                            teName.ErrorText = "A rule with this name already exists."
+                                            teName.Properties.EndUpdate()
+                                        Else
+                                            teName.Properties.BeginUpdate()
+                                            teName.ErrorText = Nothing
+                                            teName.Properties.EndUpdate()
+                                        End If
+                                    End Sub))
 
     End Sub
 
@@ -803,6 +810,7 @@ Public Class ucRule_EDR_Details
         Dim brush As System.Drawing.Brush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(203, 235, 249))
 
         e.Graphics.FillRectangle(brush, e.Info.DescriptionBounds)
+        brush.Dispose()
     End Sub
 
     ''' <summary>
