@@ -109,11 +109,13 @@ Public Class ucRulesEDR
                 Case "LoadRules"
                     Dim LoadDTAppearance As New DevExpress.XtraSplashScreen.OverlayWindowOptions(True, True, Color.White, Nothing, 0.39215686274509803, Nothing, Nothing, "Basic", Nothing, Nothing, Nothing, DevExpress.XtraSplashScreen.WaitAnimationType.Line, Nothing, Nothing, Nothing, Nothing)
 
-                    Dim LoadForm = DevExpress.XtraSplashScreen.SplashScreenManager.ShowOverlayForm(GC_Rules_EDR, LoadDTAppearance)
+                    Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub()
+                                                                         Dim LoadForm = DevExpress.XtraSplashScreen.SplashScreenManager.ShowOverlayForm(GC_Rules_EDR, LoadDTAppearance)
 
-                    LoadRules()
+                                                                         LoadRules()
 
-                    LoadForm.Close()
+                                                                         LoadForm.Close()
+                                                                     End Sub))
 
                     System.Threading.Thread.Sleep(250)
 
@@ -175,9 +177,8 @@ Public Class ucRulesEDR
             ' stays selected.
             If oGrid.GetSelectedRows().Length > 1 Then
                 oGrid.ClearSelection()
-                ' ControllerRow is a data-controller index and has to be turned into a row handle
-                ' before SelectRow.
-                oGrid.SelectRow(oGrid.GetRowHandle(e.ControllerRow))
+                ' ControllerRow is already a row handle and is passed straight to SelectRow.
+                oGrid.SelectRow(e.ControllerRow)
             End If
         End If
     End Sub
