@@ -208,18 +208,9 @@ Public Class Authenticode
         Try
             Dim punbversion As Version = New Version(versionStr1)
             Dim pbversion As Version = New Version(versionStr2)
-            Dim value As Long = punbversion.Major * 1000000000L +
-                                punbversion.Minor * 1000000L +
-                                punbversion.Build * 1000L +
-                                punbversion.Revision
-
-            Dim lvalue As Long = pbversion.Major * 1000000000L +
-                                 pbversion.Minor * 1000000L +
-                                 pbversion.Build * 1000L +
-                                 pbversion.Revision
 
             ' An equal version passes, so versionStr1 may match versionStr2 exactly.
-            If value >= lvalue Then
+            If punbversion >= pbversion Then
                 Functions.LogEvent("DEBUG-ALL: File version validated successfully", False)
                 Return True
             End If
@@ -628,11 +619,11 @@ Public Class Authenticode
                                         Dim signingCertificate As X509Certificate2 = New X509Certificate2(provCert._pCert)
 
                                         ' A signer without a usable timestamp is verified as of
-                                        ' the current system time, so if either half of its
-                                        ' verify-as-of FILETIME matches the provider's system
+                                        ' the current system time, so if both halves of its
+                                        ' verify-as-of FILETIME match the provider's system
                                         ' time, the timestamp is rejected and the result stays
                                         ' False.
-                                        If provSigner._sftVerifyAsOf.dwHighDateTime = provData._sftSystemTime.dwHighDateTime OrElse provSigner._sftVerifyAsOf.dwLowDateTime = provData._sftSystemTime.dwLowDateTime Then
+                                        If provSigner._sftVerifyAsOf.dwHighDateTime = provData._sftSystemTime.dwHighDateTime AndAlso provSigner._sftVerifyAsOf.dwLowDateTime = provData._sftSystemTime.dwLowDateTime Then
                                             Functions.LogEvent("DEBUG-ALL: Timestamp data in the countersignature is not valid", False)
                                             Return Result
                                         End If
