@@ -42,6 +42,7 @@ Public Class EpsRmmRunner
             exeProcess.StartInfo.RedirectStandardOutput = True
             exeProcess.Start()
 
+            exeProcess.StandardOutput.ReadToEnd()
             exeProcess.WaitForExit(300000) 'wait for 5 minutes 
             outputResult = CStr(exeProcess.ExitCode)
             LogEvent("DEBUG-ALL: Process finished with Exit Code: " & CStr(exeProcess.ExitCode), False)
