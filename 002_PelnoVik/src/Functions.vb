@@ -328,6 +328,7 @@ Module Functions
                 If epsRmmProcess.WaitForExit(timeout) = False Then
                     LogEvent($"DEBUG: Detection Process has exceeed maximum wait time and is being forced to close")
                     epsRmmProcess.Kill()
+                    epsRmmProcess.WaitForExit()
                 End If
 
                 objResult.EpsRmmOutput = objResult.StdOut
