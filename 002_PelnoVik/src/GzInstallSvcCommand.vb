@@ -371,7 +371,7 @@ Public Class GzInstallSvcCommand
             ' happened. The detect result is what gets sent.
             If (epsResult.InstallState = EPSRMM.Detect.Install.InstalledNoFeatures) Then
 
-                distinctFeaturesResult.StdOut = "Ixrotix agent is already installed without features. Setting features"
+                epsResult.StdOut = "Ixrotix agent is already installed without features. Setting features"
 
                 serializedResult = _serializer.Serialize(epsResult)
 
