@@ -77,9 +77,8 @@ Public Class iGather_SystemInfo
 
                 ' Expects at least four pipe-separated fields: install state, company, group and
                 ' hardware id, in that order.
-                Dim infostring() As String = objOutput.StdOut.Split("|"c)
-
-                If objOutput.StdOut IsNot Nothing Then
+                If objOutput.StdOut IsNot Nothing AndAlso objOutput.StdOut.Split("|"c).Length >= 4 Then
+                    Dim infostring() As String = objOutput.StdOut.Split("|"c)
                     Dim objJavaScriptSerializer As New JavaScriptSerializer
                     Dim objDetect As New EPSRMM.Detect With {
                         .InstallState = infostring(0),
