@@ -189,13 +189,13 @@ Public Class frmFixComputerEvent
                                                               }
                                                           End Function).ToList()
             _computerEventsService.HandleEvents(computerEventsToHandle)
+            ' OK is set only when HandleEvents did not throw; after an error the dialog stays open.
+            Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             Using New CenteredMessageBoxForm(Me)
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
             End Using
         End Try
-        ' OK is set whether or not HandleEvents threw, so the dialog closes either way.
-        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub BW_RunWorkerCompleted(sender As Object,
@@ -203,7 +203,9 @@ Public Class frmFixComputerEvent
                                       Handles BW.RunWorkerCompleted
         Try
             Dim sData As String = CType((e.Result), String)
-            SSM.CloseWaitForm()
+            If SSM.IsSplashFormVisible Then
+                SSM.CloseWaitForm()
+            End If
         Catch ex As Exception
             Using New CenteredMessageBoxForm(Me)
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "Ixrotix BridaTix")
