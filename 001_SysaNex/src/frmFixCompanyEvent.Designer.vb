@@ -142,7 +142,7 @@ Partial Class frmFixCompanyEvent
         '
         Me.BBI_Cancel.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Right
         Me.BBI_Cancel.Caption = "Cancel"
-        Me.BBI_Cancel.Id = 7
+        Me.BBI_Cancel.Id = 8
         Me.BBI_Cancel.ItemAppearance.Hovered.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(140, Byte), Integer), CType(CType(198, Byte), Integer))
         Me.BBI_Cancel.ItemAppearance.Hovered.FontStyleDelta = System.Drawing.FontStyle.Bold
         Me.BBI_Cancel.ItemAppearance.Hovered.ForeColor = System.Drawing.Color.White
