@@ -99,7 +99,7 @@ Public Class helperMacOS
         Catch ex As Exception
             Functions.LogEvent("DEBUG: " & ex.Message, False, LogEventSource)
             Dim _cCommandService As ComputerCommandService = New ComputerCommandService(_ObjHost)
-            _cCommandService.SendErrorMessage(ex.Message.ToString, computerInfo.ComputerID)
+            _cCommandService.SendErrorMessage(ex.Message.ToString, _computerInfo.ComputerID)
         Finally
             Functions.LogEvent("DEBUG-ALL: END helperMacOs.New", False, LogEventSource)
         End Try
@@ -118,6 +118,7 @@ Public Class helperMacOS
         Catch ex As Exception
             Functions.LogEvent("DEBUG: " & ex.Message, False, LogEventSource)
             _computerCommandService.SendErrorMessage(ex.Message.ToString(), computerInfo.ComputerID)
+            If cmdId > 0 Then cmdStatus = commandStatus.Unknown
         Finally
             Functions.LogEvent("DEBUG-ALL: END commandCheck", False, LogEventSource)
         End Try
