@@ -208,9 +208,16 @@ Public Class helperLinux
             End If
             If cmdStatus_InstallCheck = commandStatus.Complete Then
                 resultInstallCheck = objHost.GetCommandOutput(cmdId_InstallCheck)
-                ' The output needs at least four '|' fields. With fewer, indexing throws into the
-                ' Catch below and the timer keeps running.
+                ' The output needs at least four '|' fields. With fewer, such as a single message,
+                ' the output is sent as an error and the timer stops.
                 Dim values As String() = resultInstallCheck.Split("|")
+                If values.Length < 4 Then
+                    timer.Enabled = False
+                    timer.Stop()
+                    timer.Dispose()
+                    _computerCommandService.SendErrorMessage("[Install] " & resultInstallCheck, computerInfo.ComputerID)
+                    Exit Sub
+                End If
                 EPSRMMDetect = New EPSRMM.Detect With {.InstallState = values(0), .CompanyId = values(1), .GroupId = values(2), .HardwareId = values(3), .EpsRmmOutput = resultInstallCheck}
                 ' The install state is recorded before the result is sent and the timer stops. An
                 ' exception in either step leaves the timer running, so the next tick parses the
