@@ -426,7 +426,7 @@ Public Class helperLinux
                 Functions.LogEvent("DEBUG: Sending command to download Ixrotix BridaTix", False, LogEventSource)
                 cmdId_DownloadBridaTix = objHost.SendCommand(computerInfo.ComputerID, objHost.Command.RunShellCommand, cmdDownloadBridaTix)
                 Exit Sub
-            ElseIf cmdStatus_InstallCheck = commandStatus.Complete AndAlso (EPSRMMDetect.InstallState = 1) Then
+            ElseIf cmdStatus_InstallCheck = commandStatus.Complete AndAlso (EPSRMMDetect.InstallState = 1 OrElse EPSRMMDetect.InstallState = 2) Then
                 Functions.LogEvent("DEBUG: Ixrotix agent is already installed.", False, LogEventSource)
                 timer.Enabled = False
                 timer.Stop()
