@@ -233,6 +233,7 @@ Partial Public Class frmDashboard
         If TryCast(sender, GridView).RowCount = 0 Then
             Dim format As New StringFormat With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
             e.Graphics.DrawString("No Records Found.", e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), format)
+            format.Dispose()
         End If
     End Sub
 

@@ -365,6 +365,7 @@ Public Class ucDeploymentExclusions
         If TryCast(sender, GridView).RowCount = 0 Then
             Dim textFormat As New StringFormat() With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
             e.Graphics.DrawString("No Records Found; Try adjusting the filters.", e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), textFormat)
+            textFormat.Dispose()
         End If
     End Sub
 

@@ -126,6 +126,7 @@ Public Class ucHistoryEDR
 			f.LineAlignment = StringAlignment.Center
 			f.Alignment = f.LineAlignment
 			e.Graphics.DrawString(text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), f)
+			f.Dispose()
 		End If
 
 	End Sub

@@ -102,6 +102,7 @@ Public Class ucHistoryFW
             format.LineAlignment = StringAlignment.Center
             format.Alignment = format.LineAlignment
             e.Graphics.DrawString(Text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), format)
+            format.Dispose()
         End If
     End Sub
 

@@ -149,6 +149,7 @@ Public Class ucHistoryHD
             sf.Alignment = sf.LineAlignment
 
             e.Graphics.DrawString(msg, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), sf)
+            sf.Dispose()
 
         End If
 

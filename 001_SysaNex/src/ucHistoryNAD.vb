@@ -118,6 +118,7 @@ Public Class ucHistoryNAD
             ' Copying LineAlignment centres the notice both horizontally and vertically.
             strF.Alignment = strF.LineAlignment
             e.Graphics.DrawString(drawstring, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), strF)
+            strF.Dispose()
         End If
     End Sub
 End Class

@@ -126,6 +126,7 @@ Public Class ucHistoryRW
             myFormat.LineAlignment = StringAlignment.Center
             myFormat.Alignment = myFormat.LineAlignment
             e.Graphics.DrawString(newLine, e.Appearance.Font, System.Drawing.SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, CSng(e.Bounds.Height)), myFormat)
+            myFormat.Dispose()
         End If
     End Sub
 End Class

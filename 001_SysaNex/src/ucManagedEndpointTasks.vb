@@ -667,6 +667,7 @@ Public Class ucManagedEndpointTasks
             textFormat.LineAlignment = StringAlignment.Center
             textFormat.Alignment = textFormat.LineAlignment
             e.Graphics.DrawString(emptyText, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(CSng(e.Bounds.X), CSng(e.Bounds.Y), CSng(e.Bounds.Width), CSng(e.Bounds.Height)), textFormat)
+            textFormat.Dispose()
         End If
     End Sub
 

@@ -927,6 +927,7 @@ Public Class ucManualDeployment
             f.Alignment = f.LineAlignment
 
             e.Graphics.DrawString(text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), f)
+            f.Dispose()
         End If
     End Sub
 

@@ -58,6 +58,7 @@ Public Class ucPluginStatus
         If GV_PluginStatus.RowCount = 0 Then
             Dim textFormat As New StringFormat() With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
             e.Graphics.DrawString("No connectivity checks apply while RMM unification is not registered.", e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), textFormat)
+            textFormat.Dispose()
         End If
     End Sub
 

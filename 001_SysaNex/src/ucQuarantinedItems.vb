@@ -211,6 +211,7 @@ Public Class ucQuarantinedItems
             format.LineAlignment = StringAlignment.Center
             format.Alignment = format.LineAlignment
             e.Graphics.DrawString(text, e.Appearance.Font, SystemBrushes.ControlDark, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height), format)
+            format.Dispose()
         End If
 
     End Sub
