@@ -72,6 +72,13 @@ Public Class OwnServicesTests
     End Sub
 
     <Fact>
+    Public Sub CurrentPackageOfACompany_IsItsClientWidePackage()
+        MapHeadOffice()
+        SysaNex.Database.setSQLValue(Host, "REPLACE INTO plugin_ixrotix_gz_deployment (ClientID, LocationID, PackageID) VALUES (2, 0, 'pkg-head')")
+        Assert.Equal("pkg-head", New SysaNex.PackagesService(Host, "", "").GetCurrentPackageIdForCompany("2"))
+    End Sub
+
+    <Fact>
     Public Sub GetPackageDetailsByComputerInfo_ReadsTheLocationsPackage()
         MapHeadOffice()
         Using api As New RpcCapture("{""id"":""1"",""jsonrpc"":""2.0"",""result"":{""packageName"":""Head package"",""settings"":{""removeCompetitors"":false}}}")
