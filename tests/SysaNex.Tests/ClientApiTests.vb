@@ -49,6 +49,12 @@ Public Class ClientApiTests
     End Sub
 
     <Fact>
+    Public Sub EndpointManagementRegistration_StoresTheModeItRegisteredIn()
+        Call New EndpointManagementTenantService(Host).EnsureTenantRegistrationInEndpointManagement(Globals.IntegrationStatus.RdOnly)
+        Assert.Equal(CInt(Globals.IntegrationStatus.RdOnly), IntegrationStatusService.GetEndpointManagementRegistrationStatus(Host)) ' before the service's activation callback
+    End Sub
+
+    <Fact>
     Public Sub AssociationLookups_ChooseTheRowsThePluginPosted()
         Register()
         Dim companies As New CompanyAssociationsService(Host)
