@@ -85,9 +85,12 @@ Namespace Global.DevExpress.XtraTab
 
   Partial Public Class XtraTabPage
     Friend HiddenIn As XtraTabControl
-    ''' <summary>A page tells of being shown or hidden only once it is on a form, not while its screen is still being built.</summary>
+    ''' <summary>A page tells of being shown or hidden only once it is on a form, not while its screen is still being built; a shown page
+    ''' has its window first, as on Windows, so the controls its handlers add get theirs at once.</summary>
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
-      If FindForm() IsNot Nothing Then MyBase.OnVisibleChanged(e)
+      If FindForm() Is Nothing Then Return
+      If Visible Then CreateControl()
+      MyBase.OnVisibleChanged(e)
     End Sub
     ''' <summary>False takes the page off its tab control's headers; True puts it back in its place among the shown pages.</summary>
     Public Property PageVisible As Boolean
