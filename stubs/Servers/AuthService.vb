@@ -1,4 +1,4 @@
-' Stand-in of S3, the authorization (sign-in) service: tenants enrolled with a console API key, site verification
+' Stand-in of the authorization (sign-in) service: tenants enrolled with a console API key, site verification
 ' through the plug-in's callback 75457, tokens (message = claims, certificate = signature by the stand-ins' key)
 ' that /api/validate decodes and checks, and the agent's /api/time.
 Imports System.Security.Cryptography

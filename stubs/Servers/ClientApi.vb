@@ -1,4 +1,4 @@
-' Stand-in of S2, the client API the plug-in reaches at its CWStubUrl (https://cwautomate-api.rmm.example): one state
+' Stand-in of the client API the plug-in reaches at its CWStubUrl (https://cwautomate-api.rmm.example): one state
 ' per partner (the console company named by the auth-service token), kept in the servers' state: tenant, inventory, computers,
 ' company and computer associations, exclusions, install states, package defaults and mappings, deployment infos,
 ' alerts, events, logs. It calls back into the plug-in's callback page (the URL the plug-in sent with its tenant):

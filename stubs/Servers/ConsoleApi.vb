@@ -1,4 +1,4 @@
-' Stand-in of S1, the console JSON-RPC API (`<APIACCESSURL>/v1.0/jsonrpc/<service>`, Basic auth with the API key):
+' Stand-in of the console JSON-RPC API (`<APIACCESSURL>/v1.0/jsonrpc/<service>`, Basic auth with the API key):
 ' companies, folders, groups, licences, packages, endpoints, policies, quarantine items, custom rules and tasks kept
 ' in memory (seeded from seed.json), and push events posted to the URL set by setPushEventSettings.
 Public Class RpcError

@@ -1,4 +1,4 @@
-' Stand-in of S5, the vendor download server (version files, the RMM tool stand-in built by stubs/Agent, placeholder
+' Stand-in of the vendor download server (version files, the RMM tool stand-in built by stubs/Agent, placeholder
 ' installer kits), and of the cloud installer host that the console API's installation links point to (the
 ' package's installer XML, kits that carry it, and the registration of the agents installed from them).
 Imports System.Text.RegularExpressions

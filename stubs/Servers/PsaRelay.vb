@@ -1,4 +1,4 @@
-' Stand-in of S4, the PSA relay (setting CWManageStubUrl): registrations of the plug-in, checked against the PSA
+' Stand-in of the PSA relay (setting CWManageStubUrl): registrations of the plug-in, checked against the PSA
 ' credentials it holds; the PSA's companies, agreement types, agreements, products and service priorities
 ' (seed.json "psa"); the company mappings it is sent, shown with their issues; health, which tries the plug-in's
 ' presence callback 77454.

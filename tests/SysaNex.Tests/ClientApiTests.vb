@@ -1,7 +1,7 @@
 Imports LabTech.Interfaces
 Imports SysaNex
 
-' The client API stand-in (stubs/Servers, S2, started by test.sh) through the plug-in's own services: the tenant
+' The client API stand-in (stubs/Servers, started by test.sh) through the plug-in's own services: the tenant
 ' registration and its activation callback (77455) on the host stand-in's web host, the associations the plug-in
 ' posts and looks up, a computer event handled from the list the plug-in shows, the dashboard's inventory options read
 ' back, an alerts save setting the console's push, the package defaults of a tenant that saved none, and the package
