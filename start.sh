@@ -8,8 +8,8 @@ export MONO_IOMAP=all
 # the plug-ins log to %windir%\Temp (a Windows host's folder); here a folder of this machine
 export windir=${windir:-/tmp/ltwindows}; mkdir -p "$windir/Temp"
 exe=stubs/ControlCenter/bin/Debug/net48/ControlCenter.exe
-if [ ! -f "$exe" ] || [ ! -f 001_SysaNex/src/bin/Debug/net48/SysaNex.dll ] ||
-   [ -n "$(find 001_SysaNex 002_PelnoVik stubs -newer "$exe" \( -name '*.vb' -o -name '*.vbproj' -o -name '*.config' -o -name '*.resx' \) -not -path '*/obj/*' | head -1)" ]; then
+if [ ! -f "$exe" ] || [ ! -f SysaNex/src/bin/Debug/net48/SysaNex.dll ] ||
+   [ -n "$(find SysaNex PelnoVik stubs -newer "$exe" \( -name '*.vb' -o -name '*.vbproj' -o -name '*.config' -o -name '*.resx' \) -not -path '*/obj/*' | head -1)" ]; then
   dotnet build Enterprise.sln -nologo -v q
 fi
 bash stubs/db/start.sh

@@ -6,7 +6,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 id=${1:?usage: start.sh <computer id>}
 exe=Agent/bin/Debug/net48/Agent.exe
-if [ ! -f $exe ] || [ -n "$(find Agent EpsRmm ../../002_PelnoVik/src ../LabTech.Interfaces -name '*.vb' -newer $exe | head -1)" ]; then
+if [ ! -f $exe ] || [ -n "$(find Agent EpsRmm ../../PelnoVik/src ../LabTech.Interfaces -name '*.vb' -newer $exe | head -1)" ]; then
   dotnet build Agent/Agent.vbproj -nologo -v q >/dev/null
 fi
 mkdir -p /tmp/ltagent

@@ -5,7 +5,7 @@ Imports System.Web.Script.Serialization
 Imports LabTech.Interfaces
 Imports PelnoVik
 
-' Command 1070 as 001 queues it (UrlEncode(Base64(JSON))). The tool on disk is not Authenticode
+' Command 1070 as SysaNex queues it (UrlEncode(Base64(JSON))). The tool on disk is not Authenticode
 ' signed and wintrust.dll is not to be had here, so the job stops at its own validation-failure path.
 Public Class InstallCommandTests
     Private Class Host

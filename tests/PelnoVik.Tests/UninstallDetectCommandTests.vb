@@ -5,7 +5,7 @@ Imports System.Web.Script.Serialization
 Imports LabTech.Interfaces
 Imports PelnoVik
 
-' Commands 1071 (uninstall) and 2000 (detect) with the parameters 001 builds for them. The tool on
+' Commands 1071 (uninstall) and 2000 (detect) with the parameters SysaNex builds for them. The tool on
 ' disk is unsigned, so both end at the code's own validation-failure path (no wintrust.dll here).
 Public Class UninstallDetectCommandTests
     Private Class Host
@@ -42,7 +42,7 @@ Public Class UninstallDetectCommandTests
     Public Sub Detect_AlwaysSendsDetectResult()
         Dim host As New Host()
         Dim errorLevel As Integer
-        ' 001 sends its whole install parameter set; the detect command reads only the tool URL.
+        ' SysaNex sends its whole install parameter set; the detect command reads only the tool URL.
         Dim params As New GZInstallParams With {.DownloadURLRMMTool = "https://download.vendor.example/t/eps.rmm.exe", .xmlURL = "https://x.cloud.vendor.example/i.xml", .downloadtimeoutMS = 1800000}
         Assert.Equal(ToolFailed, host.Run(New GzDetectSvcCommand(), params, errorLevel))
         Assert.Equal(1, errorLevel)

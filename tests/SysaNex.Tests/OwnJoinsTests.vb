@@ -1,10 +1,10 @@
 Imports System.Web.Script.Serialization
 
-' Install job: the server part (001) serialises the install parameters, the agent part (002) reads
+' Install job: the server part (SysaNex) serialises the install parameters, the agent part (PelnoVik) reads
 ' them back with its own class (same file compiled into both, over each part's own GZParams base).
 Public Class OwnJoinsTests
     <Fact>
-    Public Sub InstallParams_WrittenBy001_AreReadBy002()
+    Public Sub InstallParams_WrittenBySysaNex_AreReadByPelnoVik()
         Dim js As New JavaScriptSerializer()
         Dim sent As New SysaNex.GZInstallParams With {
             .DownloadURLRMMTool = "https://dl/epsrmm.exe", .AuthToken = "tok", .Certificate = "cert", .xmlURL = "https://dl/installer.xml",

@@ -3,7 +3,7 @@ Imports System.Threading.Tasks
 Imports LabTech.Interfaces
 Imports Newtonsoft.Json.Linq
 
-' Services of part 001 on the rules their jobs rest on, against the host stand-in's database
+' Services of SysaNex on the rules their jobs rest on, against the host stand-in's database
 ' (MariaDB, database labtech) with the plug-in's tables built as the database agent builds them.
 Public Class OwnServicesTests
     Implements IDisposable

@@ -2,7 +2,7 @@ Imports System.Data
 Imports System.Drawing
 Imports System.Windows.Forms
 
-' The own screens and UI helpers of part 001 (issue own-ui) under Xvfb, on the host stand-in's
+' The own screens and UI helpers of SysaNex under Xvfb, on the host stand-in's
 ' database with the plug-in's tables built as the database agent builds them. They run alone: a modal
 ' message box and a worker-driven page next to other threads' windows bring Mono's toolkit down.
 <CollectionDefinition("Own UI", DisableParallelization:=True)>

@@ -1,8 +1,8 @@
 ''' <summary>
-''' Values shared by the install command and what 001 sends it.
+''' Values shared by the install command and what SysaNex sends it.
 ''' </summary>
 Public Class CommonLogicHelper
-    ''' <summary>001 sends ForceResumeAfterReboot=1 and KeepSettings=0 (Functions.4.vb).</summary>
+    ''' <summary>SysaNex sends ForceResumeAfterReboot=1 and KeepSettings=0 (Functions.4.vb).</summary>
     Public Enum YesNoOption
         No = 0
         Yes = 1

@@ -29,14 +29,14 @@ Public Class EPSRMM
         Public Property GroupId As String
         Public Property HardwareId As String
 
-        ''' <summary>Values of 001's ComputerOperationType, which the command result is cast to.</summary>
+        ''' <summary>Values of SysaNex's ComputerOperationType, which the command result is cast to.</summary>
         Public Enum Operation
             DetectInstall = 1
             Install = 2
             Uninstall = 3
         End Enum
 
-        ''' <summary>-detect states (001's BridaTix_InstallState); ErrorOccurred is MISCONFIGURED, the
+        ''' <summary>-detect states (SysaNex's BridaTix_InstallState); ErrorOccurred is MISCONFIGURED, the
         ''' installed-with-issues state that, like Installed and InstalledNoFeatures, queues the agent
         ''' details.</summary>
         Public Enum Install

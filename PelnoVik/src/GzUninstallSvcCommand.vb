@@ -5,7 +5,7 @@ Imports LabTech.Interfaces
 
 ''' <summary>
 ''' Service command 1071. It fetches and validates the EPS RMM tool and runs its uninstall, authorised
-''' by the "uninstall" token 001 issued for this endpoint and the auth service's time for the tool's
+''' by the "uninstall" token SysaNex issued for this endpoint and the auth service's time for the tool's
 ''' challenge. The result goes back as EPSDETECTRESULT (while endpoint management is active) and
 ''' failures as log data.
 ''' </summary>

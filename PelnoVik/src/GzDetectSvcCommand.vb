@@ -4,7 +4,7 @@ Imports System.Web.Script.Serialization
 Imports LabTech.Interfaces
 
 ''' <summary>
-''' Service command 2000, sent by 001's execute-commands callback (endpoint management). It fetches
+''' Service command 2000, sent by SysaNex's execute-commands callback (endpoint management). It fetches
 ''' and validates the EPS RMM tool, runs -detect and sends the parsed result as EPSDETECTRESULT.
 ''' </summary>
 Public Class GzDetectSvcCommand
@@ -18,7 +18,7 @@ Public Class GzDetectSvcCommand
         Dim detect As New EPSRMM.Detect With {.OperationType = EPSRMM.Detect.Operation.DetectInstall}
         Try
             LogEvent("DEBUG: Ixrotix BridaTix Detect Command Executed", False)
-            ' 001 sends its install parameters; only the tool URL is needed here.
+            ' SysaNex sends its install parameters; only the tool URL is needed here.
             Dim params As DetectParams = _serializer.Deserialize(Of DetectParams)(DecodeBase64(HttpUtility.UrlDecode(Parameters)))
             Dim rmmToolPath = Environment.ExpandEnvironmentVariables(_objHost.BasePath) & DestinationPath & EpsRmmExeName
 

@@ -4,7 +4,7 @@ Imports System.Web.Script.Serialization
 Imports LabTech.Interfaces
 
 ''' <summary>
-''' Service command 1076, which 001 sends once an agent is installed without features: the tool
+''' Service command 1076, which SysaNex sends once an agent is installed without features: the tool
 ''' removes competitor products (result sent as EPSCOMPETITORRESULT), then the features are set as
 ''' command 1074 sets them. The parameters are those of 1074, with the token also carrying the
 ''' competitor permissions.

@@ -4,7 +4,7 @@ Imports LabTech.Interfaces
 
 ''' <summary>
 ''' Sends a log payload (a detect result or a ReturnValue/Exception dictionary) as JSON under
-''' LOGRESULT to gather number 2008181732, which 001's iGatherProcess_LogResult forwards as is.
+''' LOGRESULT to gather number 2008181732, which SysaNex's iGatherProcess_LogResult forwards as is.
 ''' </summary>
 Public Module LoggerHelper
     Public Sub SendLogData(host As IServiceHost5, data As Object)
