@@ -77,8 +77,8 @@ Public Class iGather_SystemInfo
 
                 ' Expects at least four pipe-separated fields: install state, company, group and
                 ' hardware id, in that order.
-                If objOutput.StdOut IsNot Nothing AndAlso objOutput.StdOut.Split("|"c).Length >= 4 Then
-                    Dim infostring() As String = objOutput.StdOut.Split("|"c)
+                Dim infostring() As String = If(objOutput.StdOut, "").Split("|"c)
+                If infostring.Length >= 4 Then
                     Dim objJavaScriptSerializer As New JavaScriptSerializer
                     Dim objDetect As New EPSRMM.Detect With {
                         .InstallState = infostring(0),

@@ -502,8 +502,8 @@ Module BridaTix_API
 
     ''' <summary>
     ''' This walks the properties of o and sets String and Integer values whose text is "" to
-    ''' Nothing. It recurses into every other non-null value that is not an array or value type. The object is changed in place and
-    ''' also returned, and Nothing in gives Nothing out.
+    ''' Nothing. It recurses into every other non-null value that is not an array or value type.
+    ''' The object is changed in place and also returned, and Nothing in gives Nothing out.
     ''' </summary>
     Public Function sanitizeParams(o As Object)
         Try

@@ -233,7 +233,6 @@ Partial Public Class frmDashboard
                 Next
 
                 pageCount += 1
-                xParams.page = 1
             End While
             'Deleting related data from database
             Dim delparas As New List(Of IQueryParameter) From {
