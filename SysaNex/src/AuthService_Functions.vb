@@ -53,8 +53,8 @@ Public Module AuthService_Functions
         End If
     End Function
 
-    Public Function getAuthGZApiKeyHash(DBHost As LabTech.Interfaces.IControlCenter) As String
-        Dim tvalue As String = getSQLValue(DBHost, "SELECT `Value` FROM  `plugin_ixrotix_gz_settings` WHERE `Name` = 'AUTHGZAPIKEYHASH'")
+    Public Function getAuthGZApiKeyHash(DBHost As LabTech.Interfaces.IControlCenter, Optional name As String = "AUTHGZAPIKEYHASH") As String
+        Dim tvalue As String = getSQLValue(DBHost, "SELECT `Value` FROM  `plugin_ixrotix_gz_settings` WHERE `Name` = @name", New List(Of IQueryParameter) From {New QueryParameter("@name", name)})
         If (tvalue Is Nothing) Then
             Return Nothing
         Else
@@ -142,8 +142,7 @@ Public Module AuthService_Functions
                             }
                     }
 
-                    ' Upsert on name, so re-enrolment overwrites earlier keys. The hash row is
-                    ' shared with the endpoint-ops tenant, so either path updates it.
+                    ' Upsert on name, so re-enrolment overwrites earlier keys.
                     setSQLValue(DBHost, "INSERT INTO `plugin_ixrotix_gz_settings` (`name`, `value`) VALUES ('AUTHAPIKEY1', @apikey1), ('AUTHAPIKEY2', @apikey2), ('AUTHGZAPIKEYHASH', @gzapikeyhash) ON DUPLICATE KEY UPDATE `Value`= VALUES(Value)",
                                 queryParameters)
 
@@ -182,9 +181,9 @@ Public Module AuthService_Functions
             Dim gzApiKey As String = _getAPIKEY(DBHost)
             Dim gzServer As String = _getAPIACCESSURL(DBHost)
             Dim authApiKey1 = getAuthEndpointOpsApiKey1(DBHost) ' Key used to access the Auth Server
-            ' AUTHGZAPIKEYHASH is shared with the stub tenant. A save from either path changes
-            ' what the other compares against.
-            Dim gzApiKeyHashed = getAuthGZApiKeyHash(DBHost) ' Hash of the API Key used to create the Auth Server API Key
+            ' The hash has its own row, so a re-enrolment of the stub tenant does not hide a key
+            ' change from this one.
+            Dim gzApiKeyHashed = getAuthGZApiKeyHash(DBHost, "AUTHENDPOINTOPSGZAPIKEYHASH") ' Hash of the API Key used to create the Auth Server API Key
 
             Dim gzApiKeyHash = GetHash(gzApiKey)
             Dim authServerUrl As String = _getAuthServerUrl(DBHost)
@@ -227,8 +226,8 @@ Public Module AuthService_Functions
                             }
                     }
 
-                    ' Upserts the ops keys together with the shared console-key hash.
-                    setSQLValue(DBHost, "INSERT INTO `plugin_ixrotix_gz_settings` (`name`, `value`) VALUES ('AUTHENDPOINTOPSAPIKEY1', @endpointopsapikey1), ('AUTHENDPOINTOPSAPIKEY2', @endpointopsapikey2), ('AUTHGZAPIKEYHASH', @gzapikeyhash) ON DUPLICATE KEY UPDATE `Value`= VALUES(Value)",
+                    ' Upserts the ops keys together with the console-key hash they were enrolled with.
+                    setSQLValue(DBHost, "INSERT INTO `plugin_ixrotix_gz_settings` (`name`, `value`) VALUES ('AUTHENDPOINTOPSAPIKEY1', @endpointopsapikey1), ('AUTHENDPOINTOPSAPIKEY2', @endpointopsapikey2), ('AUTHENDPOINTOPSGZAPIKEYHASH', @gzapikeyhash) ON DUPLICATE KEY UPDATE `Value`= VALUES(Value)",
                                 queryParameters)
 
                     authApiKey1 = getAuthEndpointOpsApiKey1(DBHost)

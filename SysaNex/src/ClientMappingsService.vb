@@ -179,6 +179,7 @@ Public Class ClientMappingsService
                     Dim _selectedPackage As PackageDetails.Create = _packagesService.CreateSyncWithPolicyPackage()
                     data.ProductType = _productTypeService.CreateNewProductType(_selectedPackage, F_CA.SelectedAddons, F_CA.ProductType, mspLicenseInfo)
                 End If
+                If data.ProductType IsNot Nothing Then data.ProductType.ConfigureType = F_CA.ConfigureTypes
             Catch ex As Exception
                 LogEvent("DEBUG: " & ex.Message, False, Nothing)
                 data.ProductType = Nothing

@@ -40,6 +40,7 @@ Public Class ProductTypeService
                 .ProductTypeModel = CreateNewProductType(defautlPackage, F_CA.SelectedAddons, F_CA.ProductType, mspLicenseInfo)
             }
         End If
+        If newProductSettings IsNot Nothing Then newProductSettings.ProductTypeModel.ConfigureType = F_CA.ConfigureTypes
 
         ' Both package-based choices map to SyncWithCompanyProductType; only SyncWithPolicy syncs
         ' with the policy.

@@ -405,26 +405,31 @@ Public Class ucManagedEndpointTasks
                 ' the DataSource. DoWork does not wait for it to finish.
                 GC_EndpointTasks.BeginInvoke(New MethodInvoker(AddressOf LoadComputerList))
 
-                updateFilterState()
+                NBC_Filter.Invoke(New MethodInvoker(AddressOf updateFilterState))
 
                 ' Locations load once per client choice, and the flag is reset in
-                ' item_LinkClicked. With no client, the Locations group is hidden.
+                ' item_LinkClicked. With no client, the Locations group is hidden. The groups
+                ' belong to the UI thread, so they are changed through Invoke.
                 If ClientID > 0 AndAlso Not LocationListloaded Then
-                    NBG_Locations.SelectedLinkIndex = -1
+                    NBC_Filter.Invoke(New MethodInvoker(Sub() NBG_Locations.SelectedLinkIndex = -1))
 
                     NBC_Filter.BeginInvoke(New MethodInvoker(AddressOf loadLocationList))
-                    NBG_Locations.Visible = True
-                    NBG_Locations.Expanded = True
+                    NBC_Filter.Invoke(New MethodInvoker(Sub()
+                                                            NBG_Locations.Visible = True
+                                                            NBG_Locations.Expanded = True
+                                                        End Sub))
                 ElseIf ClientID = 0 Then
 
-                    NBG_Locations.Visible = False
+                    NBC_Filter.Invoke(New MethodInvoker(Sub() NBG_Locations.Visible = False))
 
                 End If
 
             Case "LoadSearchList"
                 If SearchFolderID > 0 AndAlso Not SearchListLoaded Then
-                    NBG_SearchFolders.Visible = False
-                    NBG_Searches.Visible = True
+                    NBC_Filter.Invoke(New MethodInvoker(Sub()
+                                                            NBG_SearchFolders.Visible = False
+                                                            NBG_Searches.Visible = True
+                                                        End Sub))
                     NBC_Filter.BeginInvoke(New MethodInvoker(AddressOf loadSearchList))
 
                 End If

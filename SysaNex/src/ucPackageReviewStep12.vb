@@ -298,10 +298,11 @@ Public Class ucPackageReviewStep12
                         Dim getPackageDetailsResp As bridaTix_API_Response_getPackageDetails = BridaTix_API.getPackageDetails(CStr(_getAPIACCESSURL(_objHost)), CStr(_getAPIKEY(_objHost)), pDet)
                         loadPackageSettingsFrontend(getPackageDetailsResp.result)
                     Catch ex As Exception
-                        ' A failed lookup is only logged, so the switches keep their designer
-                        ' states.
+                        ' The switches keep their designer states, so the user is told that they
+                        ' are not the company's package.
                         LogEvent("DEBUG: Exception in ucPackageReviewStep12.loadDefaultPackageSettings")
                         LogEvent("DEBUG: " & ex.Message)
+                        MsgBox("The current package of this company could not be loaded; the settings shown are not its own." & vbCrLf & vbCrLf & "Details: " & ex.Message, MsgBoxStyle.Exclamation, "Ixrotix BridaTix")
                     End Try
 
                     LogEvent("DEBUG: package details2:" & serializer.Serialize(defaultPackage))

@@ -1,5 +1,6 @@
 Imports System.Collections.Specialized
 Imports System.Net
+Imports LabTech.Interfaces
 
 ' The authorization service, PSA relay and download jobs through the plug-in's own code against the server
 ' stand-ins that test.sh starts, on the host database as ConsoleApiTests.ConfiguredHost leaves it.
@@ -14,6 +15,20 @@ Public Class AuthPsaDownloadsTests
         Assert.Null(New CallbackAuthorizationService(h).Validate(headers))
         headers("X-AuthServer-Certificate") = Convert.ToBase64String(New Byte(Convert.FromBase64String(token.certificate).Length - 1) {})
         Assert.NotNull(New CallbackAuthorizationService(h).Validate(headers))
+    End Sub
+
+    <Fact>
+    Public Sub OpsToken_AfterAConsoleKeyChange_ComesFromANewEnrolment_EvenWhenTheStubTenantEnrolledFirst()
+        Dim h = ConsoleApiTests.ConfiguredHost(), permissions As New List(Of String) From {AuthService_API.Permission_Detect}
+        AuthService_Functions.getEndpointOperationsAuthorizationToken(h, permissions)
+        For Each row In {"AUTHGZAPIKEYHASH", "AUTHENDPOINTOPSGZAPIKEYHASH"} ' both tenants enrolled with an earlier console key
+            Database.setSQLValue(h, "UPDATE plugin_ixrotix_gz_settings SET value = @v WHERE name = @n", New List(Of IQueryParameter) From {
+                New QueryParameter("@v", Functions.AesEncrypt(h, AuthService_Functions.GetHash("an earlier key"))), New QueryParameter("@n", row)})
+        Next
+        Dim opsKey = AuthService_Functions.getAuthEndpointOpsApiKey1(h)
+        AuthService_Functions.getAuthTokenForStub(h, permissions)
+        AuthService_Functions.getEndpointOperationsAuthorizationToken(h, permissions)
+        Assert.NotEqual(opsKey, AuthService_Functions.getAuthEndpointOpsApiKey1(h))
     End Sub
 
     <Fact>

@@ -4,8 +4,8 @@ Imports SysaNex
 ' The client API stand-in (stubs/Servers, started by test.sh) through the plug-in's own services: the tenant
 ' registration and its activation callback (77455) on the host stand-in's web host, the associations the plug-in
 ' posts and looks up, a computer event handled from the list the plug-in shows, the dashboard's inventory options read
-' back, an alerts save setting the console's push, the package defaults of a tenant that saved none, and the package
-' mappings refreshed.
+' back, an alerts save setting the console's push, a product change with the wizard's choices, its package step for a
+' company without a package, the package defaults of a tenant that saved none, and the package mappings refreshed.
 Public Class ClientApiTests
     Private Shared ReadOnly Host As ControlCenter.Host = ControlCenter.Host.FromConfig()
     Private Shared ReadOnly Web As ControlCenter.WebHost
@@ -139,6 +139,33 @@ Public Class ClientApiTests
         Dim r = BridaTix_API.getPushEventSettings("https://bridatix-api.rmm.example/api", Key).result
         Assert.Equal({1, push.CallbackUrl, push.AuthorizationHeader}, New Object() {r.status, r.serviceSettings.url, r.serviceSettings.authorization})
         Assert.True(r.subscribeToEventTypes.av AndAlso Not r.subscribeToEventTypes.fw)
+    End Sub
+
+    <Fact>
+    Public Sub ChangeProduct_SendsTheConfigureTypeTheWizardChose()
+        Register()
+        Using wizard As New FrmCompanySync(Host, "", "", FrmCompanySync.SyncTypes.ReconfigureCompany) With {.ConfigureTypes = ConfigureTypes.UseCustomPackage,
+                .DeploymentPackage = New PackageDefaultsService(Host).GetPackageDefaults(), .ProductType = ProductTypes.BEST}
+            Call New ProductTypeService(Host).ChangeProductType(wizard, "1", BridaTix_API.getLicenseInfo("https://bridatix-api.rmm.example/api", Key))
+        End Using
+        Dim sent = New CompanyAssociationsService(Host).GetClientAssociation("1").PackageConfiguration
+        Assert.Equal(ConfigureTypesEnum.UseCustomPackage, New Web.Script.Serialization.JavaScriptSerializer().Deserialize(Of ProductTypeModel)(sent).ConfigureType)
+    End Sub
+
+    <Fact>
+    Public Sub PackageReviewStep_ForACompanyWhosePackageCannotBeLoaded_SaysSo()
+        Register()
+        Dim shown As New List(Of String), t As New Windows.Forms.Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub() Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f)
+                                                                                                                                   shown.Add(f.Text) : f.Close()
+                                                                                                                               End Sub)
+        t.Start()
+        Using f As New Windows.Forms.Form, review As New ucPackageReviewStep12(Host, New licenseSubscription(), BridaTix_API.getLicenseInfo("https://bridatix-api.rmm.example/api", Key),
+                                                                              ProductTypes.BEST, ConfigureTypes.UseCustomPackage, FrmCompanySync.SyncTypes.ReconfigureCompany, "99")
+            f.Controls.Add(review) : f.Show() ' client 99 has no package
+        End Using
+        t.Stop()
+        Assert.Contains("Ixrotix BridaTix", shown)
     End Sub
 
     <Fact>
